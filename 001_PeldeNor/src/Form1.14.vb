@@ -1,0 +1,20 @@
+Imports System.ComponentModel
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BackupWorker2 As BackgroundWorker
+
+#Region " Backup "
+
+    '#### start the backup in the background
+    Private Sub StartBackupClick(ByVal e As System.Object, ByVal as1 As System.EventArgs)
+
+        ' throws InvalidOperationException if the worker is still busy from an earlier run
+        BackupWorker2.RunWorkerAsync()
+
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,14 @@
+Imports System.Data.SqlServerCe
+Imports System.Security.Permissions
+Imports System.EventArgs
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    '############################################################################################################
+    Private Sub ShowBackupForm(ByVal e As Object, ByVal [as] As EventArgs)
+        ' Show opens the settings window without waiting, so this handler returns immediately.
+        AppContainer.GetForms().configform().Show()
+    End Sub
+
+End Class

@@ -1,0 +1,75 @@
+Imports Starksoft.Net.Ftp
+Imports Ionic.Zip
+Imports AppLimit.CloudComputing.SharpBox
+Imports System.Security.Cryptography
+Imports System.Math
+Imports System.Data.SqlServerCe
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Empties the four backup tables and resets their numbering. The first failing statement skips
+    ''' all later ones, and the connection is closed either way.
+    ''' </summary>
+    Private Sub CreateDatabaseTables(sender As Object, e As EventArgs)
+        Dim cmd As New SqlCeCommand
+        Dim cn As SqlCeConnection
+        Dim strQuery As String = String.Empty
+        cn = New SqlCeConnection
+
+        cn = New SqlCeConnection("Data Source=" & datenbankpfad & "")
+        cn.Open()
+
+        Try
+            strQuery = "delete from Backupsätze"
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+
+            ' Each reseed runs only after its table's delete, so numbering starts over on an empty
+            ' table.
+            strQuery = "DBCC CHECKIDENT (Backupsätze, RESEED, 0)"
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+            strQuery = "delete from Quellverzeichnisse"
+
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+
+            strQuery = "DBCC CHECKIDENT (Quellverzeichnisse, RESEED, 0)"
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+            strQuery = "delete from Zielverzeichnisse"
+
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+
+            strQuery = "DBCC CHECKIDENT (Zielverzeichnisse, RESEED, 0)"
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+            strQuery = "delete from CBSD_Backupsätze"
+
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+
+            strQuery = "DBCC CHECKIDENT (CBSD_Backupsätze, RESEED, 0)"
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+
+        Catch ex As Exception
+            cn.Close()
+        End Try
+        cn.Close()
+    End Sub
+
+    Private Sub LaunchExternalProgram2(sender As Object, e As EventArgs)
+        Dim proc As New System.Diagnostics.Process()
+        ' With no folder given, the file must be found at start time or Start throws.
+        proc.StartInfo.FileName = "ExternalProgram.exe"
+        proc.Start()
+    End Sub
+
+    Private Sub HandlePlaceholderClick(sender As Object, e As EventArgs)
+
+    End Sub
+End Class

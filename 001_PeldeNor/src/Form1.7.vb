@@ -1,0 +1,261 @@
+Imports System.Data.SqlServerCe
+Imports System.IO
+Imports Microsoft.Win32
+Imports System.Threading
+Partial Public Class Form1
+    Inherits Form
+
+    ''' <summary>
+    ''' Runs once when the form loads. It writes the shared file, loads the list and the saved
+    ''' options, then applies them. Each read has its own Try, so one failed read does not stop the
+    ''' next.
+    ''' </summary>
+    Private Sub LoadBackupSettings(ByVal e As Object, ByVal [as] As System.EventArgs) Handles MyBase.Load
+        Dim appdata As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
+        ' The suffix is added only when it is missing, so it never appears twice before the file
+        ' name is joined on.
+        If appdata.EndsWith(StringResolver.ResolveString(-896954364)) = False Then appdata = appdata + StringResolver.ResolveString(-896954364)
+        Dim outfile As String = appdata + StringResolver.ResolveString(-896957768)
+        Dim appldir As String = AppDomain.CurrentDomain.BaseDirectory
+        ' Same rule for the program folder, so the line written below is joined onto exactly one
+        ' suffix.
+        If appldir.EndsWith(StringResolver.ResolveString(-896954364)) = False Then appldir = appldir + StringResolver.ResolveString(-896954364)
+        ' Append is False, so every start overwrites the file with a single line. If the folder
+        ' cannot be written, the exception ends this handler before anything is loaded.
+        Dim swv As New StreamWriter(outfile, False)
+        swv.WriteLine(appldir + StringResolver.ResolveString(-896947964))
+        swv.Close()
+        Application.DoEvents()
+        NotifyIcon1.Text = StringResolver.ResolveString(-896950051)
+        NotifyIcon1.Visible = True
+        ' These fields copy the check boxes as they stand before the saved options are read below.
+        ' Setting Checked later in this handler does not update these fields.
+        If CheckBox1.Checked Then BackupFiles = True Else BackupFiles = False
+        If CheckBox4.Checked Then BackupLogs = True Else BackupLogs = False
+        If CheckBox5.Checked Then BackupDocuments = True Else BackupDocuments = False
+        If OptionCheckBox45.Checked Then CloudmeEnabled = True Else CloudmeEnabled = False
+        If OptionCheckBox63.Checked Then CheckTimestamps = True Else CheckTimestamps = False
+        If FirstCheckBox.Checked Then IsOptionChecked = True Else IsOptionChecked = False
+        If CheckBox10.Checked Then ceue = True Else ceue = False
+        If CheckBox12.Checked Then OptionEightChecked = True Else OptionEightChecked = False
+        If ThirdCheckBox.Checked Then OptionNineChecked = True Else OptionNineChecked = False
+        If SecondCheckBox.Checked Then EnableImportIndex = True Else EnableImportIndex = False
+        Dim kbve As New SqlCeConnection
+        Dim sqlConnection2 As New SqlCeConnection(StringResolver.ResolveString(-896954356) + datenbankpfad + StringResolver.ResolveString(-896956456))
+        Dim sqlConnection1 As New SqlCeConnection(StringResolver.ResolveString(-896954356) + datenbankpfad + StringResolver.ResolveString(-896956456))
+        Dim v As Integer = 0
+        'LISTBOX
+        Dim sz As SqlCeCommand
+        Dim rd As SqlCeDataReader
+        Try
+            ' The list is cleared first. If the read fails partway, the form goes on with an empty
+            ' or partial list.
+            ListBox1.Items.Clear()
+            sqlConnection1.Open()
+            Dim ddd As String = StringResolver.ResolveString(-896956097)
+            sz = New SqlCeCommand(ddd, sqlConnection1)
+            sz.ExecuteNonQuery()
+            rd = sz.ExecuteReader
+            Do While rd.Read
+                ListBox1.Items.Add(rd.Item(StringResolver.ResolveString(-896933764)))
+            Loop
+            rd.Close()
+            sqlConnection1.Close()
+        Catch ertp As Exception
+            ' A failed list read blocks the UI thread for five seconds. Load then carries on.
+            System.Threading.Thread.Sleep(5000)
+            v = v + 1
+        End Try
+        Dim autorun As Boolean = False
+        Dim els As Boolean = False
+        Dim dtaon As Boolean = False
+        'DB AUTORUN
+        Try
+            sqlConnection1.Open()
+            Dim ddd As String = StringResolver.ResolveString(-896957758)
+            sz = New SqlCeCommand(ddd, sqlConnection1)
+            sz.ExecuteNonQuery()
+            rd = sz.ExecuteReader
+            ' With several rows, the last non-null value wins. With no rows, dtaon stays False.
+            Do While rd.Read
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926663))) = False Then
+                    ' The column value is converted to Boolean at run time. A value that cannot
+                    ' convert throws, and the error is shown in the box below.
+                    dtaon = rd.Item(StringResolver.ResolveString(-896926663))
+                End If
+            Loop
+            rd.Close()
+            sqlConnection1.Close()
+        Catch err As Exception
+            MsgBox(err.Message)
+        End Try
+        Dim iphone As Integer = 0
+        'DB
+        Try
+            sqlConnection1.Open()
+            Dim qs As String = StringResolver.ResolveString(-896957727)
+            sz = New SqlCeCommand(qs, sqlConnection1)
+            sz.ExecuteNonQuery()
+            rd = sz.ExecuteReader
+            ' The same rule holds for each option: a null column leaves the control or variable as
+            ' it was, and a later row overrides an earlier one.
+            Do While rd.Read
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926663))) = False Then
+                    autorun = rd.Item(StringResolver.ResolveString(-896926663))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926679))) = False Then
+                    CheckBox4.Checked = rd.Item(StringResolver.ResolveString(-896926679))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926625))) = False Then
+                    CheckBox1.Checked = rd.Item(StringResolver.ResolveString(-896926625))
+                End If
+
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926653))) = False Then
+                    CheckBox5.Checked = rd.Item(StringResolver.ResolveString(-896926653))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926323))) = False Then
+                    OptionCheckBox45.Checked = rd.Item(StringResolver.ResolveString(-896926323))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926275))) = False Then
+                    OptionCheckBox63.Checked = rd.Item(StringResolver.ResolveString(-896926275))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926291))) = False Then
+                    FirstCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926291))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926254))) = False Then
+                    CheckBox10.Checked = rd.Item(StringResolver.ResolveString(-896926254))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926272))) = False Then
+                    CheckBox12.Checked = rd.Item(StringResolver.ResolveString(-896926272))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926210))) = False Then
+                    ThirdCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926210))
+                End If
+
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926444))) = False Then
+                    SecondCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926444))
+                End If
+                If IsDBNull(rd.Item(StringResolver.ResolveString(-896926460))) = False Then
+                    iphone = rd.Item(StringResolver.ResolveString(-896926460))
+                End If
+            Loop
+            rd.Close()
+            sqlConnection1.Close()
+        Catch err As Exception
+            MsgBox(err.Message)
+        End Try
+        ' This entry is logged even when the reads above failed.
+        LogToDatabase(StringResolver.ResolveString(-896950122))
+        Application.DoEvents()
+        ' Only the value 1 hides the timer and menu entry. Any other value, including the default
+        ' 0, leaves them unchanged.
+        If iphone = 1 Then
+            BackupTimer.Enabled = False
+            BackupPictureBox.Visible = False
+            TwentyFirstLabel.Visible = False
+            BackupMenuItem.Visible = False
+        End If
+        If dtaon = True Then
+            TickTimer12.Enabled = True
+            TickTimer12.Start()
+        End If
+        ' The click comes last, so the run sees the options already applied above.
+        If autorun = True Then
+            Button15.PerformClick()
+        End If
+    End Sub
+
+    Private Sub ExitClick(ByVal e As Object, ByVal [as] As System.EventArgs)
+        Application.Exit()
+    End Sub
+
+    ''' <summary>
+    ''' Each job starts only when its marker text equals the shared resolved value. The checks are
+    ''' independent and run in this order.
+    ''' </summary>
+    Private Sub StartPendingWorkers(ByVal e As Object, ByVal [as] As System.EventArgs)
+        If FifthCircularProgressTwo.Text = StringResolver.ResolveString(-896950122) Then
+            ' RunWorkerAsync throws if the worker is still busy. The exception is swallowed, so a
+            ' running job is not started twice.
+            Try
+                BackgroundWorker2.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+        End If
+        If FifthCircularProgress.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                BackgroundWorker3.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            ' This label is set even when the start above threw. BackgroundWorker2 has no such
+            ' label.
+            SeventhCircularProgress.Text = StringResolver.ResolveString(-896950122)
+        End If
+        If TabPage19.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                BackgroundWorker4.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            SixthCircularProgress.Text = StringResolver.ResolveString(-896950122)
+        End If
+        If InfoLabel51.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                BackgroundJob52.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            InfoLabel53.Text = StringResolver.ResolveString(-896950122)
+        End If
+        If TabPage20.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                BackgroundJob65.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            InfoLabel67.Text = StringResolver.ResolveString(-896950122)
+        End If
+        If SeventhLabel.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                SecondWorker.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            EighthLabel.Text = StringResolver.ResolveString(-896950122)
+        End If
+        If ThirteenthLabel.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                NinthWorker.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            FourteenthLabel.Text = StringResolver.ResolveString(-896950122)
+        End If
+        If FifteenthLabel.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                TenthWorker.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            EighteenthLabel.Text = StringResolver.ResolveString(-896950122)
+        End If
+        If SixteenthLabel.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                EleventhWorker.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            SeventeenthLabel.Text = StringResolver.ResolveString(-896950122)
+        End If
+        If TabPage25.Text = StringResolver.ResolveString(-896950122) Then
+            Try
+                TwelfthWorker.RunWorkerAsync()
+            Catch ex As Exception
+
+            End Try
+            TwentiethLabel.Text = StringResolver.ResolveString(-896950122)
+        End If
+    End Sub
+End Class

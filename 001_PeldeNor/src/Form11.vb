@@ -1,0 +1,12 @@
+Public Class Form11
+
+    Private Sub WebsiteLinkLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLinkLabel.LinkClicked
+
+        ' On .NET Framework UseShellExecute defaults to True, so the shell opens this URL in the
+        ' default browser.
+        Dim oProcess As New Process()
+        oProcess.StartInfo.FileName = "https://backup-help.example/FAQ.php"
+        oProcess.Start()
+
+    End Sub
+End Class
