@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Threading
 Imports System.Data.SqlServerCe
 Imports Alphaleonis.Win32
@@ -22,10 +22,10 @@ Public Class Form1
         If Not applicationdatadir.EndsWith("\") Then
             applicationdatadir = applicationdatadir & "\"
         End If
-        log(Chr(34) & "Daten verzeichnis:" & applicationdatadir & Chr(34))
         If Not Directory.Exists(applicationdatadir & "\OnlinebackupD\") Then
             Directory.CreateDirectory(applicationdatadir & "\OnlinebackupD\")
         End If
+        log(Chr(34) & "Daten verzeichnis:" & applicationdatadir & Chr(34))
 
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\fswLOKAL.txt") Then
             File.Create(applicationdatadir & "\OnlinebackupD\fswLOKAL.txt")
