@@ -5,7 +5,6 @@ Imports Starksoft.Net.Ftp
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Declare Auto Function CopyFileEx Lib "kernel32.dll" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal lpProgressRoutine As CopyProgressCallback, ByVal lpData As Integer, ByVal pbCancel As Integer, ByVal dwCopyFlags As Integer) As Integer
 
 #Region "Verzeichnisse auf FTP löschen"
     Private Sub PerformFtpBackup(ByVal pfad As String)
@@ -142,13 +141,13 @@ Partial Public Class Form1
         bw.CancelAsync()
         bwFolderBackup.CancelAsync()
         bwFolderFileBackup.CancelAsync()
-        BackgroundJob44.CancelAsync()
-        BackgroundJob62.CancelAsync()
-        FirstWorker.CancelAsync()
-        FourthWorker.CancelAsync()
-        FifthWorker.CancelAsync()
-        SixthWorker.CancelAsync()
-        SeventhWorker.CancelAsync()
+        _worker4.CancelAsync()
+        _worker6.CancelAsync()
+        _worker7.CancelAsync()
+        _worker8.CancelAsync()
+        _worker9.CancelAsync()
+        _worker10.CancelAsync()
+        _worker11.CancelAsync()
         Application.DoEvents()
     End Sub
 

@@ -19,7 +19,6 @@ Partial Public Class Form1
 
 #Region "Backup"
 
-    Private Declare Auto Function CopyFileEx Lib "kernel32.dll" Alias "CopyFileEx" (ByVal existingFileName As String, ByVal newFileName As String, ByVal progressRoutine As Form1.CopyProgressCallback, ByVal data As Integer, ByVal cancel As Integer, ByVal copyFlags As Integer) As Integer
 
     ''' <summary>
     ''' Führt die Backup Funktion aus

@@ -11,13 +11,6 @@ Partial Public Class Form1
 
 #Region "Dim"
     Public BackupCounter As Integer = 0
-    ''' <summary>
-    ''' SetLastError lets Marshal.GetLastWin32Error read the failure code after a call. A zero
-    ''' return means the copy failed.
-    ''' </summary>
-    <DllImport("kernel32.dll", EntryPoint:="CopyFileEx", CharSet:=CharSet.Auto, SetLastError:=True)> _
-    Private Shared Function CopyFileEx(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef p0 As [String], <MarshalAs(UnmanagedType.VBByRefStr)> ByRef p1 As [String], ByVal p2 As Form1.CopyProgressCallback, ByVal p3 As Integer, ByVal p4 As Integer, ByVal p5 As Integer) As Integer
-    End Function
 
     Public BackupFiles As Boolean = True
     Public BackupLogs As Boolean = True

@@ -13,7 +13,7 @@ Partial Public Class Form1
     ''' Otherwise it returns, and on a pending cancel it first resets the UI.
     ''' </summary>
     Private Sub RunBackup5(ByVal sender As Object, ByVal e As DoWorkEventArgs)
-        If Not (NextFileCheckBox.Checked And SeventhListBox.Text = StringResolver.ResolveString(-896950122)) Then
+        If Not (NextFileCheckBox.Checked And _backup2EundeListBox.Text = StringResolver.ResolveString(-896950122)) Then
             If BackupWorker.CancellationPending Then
                 Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringResolver.ResolveString(-896950122))
                 Me.Invoke(New UiCallback(AddressOf SetCurrentFileText), StringResolver.ResolveString(-896949438))
@@ -217,7 +217,7 @@ Partial Public Class Form1
                         Loop
                     End If
                     LogToDatabase(StringResolver.ResolveString(-896936294))
-                    SecondCircularProgress.ForeColor = Color.Blue
+                    _eundeProgress.ForeColor = Color.Blue
                     Dim appPath2 As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not appPath2.EndsWith(StringResolver.ResolveString(-896954364)) Then appPath2 = appPath2 + StringResolver.ResolveString(-896954364)
 
@@ -260,7 +260,7 @@ Partial Public Class Form1
                     bmfile = New StreamWriter(bmname, False)
                     bmfile.WriteLine(StringResolver.ResolveString(-896957649))
                     bmfile.Close()
-                    SecondCircularProgress.ForeColor = Color.Black
+                    _eundeProgress.ForeColor = Color.Black
                     LogToDatabase(0)
                     Application.DoEvents()
                     If usezip = True Then

@@ -19,7 +19,6 @@ Partial Public Class Form1
 
     Private WithEvents _driveWatcher As DriveWatcher
 
-    Private Declare Auto Function CopyFileEx Lib "kernel32.dll" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal lpProgressRoutine As CopyProgressCallback, ByVal lpData As Integer, ByVal pbCancel As Integer, ByVal dwCopyFlags As Integer) As Integer
 
     ''' <summary>
     ''' Returns 0 when the key has no row or a null value. A non-numeric stored value throws on
@@ -249,10 +248,10 @@ Partial Public Class Form1
 
             Me.Invoke(New UiCallback(AddressOf Me.tllabelle3), New Object() {CStr(Now) & " Source Value "})
 
-            Me.TickTimer3.Start()
+            Me._pointTimer.Start()
 
             Call Me.aenderungindb()
-            Me.TickTimer3.Stop()
+            Me._pointTimer.Stop()
             Me.Invoke(New UiCallback(AddressOf Me.tllabelle3), New Object() {vbCr & CStr(Now) & " Job beendet"})
 
 
@@ -342,7 +341,7 @@ Partial Public Class Form1
 
             Dim werte() As String = Split(str, vbCr)
 
-            TenthListBox.Text = werte(0)
+            _backup2OwnListBox.Text = werte(0)
 
 
         Catch ex As Exception
@@ -604,7 +603,7 @@ Partial Public Class Form1
 
 #Region "Watch USB Port"
 
-    Private Sub OnDriveInserted(ByVal sender As Object, ByVal e As DriveInfo) Handles _driveWatcher.DriveReady
+    Private Sub OnDriveInserted(ByVal sender As Object, ByVal e As DriveInfo) Handles SetDriveWatcher.DriveReady
         AppContainer.GetForms.DriveStatusForm.labBLoc7.Visible = True
         AppContainer.GetForms.DriveStatusForm.labBLoc7.Text = e.Name & " : " & e.DriveType.ToString
 
@@ -616,12 +615,12 @@ Partial Public Class Form1
         ' 15258.79 MB.
         AppContainer.GetForms.DriveStatusForm.labBVerfuegbar7.Text = Math.Round(e.TotalSize / 1024 / 1024, 2) & " MB"
 
-        InfoLabel28.Text = e.Name
+        _usbLabel.Text = e.Name
 
 
         ' The drive labels are updated in every mode, but in portable mode the configuration is
         ' not reloaded.
-        If Me.InfoLabel27.Text = "PORTABLE SYLERIX MODE" Then
+        If Me._mediaLabel.Text = "PORTABLE SYLERIX MODE" Then
             Exit Sub
         End If
 
@@ -631,7 +630,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnDriveRemoved(ByVal sender As Object, ByVal e As DriveInfo) Handles _driveWatcher.DriveRemoved
+    Private Sub OnDriveRemoved(ByVal sender As Object, ByVal e As DriveInfo) Handles SetDriveWatcher.DriveRemoved
 
     End Sub
 

@@ -84,12 +84,12 @@ Partial Public Class Form1
                     ' The weekday display follows the stored flag. On a null column the control
                     ' keeps whatever state it had from the previous tick.
                     machmontag = CBool(Reader.Item(StringResolver.ResolveString(-896927809)))
-                    InfoLabel41.Enabled = machmontag
+                    _monLabel.Enabled = machmontag
                 End If
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927834))) Then
                     machdienstag = CBool(Reader.Item(StringResolver.ResolveString(-896927834)))
-                    InfoLabel40.Enabled = machdienstag
+                    _dieLabel.Enabled = machdienstag
                 End If
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927832))) Then
@@ -99,7 +99,7 @@ Partial Public Class Form1
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927789))) Then
                     machdonnerstag = CBool(Reader.Item(StringResolver.ResolveString(-896927789)))
-                    InfoLabel38.Enabled = machdonnerstag
+                    _donLabel.Enabled = machdonnerstag
                 End If
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927782))) Then
@@ -109,12 +109,12 @@ Partial Public Class Form1
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927795))) Then
                     machsamstag = CBool(Reader.Item(StringResolver.ResolveString(-896927795)))
-                    InfoLabel36.Enabled = machsamstag
+                    _samLabel.Enabled = machsamstag
                 End If
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927756))) Then
                     machsonntag = CBool(Reader.Item(StringResolver.ResolveString(-896927756)))
-                    InfoLabel35.Enabled = machsonntag
+                    _sonLabel.Enabled = machsonntag
                 End If
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896928528))) Then
@@ -193,49 +193,49 @@ Partial Public Class Form1
         conn.Close()
 
         ' The text is cleared on every tick, so the list shows only the jobs active in this read.
-        InfoLabel19.Text = String.Empty
+        _backup2TargetLabel.Text = String.Empty
         If backupworker = True Then
             ' Assigning instead of appending has the same effect here, because the text was
             ' cleared just above.
-            InfoLabel19.Text = StringResolver.ResolveString(-896964374)
+            _backup2TargetLabel.Text = StringResolver.ResolveString(-896964374)
             ' This is enabled when at least one job is active. Nothing in this method disables it,
             ' so it stays enabled after every job has been switched off.
             omw_nachrichten.Enabled = True
         End If
         If omwcrmworker = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964578)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964578)
             omw_nachrichten.Enabled = True
         End If
         If gsworker = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964595)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964595)
             omw_nachrichten.Enabled = True
         End If
         If docworker = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964548)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964548)
             omw_nachrichten.Enabled = True
         End If
         If zdbworker = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964561)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964561)
             omw_nachrichten.Enabled = True
         End If
         If dabworker = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964519)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964519)
             omw_nachrichten.Enabled = True
         End If
         If backupaccessworker = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964535)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964535)
             omw_nachrichten.Enabled = True
         End If
         If backupdrive = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964484)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964484)
             omw_nachrichten.Enabled = True
         End If
         If worker14aktiv = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964201)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964201)
             omw_nachrichten.Enabled = True
         End If
         If worker15aktiv = True Then
-            InfoLabel19.Text = InfoLabel19.Text & StringResolver.ResolveString(-896964210)
+            _backup2TargetLabel.Text = _backup2TargetLabel.Text & StringResolver.ResolveString(-896964210)
             omw_nachrichten.Enabled = True
         End If
 
@@ -245,7 +245,7 @@ Partial Public Class Form1
 
         ' The hour and minute are shown as plain integers without padding. For example, mintime 2
         ' and maxtime 30 show as 2 and 30 around the separator, not 02.
-        InfoLabel16.Text = mintime & StringResolver.ResolveString(-896964186) & maxtime & StringResolver.ResolveString(-896964181)
+        _backup2TimeLabel.Text = mintime & StringResolver.ResolveString(-896964186) & maxtime & StringResolver.ResolveString(-896964181)
 
         ' The match holds for the whole minute. With mintime 2 and maxtime 30, every tick from
         ' 02:30:00 to 02:30:59 on a chosen day gets here. A timer interval longer than a minute
@@ -258,9 +258,9 @@ Partial Public Class Form1
             If machmontag = True And timeday.DayOfWeek = DayOfWeek.Monday Then
                 ' These displays are switched on when a run is triggered. Nothing in this method
                 ' switches them off again.
-                InfoLabel18.Enabled = True
-                InfoLabel17.Enabled = True
-                InfoLabel20.Enabled = True
+                _backup2SubtitleLabel.Enabled = True
+                _backup2TitleLabel.Enabled = True
+                _backup2PathLabel.Enabled = True
 
                 If backupworker = True Then
                     ' RunWorkerAsync throws InvalidOperationException while the worker is still
@@ -279,7 +279,7 @@ Partial Public Class Form1
                 End If
                 If omwcrmworker = True Then
                     Try
-                        BackgroundJob21.RunWorkerAsync()
+                        _backup2FtpWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -293,58 +293,58 @@ Partial Public Class Form1
                 End If
                 If docworker = True Then
                     Try
-                        BackgroundJob55.RunWorkerAsync()
+                        _backup2CloudmeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If zdbworker = True Then
                     Try
-                        BackgroundJob68.RunWorkerAsync()
+                        _backup2TonlineWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If dabworker = True Then
                     Try
-                        ThirdWorker.RunWorkerAsync()
+                        _backup2StratoWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupaccessworker = True Then
                     Try
-                        EighthWorker.RunWorkerAsync()
+                        _backup2EundeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupdrive = True Then
                     Try
-                        ThirteenthWorker.RunWorkerAsync()
+                        _backup2Various1Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker14aktiv = True Then
                     Try
-                        FourteenthWorker.RunWorkerAsync()
+                        _backup2Various2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker15aktiv = True Then
                     Try
-                        FifteenthWorker.RunWorkerAsync()
+                        _backup2OwnWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
 
             ElseIf machdienstag = True And timeday.DayOfWeek = DayOfWeek.Tuesday Then
-                InfoLabel18.Enabled = True
-                InfoLabel17.Enabled = True
-                InfoLabel20.Enabled = True
+                _backup2SubtitleLabel.Enabled = True
+                _backup2TitleLabel.Enabled = True
+                _backup2PathLabel.Enabled = True
 
                 If backupworker = True Then
                     Try
@@ -355,7 +355,7 @@ Partial Public Class Form1
                 End If
                 If omwcrmworker = True Then
                     Try
-                        BackgroundJob21.RunWorkerAsync()
+                        _backup2FtpWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -369,58 +369,58 @@ Partial Public Class Form1
                 End If
                 If docworker = True Then
                     Try
-                        BackgroundJob55.RunWorkerAsync()
+                        _backup2CloudmeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If zdbworker = True Then
                     Try
-                        BackgroundJob68.RunWorkerAsync()
+                        _backup2TonlineWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If dabworker = True Then
                     Try
-                        ThirdWorker.RunWorkerAsync()
+                        _backup2StratoWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupaccessworker = True Then
                     Try
-                        EighthWorker.RunWorkerAsync()
+                        _backup2EundeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupdrive = True Then
                     Try
-                        ThirteenthWorker.RunWorkerAsync()
+                        _backup2Various1Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker14aktiv = True Then
                     Try
-                        FourteenthWorker.RunWorkerAsync()
+                        _backup2Various2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker15aktiv = True Then
                     Try
-                        FifteenthWorker.RunWorkerAsync()
+                        _backup2OwnWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
 
             ElseIf machmittwoch = True And timeday.DayOfWeek = DayOfWeek.Wednesday Then
-                InfoLabel18.Enabled = True
-                InfoLabel17.Enabled = True
-                InfoLabel20.Enabled = True
+                _backup2SubtitleLabel.Enabled = True
+                _backup2TitleLabel.Enabled = True
+                _backup2PathLabel.Enabled = True
 
                 If backupworker = True Then
                     Try
@@ -431,7 +431,7 @@ Partial Public Class Form1
                 End If
                 If omwcrmworker = True Then
                     Try
-                        BackgroundJob21.RunWorkerAsync()
+                        _backup2FtpWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -445,58 +445,58 @@ Partial Public Class Form1
                 End If
                 If docworker = True Then
                     Try
-                        BackgroundJob55.RunWorkerAsync()
+                        _backup2CloudmeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If zdbworker = True Then
                     Try
-                        BackgroundJob68.RunWorkerAsync()
+                        _backup2TonlineWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If dabworker = True Then
                     Try
-                        ThirdWorker.RunWorkerAsync()
+                        _backup2StratoWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupaccessworker = True Then
                     Try
-                        EighthWorker.RunWorkerAsync()
+                        _backup2EundeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupdrive = True Then
                     Try
-                        ThirteenthWorker.RunWorkerAsync()
+                        _backup2Various1Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker14aktiv = True Then
                     Try
-                        FourteenthWorker.RunWorkerAsync()
+                        _backup2Various2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker15aktiv = True Then
                     Try
-                        FifteenthWorker.RunWorkerAsync()
+                        _backup2OwnWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
 
             ElseIf machdonnerstag = True And timeday.DayOfWeek = DayOfWeek.Thursday Then
-                InfoLabel18.Enabled = True
-                InfoLabel17.Enabled = True
-                InfoLabel20.Enabled = True
+                _backup2SubtitleLabel.Enabled = True
+                _backup2TitleLabel.Enabled = True
+                _backup2PathLabel.Enabled = True
 
                 If backupworker = True Then
                     Try
@@ -507,7 +507,7 @@ Partial Public Class Form1
                 End If
                 If omwcrmworker = True Then
                     Try
-                        BackgroundJob21.RunWorkerAsync()
+                        _backup2FtpWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -521,58 +521,58 @@ Partial Public Class Form1
                 End If
                 If docworker = True Then
                     Try
-                        BackgroundJob55.RunWorkerAsync()
+                        _backup2CloudmeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If zdbworker = True Then
                     Try
-                        BackgroundJob68.RunWorkerAsync()
+                        _backup2TonlineWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If dabworker = True Then
                     Try
-                        ThirdWorker.RunWorkerAsync()
+                        _backup2StratoWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupaccessworker = True Then
                     Try
-                        EighthWorker.RunWorkerAsync()
+                        _backup2EundeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupdrive = True Then
                     Try
-                        ThirteenthWorker.RunWorkerAsync()
+                        _backup2Various1Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker14aktiv = True Then
                     Try
-                        FourteenthWorker.RunWorkerAsync()
+                        _backup2Various2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker15aktiv = True Then
                     Try
-                        FifteenthWorker.RunWorkerAsync()
+                        _backup2OwnWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
 
             ElseIf machfreitag = True And timeday.DayOfWeek = DayOfWeek.Friday Then
-                InfoLabel18.Enabled = True
-                InfoLabel17.Enabled = True
-                InfoLabel20.Enabled = True
+                _backup2SubtitleLabel.Enabled = True
+                _backup2TitleLabel.Enabled = True
+                _backup2PathLabel.Enabled = True
 
                 If backupworker = True Then
                     Try
@@ -583,7 +583,7 @@ Partial Public Class Form1
                 End If
                 If omwcrmworker = True Then
                     Try
-                        BackgroundJob21.RunWorkerAsync()
+                        _backup2FtpWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -597,58 +597,58 @@ Partial Public Class Form1
                 End If
                 If docworker = True Then
                     Try
-                        BackgroundJob55.RunWorkerAsync()
+                        _backup2CloudmeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If zdbworker = True Then
                     Try
-                        BackgroundJob68.RunWorkerAsync()
+                        _backup2TonlineWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If dabworker = True Then
                     Try
-                        ThirdWorker.RunWorkerAsync()
+                        _backup2StratoWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupaccessworker = True Then
                     Try
-                        EighthWorker.RunWorkerAsync()
+                        _backup2EundeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupdrive = True Then
                     Try
-                        ThirteenthWorker.RunWorkerAsync()
+                        _backup2Various1Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker14aktiv = True Then
                     Try
-                        FourteenthWorker.RunWorkerAsync()
+                        _backup2Various2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker15aktiv = True Then
                     Try
-                        FifteenthWorker.RunWorkerAsync()
+                        _backup2OwnWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
 
             ElseIf machsamstag = True And timeday.DayOfWeek = DayOfWeek.Saturday Then
-                InfoLabel18.Enabled = True
-                InfoLabel17.Enabled = True
-                InfoLabel20.Enabled = True
+                _backup2SubtitleLabel.Enabled = True
+                _backup2TitleLabel.Enabled = True
+                _backup2PathLabel.Enabled = True
 
                 If backupworker = True Then
                     Try
@@ -659,7 +659,7 @@ Partial Public Class Form1
                 End If
                 If omwcrmworker = True Then
                     Try
-                        BackgroundJob21.RunWorkerAsync()
+                        _backup2FtpWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -673,49 +673,49 @@ Partial Public Class Form1
                 End If
                 If docworker = True Then
                     Try
-                        BackgroundJob55.RunWorkerAsync()
+                        _backup2CloudmeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If zdbworker = True Then
                     Try
-                        BackgroundJob68.RunWorkerAsync()
+                        _backup2TonlineWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If dabworker = True Then
                     Try
-                        ThirdWorker.RunWorkerAsync()
+                        _backup2StratoWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupaccessworker = True Then
                     Try
-                        EighthWorker.RunWorkerAsync()
+                        _backup2EundeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupdrive = True Then
                     Try
-                        ThirteenthWorker.RunWorkerAsync()
+                        _backup2Various1Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker14aktiv = True Then
                     Try
-                        FourteenthWorker.RunWorkerAsync()
+                        _backup2Various2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker15aktiv = True Then
                     Try
-                        FifteenthWorker.RunWorkerAsync()
+                        _backup2OwnWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -723,9 +723,9 @@ Partial Public Class Form1
 
 
             ElseIf machsonntag = True And timeday.DayOfWeek = DayOfWeek.Sunday Then
-                InfoLabel18.Enabled = True
-                InfoLabel17.Enabled = True
-                InfoLabel20.Enabled = True
+                _backup2SubtitleLabel.Enabled = True
+                _backup2TitleLabel.Enabled = True
+                _backup2PathLabel.Enabled = True
 
                 If backupworker = True Then
                     Try
@@ -736,7 +736,7 @@ Partial Public Class Form1
                 End If
                 If omwcrmworker = True Then
                     Try
-                        BackgroundJob21.RunWorkerAsync()
+                        _backup2FtpWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -750,49 +750,49 @@ Partial Public Class Form1
                 End If
                 If docworker = True Then
                     Try
-                        BackgroundJob55.RunWorkerAsync()
+                        _backup2CloudmeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If zdbworker = True Then
                     Try
-                        BackgroundJob68.RunWorkerAsync()
+                        _backup2TonlineWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If dabworker = True Then
                     Try
-                        ThirdWorker.RunWorkerAsync()
+                        _backup2StratoWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupaccessworker = True Then
                     Try
-                        EighthWorker.RunWorkerAsync()
+                        _backup2EundeWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If backupdrive = True Then
                     Try
-                        ThirteenthWorker.RunWorkerAsync()
+                        _backup2Various1Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker14aktiv = True Then
                     Try
-                        FourteenthWorker.RunWorkerAsync()
+                        _backup2Various2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
                 End If
                 If worker15aktiv = True Then
                     Try
-                        FifteenthWorker.RunWorkerAsync()
+                        _backup2OwnWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try

@@ -258,10 +258,10 @@ Partial Public Class Form1
         Try
 
 
-            For t As Integer = 0 To LogList24.Items.Count - 1
+            For t As Integer = 0 To _backup2FtpListBox.Items.Count - 1
 
 
-                Me.Invoke(New UiCallback(AddressOf SetListState), LogList24.Items.Item(t).ToString)
+                Me.Invoke(New UiCallback(AddressOf SetListState), _backup2FtpListBox.Items.Item(t).ToString)
 
                 If Me.backupBGWorker.CancellationPending = True Then
                     BackupCounter += 1
@@ -282,7 +282,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
 
-                sourcePath = LogList24.Items.Item(t).ToString
+                sourcePath = _backup2FtpListBox.Items.Item(t).ToString
                 backuparchivfile = dateiLaufwerk & "Backupdateien\" & IO.Path.GetFileName(sourcePath)
                 zpaadir = dateiLaufwerk & "Backuparchiv\" & IO.Path.GetFileName(sourcePath)
                 If Not System.IO.Directory.Exists(dateiLaufwerk & "Backuparchiv\") Then
@@ -416,7 +416,7 @@ Partial Public Class Form1
 
                         Using z1 As ZipFile = New ZipFile
 
-                            z1.AddFile(zpaadir).FileName = LogList24.Items.Item(t).ToString
+                            z1.AddFile(zpaadir).FileName = _backup2FtpListBox.Items.Item(t).ToString
 
                             z1.Save(zpaadir & ".zip")
 
@@ -481,7 +481,7 @@ Partial Public Class Form1
 
                 End Try
 
-                ftpTargetFile = Replace(LogList24.Items.Item(t).ToString, "\", "/", 1, -1, CompareMethod.Binary)
+                ftpTargetFile = Replace(_backup2FtpListBox.Items.Item(t).ToString, "\", "/", 1, -1, CompareMethod.Binary)
 
 
                 ftpTargetFile = timestamp & ftpTargetFile.Remove(0, 3)
@@ -541,7 +541,7 @@ Partial Public Class Form1
                     End Try
 
                     Application.DoEvents()
-                    fwerte = My.Computer.FileSystem.GetFileInfo(LogList24.Items.Item(t).ToString).Length
+                    fwerte = My.Computer.FileSystem.GetFileInfo(_backup2FtpListBox.Items.Item(t).ToString).Length
                     If fwerte <> Res Then
                         Try
                             FTPAccess.ChangeDirectory("/")
@@ -552,14 +552,14 @@ Partial Public Class Form1
                             FTPAccess.PutFile(backuparchivfile, FileAction.Create)
                             Me.Invoke(New UiCallback(AddressOf AddLogMessage), StringTable.ResolveString(-896958760) & backuparchivfile.ToString & StringTable.ResolveString(-896958752))
                         Catch myerror As Exception
-                            Me.Invoke(New UiCallback(AddressOf AddLogMessage), StringTable.ResolveString(-896958950) & LogList24.Items.Item(t).ToString & StringTable.ResolveString(-896958922) & myerror.Message & " konnte nicht erzeugt werden")
+                            Me.Invoke(New UiCallback(AddressOf AddLogMessage), StringTable.ResolveString(-896958950) & _backup2FtpListBox.Items.Item(t).ToString & StringTable.ResolveString(-896958922) & myerror.Message & " konnte nicht erzeugt werden")
                         End Try
 
                         Application.DoEvents()
                     Else
                         If Not copy2sd Then
 
-                            Me.Invoke(New UiCallback(AddressOf AddLogMessage), StringTable.ResolveString(-896958760) & LogList24.Items.Item(t).ToString & StringTable.ResolveString(-896958890))
+                            Me.Invoke(New UiCallback(AddressOf AddLogMessage), StringTable.ResolveString(-896958760) & _backup2FtpListBox.Items.Item(t).ToString & StringTable.ResolveString(-896958890))
                         End If
 
 
@@ -571,14 +571,14 @@ Partial Public Class Form1
                         FTPAccess.ChangeDirectory("/")
                         FTPAccess.ChangeDirectoryMultiPath(ftpdir2)
 
-                        Me.Invoke(New UiCallback(AddressOf SetListState), LogList24.Items.Item(t).ToString)
+                        Me.Invoke(New UiCallback(AddressOf SetListState), _backup2FtpListBox.Items.Item(t).ToString)
                         Application.DoEvents()
 
                         FTPAccess.PutFile(backuparchivfile, FileAction.Create)
                         Me.Invoke(New UiCallback(AddressOf AddLogMessage), StringTable.ResolveString(-896958760) & backuparchivfile & StringTable.ResolveString(-896958752))
 
                     Catch myerror As Exception
-                        Me.Invoke(New UiCallback(AddressOf AddLogMessage), StringTable.ResolveString(-896958950) & LogList24.Items.Item(t).ToString & StringTable.ResolveString(-896958922) & myerror.Message & " konnte nicht erzeugt werden")
+                        Me.Invoke(New UiCallback(AddressOf AddLogMessage), StringTable.ResolveString(-896958950) & _backup2FtpListBox.Items.Item(t).ToString & StringTable.ResolveString(-896958922) & myerror.Message & " konnte nicht erzeugt werden")
                     End Try
 
                     Application.DoEvents()

@@ -127,9 +127,9 @@ Partial Public Class Form1
             Next
 
             'backup durchführung 
-            For index As Integer = 0 To LogList26.Items.Count - 1
+            For index As Integer = 0 To _backup2DropboxListBox.Items.Count - 1
 
-                ding_s = LogList26.Items(index).ToString
+                ding_s = _backup2DropboxListBox.Items(index).ToString
                 dateiname_cloud = eigenesverzeichnis & "temp\" & Path.GetFileName(ding_s)
                 Dim dateiname_cloud_fuencw As String = eigenesverzeichnis & "zipcloud\" & Path.GetFileName(ding_s)
 
@@ -191,7 +191,7 @@ Partial Public Class Form1
                         End While
                     End If
                     LogToDatabase("Txtpy")
-                    SecondCircularProgress.ForeColor = Color.Blue
+                    _eundeProgress.ForeColor = Color.Blue
 
                     Dim pfad_speicher_temp_win_player As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If pfad_speicher_temp_win_player.EndsWith("\") = False Then
@@ -226,12 +226,12 @@ Partial Public Class Form1
                     writer = New StreamWriter(cloud_player_temp_win, False)
                     writer.WriteLine("download")
                     writer.Close()
-                    SecondCircularProgress.ForeColor = Color.Black
+                    _eundeProgress.ForeColor = Color.Black
                     LogToDatabase(0) 'Fortschritt loeschen
                     Application.DoEvents()
                     If sql_kompremieren = True Then
                         Using zip As ZipFile = New ZipFile
-                            zip.AddFile(dateiname_cloud_fuencw).FileName = LogList26.Items(index).ToString
+                            zip.AddFile(dateiname_cloud_fuencw).FileName = _backup2DropboxListBox.Items(index).ToString
                             zip.Save(dateiname_cloud_fuencw & ".zip")
                         End Using
                         Try
@@ -268,7 +268,7 @@ Partial Public Class Form1
                 End If
 
 
-                sql_uploadpfad = LogList26.Items(index).ToString
+                sql_uploadpfad = _backup2DropboxListBox.Items(index).ToString
 
                 If BackupWorker.CancellationPending Then
                     Try
@@ -292,7 +292,7 @@ Partial Public Class Form1
                 Try
 
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(LogList26.Items(index)) Then
+                    If My.Computer.FileSystem.FileExists(_backup2DropboxListBox.Items(index)) Then
 
                         Try
                             ordnernamen_ziel_cloud = sql_uploadpfad.Remove(sql_uploadpfad.LastIndexOf("\"))
@@ -317,7 +317,7 @@ Partial Public Class Form1
                         End Try
 
                     End If
-                    If My.Computer.FileSystem.DirectoryExists(LogList26.Items(index)) Then
+                    If My.Computer.FileSystem.DirectoryExists(_backup2DropboxListBox.Items(index)) Then
                         'erstellt verzeichnis
                         Try
                             sql_nameprofil = sql_nameprofil.Replace("\"c, "/"c)
@@ -422,16 +422,16 @@ Partial Public Class Form1
 
 
     Public Sub LoadEncryptedConfig()
-        If File.Exists(InfoLabel28.Text & "\login.osb~") Then
+        If File.Exists(_usbLabel.Text & "\login.osb~") Then
 
             Try
-                LogList29.Items.Clear()
-                LogList29.Update()
+                _backup3ListBox.Items.Clear()
+                _backup3ListBox.Update()
                 Application.DoEvents()
 
                 Dim Key As String = "CHANGEME"
 
-                Dim dataPath As String = InfoLabel28.Text & "\login.osb~"
+                Dim dataPath As String = _usbLabel.Text & "\login.osb~"
                 Dim code As New DESCryptoServiceProvider
 
                 With code
@@ -450,9 +450,9 @@ Partial Public Class Form1
                 Dim int As Integer = 0
                 While r.EndOfStream = False
                     If int = 0 Then
-                        InfoLabel33.Text = r.ReadLine.ToString
+                        _scheduleTitleLabel.Text = r.ReadLine.ToString
                     Else
-                        LogList29.Items.Add(r.ReadLine.ToString)
+                        _backup3ListBox.Items.Add(r.ReadLine.ToString)
                     End If
                     int += 1
                 End While
@@ -464,10 +464,10 @@ Partial Public Class Form1
 
                 End Try
 
-                InfoLabel33.Enabled = True
+                _scheduleTitleLabel.Enabled = True
 
-                InfoLabel34.Text = InfoLabel28.Text & "\login.ows~"
-                InfoLabel34.Enabled = True
+                _pathInfoLabel.Text = _usbLabel.Text & "\login.ows~"
+                _pathInfoLabel.Enabled = True
                 CType(LoadingIndicator, Control).Enabled = True
                 LoadingIndicator.Autostart = True
             Catch ex As Exception

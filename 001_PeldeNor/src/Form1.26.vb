@@ -54,7 +54,7 @@ Partial Public Class Form1
                 '####################
                 Dim backuptable As String = String.Empty
                 ' Doubling single quotes keeps the label text inside the SQL string literal.
-                backuptable = StringResolver.ResolveString(-896964986) & InfoLabel33.Text.Replace("'", "''") & StringResolver.ResolveString(-896956961)
+                backuptable = StringResolver.ResolveString(-896964986) & _scheduleTitleLabel.Text.Replace("'", "''") & StringResolver.ResolveString(-896956961)
                 mycmd = New SqlCeCommand(backuptable, sngleconn)
                 mycmd.ExecuteNonQuery()
                 reader = mycmd.ExecuteReader()
@@ -79,7 +79,7 @@ Partial Public Class Form1
                 '####################
                 '   EInstellungen holen
                 '####################
-                Dim backuptable As string = StringResolver.ResolveString(-896964986) & InfoLabel33.Text.Replace("'", "''") & StringResolver.ResolveString(-896956961)
+                Dim backuptable As string = StringResolver.ResolveString(-896964986) & _scheduleTitleLabel.Text.Replace("'", "''") & StringResolver.ResolveString(-896956961)
                 mycmd = New SqlCeCommand(backuptable, sngleconn)
                 mycmd.ExecuteNonQuery()
                 reader = mycmd.ExecuteReader()
@@ -499,8 +499,8 @@ Partial Public Class Form1
         Try
             ' The Try is around the whole loop, so one folder that cannot be listed stops the
             ' count for the rest. The maximum then covers only the folders counted before it.
-            For intfolder = 0 To LogList29.Items.Count - 1               'Ganz Folder 1 is Backup choosen = Copy all
-                BackupFolder = LogList29.Items(intfolder).ToString
+            For intfolder = 0 To _backup3ListBox.Items.Count - 1               'Ganz Folder 1 is Backup choosen = Copy all
+                BackupFolder = _backup3ListBox.Items(intfolder).ToString
                 filecount += My.Computer.FileSystem.GetFiles(BackupFolder, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327)).Count
             Next
         Catch esdesf As Exception
@@ -513,18 +513,18 @@ Partial Public Class Form1
         '                               Backup function 'Foldername.Remove(0, Foldername.IndexOf("\")+1)
         '###################################################################################################################
         Try ' B:\Eigene Backups\Backup  => Eigene Backups\Backup
-            For item = 0 To LogList29.Items.Count - 1
-                tempstring = LogList29.Items(item).ToString
+            For item = 0 To _backup3ListBox.Items.Count - 1
+                tempstring = _backup3ListBox.Items(item).ToString
                 DestinationFolder =
                     tempstring.Remove(0, tempstring.IndexOf(StringResolver.ResolveString(-896954364)) + 1)
-                ' Nothing is put between the two parts, so InfoLabel28 must end with a separator.
+                ' Nothing is put between the two parts, so _usbLabel must end with a separator.
                 ' For example, "D:\Ziel" followed by "Eigene Backups\Backup" gives "D:\ZielEigene
                 ' Backups\Backup".
-                SDestFolder = InfoLabel28.Text & string.Empty & DestinationFolder
+                SDestFolder = _usbLabel.Text & string.Empty & DestinationFolder
                 Try
                     '################ Dateicount anzeigen
                     Me.Invoke(New UiCallback(AddressOf ShowStatus), My.Computer.FileSystem.GetFiles _
-                        (tempstring, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327)).Count & StringResolver.ResolveString(-896965025) & InfoLabel28.Text & StringResolver.ResolveString(-896957886))
+                        (tempstring, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327)).Count & StringResolver.ResolveString(-896965025) & _usbLabel.Text & StringResolver.ResolveString(-896957886))
 
                     System.Windows.Forms.Application.DoEvents()
                     If BackupWorker.CancellationPending Then

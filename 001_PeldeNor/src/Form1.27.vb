@@ -12,9 +12,9 @@ Partial Public Class Form1
 
     Private Sub RunBackup9(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
 
-        If Me.OptionCheckBox45.Checked = True Then
+        If Me._cloudmeCheckBox.Checked = True Then
         Else
-            If Me.BackgroundJob44.CancellationPending = True Then
+            If Me._worker4.CancellationPending = True Then
                 Me.Invoke(New UiCallback(AddressOf Me.SetProgressValue), New Object() {"0"})
                 Me.Invoke(New UiCallback(AddressOf Me.SetCurrentItem), New Object() {"Kein Plan"})
                 Me.Invoke(New UiCallback(AddressOf Me.SetActiveUser), New Object() {"Kein"})
@@ -183,10 +183,10 @@ Partial Public Class Form1
                 Me.Invoke(New UiCallback(AddressOf Me.AddFileEntry), New Object() {foundFile})
             Next
 
-            For check2 As Integer = 0 To Me.LogList50.Items.Count - 1
-                Me.Invoke(New UiCallback(AddressOf Me.SetCurrentItem), New Object() {Me.LogList50.Items.Item(check2)})
+            For check2 As Integer = 0 To Me._cloudmeListBox.Items.Count - 1
+                Me.Invoke(New UiCallback(AddressOf Me.SetCurrentItem), New Object() {Me._cloudmeListBox.Items.Item(check2)})
 
-                dateiname = Me.LogList50.Items.Item(check2).ToString
+                dateiname = Me._cloudmeListBox.Items.Item(check2).ToString
                 zwischen = execpath + "seperate\" + Path.GetFileName(dateiname)
                 zippfad = execpath + "zipped\" + Path.GetFileName(dateiname)
 
@@ -248,7 +248,7 @@ Partial Public Class Form1
                     End If
 
                     Me.LogToDatabase("User deaktiviert")
-                    Me.InfoLabel47.ForeColor = Color.Blue
+                    Me._cloudmeInfoLabel.ForeColor = Color.Blue
                     Dim cwd As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not cwd.EndsWith("\") Then
                         cwd += "\"
@@ -281,13 +281,13 @@ Partial Public Class Form1
                     MyFile2 = New System.IO.StreamWriter(MyFile3, False)
                     MyFile2.WriteLine("geladen")
                     MyFile2.Close()
-                    Me.InfoLabel47.ForeColor = Color.Black
+                    Me._cloudmeInfoLabel.ForeColor = Color.Black
                     Me.LogToDatabase(0)
 
                     Application.DoEvents()
                     If zipfiles = True Then
                         Using zip As Ionic.Zip.ZipFile = New Ionic.Zip.ZipFile()
-                            zip.AddFile(zippfad).FileName = Me.LogList50.Items.Item(check2).ToString
+                            zip.AddFile(zippfad).FileName = Me._cloudmeListBox.Items.Item(check2).ToString
                             zip.Save(zippfad + ".blubb")
                         End Using
                         Try
@@ -320,7 +320,7 @@ Partial Public Class Form1
                     End If
                 End If
                 'upload files
-                pfad = Me.LogList50.Items.Item(check2).ToString
+                pfad = Me._cloudmeListBox.Items.Item(check2).ToString
 
                 Try
                     Me.Invoke(New UiCallback(AddressOf Me.SetProgressValue), New Object() {check2.ToString})
@@ -328,7 +328,7 @@ Partial Public Class Form1
 
                 End Try
 
-                If Me.BackgroundJob44.CancellationPending Then
+                If Me._worker4.CancellationPending Then
                     Me.Invoke(New UiCallback(AddressOf Me.SetProgressValue), New Object() {"0"})
                     Me.Invoke(New UiCallback(AddressOf Me.SetCurrentItem), New Object() {"Kein Plan"})
                     Me.Invoke(New UiCallback(AddressOf Me.SetActiveUser), New Object() {"Kein"})
@@ -356,7 +356,7 @@ Partial Public Class Form1
 
                     Application.DoEvents()
 
-                    If My.Computer.FileSystem.FileExists(Me.LogList50.Items.Item(check2)) Then
+                    If My.Computer.FileSystem.FileExists(Me._cloudmeListBox.Items.Item(check2)) Then
                         Try
                             boxpfad = pfad.Remove(pfad.LastIndexOf("\"))
                             boxpfad = boxpfad.Replace("\"c, "/"c)
@@ -379,7 +379,7 @@ Partial Public Class Form1
                     End If
 
                     'Upload Verzeichnis
-                    If My.Computer.FileSystem.DirectoryExists(Me.LogList50.Items.Item(check2)) Then
+                    If My.Computer.FileSystem.DirectoryExists(Me._cloudmeListBox.Items.Item(check2)) Then
                         Try
                             zuberrechnen = zuberrechnen.Replace("\"c, "/"c)
                             st.CreateFolder("/" + time + "Backup_" + zuberrechnen)

@@ -10,7 +10,7 @@ Partial Public Class Form1
 
     Private Sub BackupWorkerDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
         Thread.Sleep(135)
-        If OptionCheckBox45.Checked And InfoLabel51.Text = StringResolver.ResolveString(-896950122) Then
+        If _cloudmeCheckBox.Checked And _cloudmeWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
             Invoke(CType(AddressOf Blockcontrols, UiCallback), New Object() {StringResolver.ResolveString(-896936294)})
             Dim Backuppath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
             If Not Backuppath.EndsWith(StringResolver.ResolveString(-896954364)) Then Backuppath = Backuppath & StringResolver.ResolveString(-896954364)
@@ -45,7 +45,7 @@ Partial Public Class Form1
             Dim Path_Destination As String = String.Empty
             Dim Path_Only_Time As String = String.Empty
             Dim Path_Original_Current_Filename As String = String.Empty
-            If BackgroundJob52.CancellationPending = True Then
+            If _cloudmeWorker.CancellationPending = True Then
                 Thread.Sleep(1000)
                 Exit Sub
             End If
@@ -156,7 +156,7 @@ Partial Public Class Form1
                     End If
                     Path_Original_Current_Filename = Path_Original
                     If Path_Original.Contains(StringResolver.ResolveString(-896958521)) Then Path_Original_Current_Filename = Path_Original.Replace(StringResolver.ResolveString(-896958521), StringResolver.ResolveString(-896958513))
-                    If BackgroundJob52.CancellationPending = True Then
+                    If _cloudmeWorker.CancellationPending = True Then
                         Thread.Sleep(1000)
                         Reader_Translation.Close()
 
@@ -233,7 +233,7 @@ Partial Public Class Form1
                                 Loop
                             End If
                             LogToDatabase(StringResolver.ResolveString(-896936294))
-                            InfoLabel47.ForeColor = Color.Blue
+                            _cloudmeInfoLabel.ForeColor = Color.Blue
 
                             If File.Exists(Shared_Folder) Then
 
@@ -266,7 +266,7 @@ Partial Public Class Form1
                                 OnlineBackupStartWriter.Close()
                             End If
 
-                            InfoLabel47.ForeColor = Color.Black
+                            _cloudmeInfoLabel.ForeColor = Color.Black
                             LogToDatabase(StringResolver.ResolveString(-896950122))
                             Application.DoEvents()
                             If boolCompression = True Then
@@ -537,8 +537,8 @@ Partial Public Class Form1
             Invoke(CType(AddressOf UpdateBackupText, UiCallback), New Object() {StringResolver.ResolveString(-896950122)})
             Invoke(CType(AddressOf Updatevalue, UiCallback), New Object() {StringResolver.ResolveString(-896950122)})
         Else
-            BackgroundJob52.CancelAsync()
-            If BackgroundJob52.CancellationPending = True Then
+            _cloudmeWorker.CancelAsync()
+            If _cloudmeWorker.CancellationPending = True Then
                 Exit Sub
             End If
         End If

@@ -9,7 +9,7 @@ Partial Public Class Form1
 
 
     Private Sub OptionCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If OptionCheckBox45.Checked = True Then
+        If _cloudmeCheckBox.Checked = True Then
             CloudmeEnabled = True
         Else
             CloudmeEnabled = False
@@ -176,9 +176,9 @@ Partial Public Class Form1
 
             Next
 
-            For wert = 0 To LogList56.Items.Count - 1 Step +1
+            For wert = 0 To _backup2CloudmeListBox.Items.Count - 1 Step +1
 
-                selected = LogList56.Items(wert).ToString
+                selected = _backup2CloudmeListBox.Items(wert).ToString
 
 
                 selectedzielpfad = programmpfad + "\tempOutput\" + Path.GetFileName(selected)
@@ -256,7 +256,7 @@ Partial Public Class Form1
                     End If
 
                     LogToDatabase("Sichern")
-                    InfoLabel47.ForeColor = Color.Blue
+                    _cloudmeInfoLabel.ForeColor = Color.Blue
                     Dim pfad As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
                     If Not pfad.EndsWith("\") Then pfad += "\"
                     Dim pfad1 As String = pfad + "singleswitchbackup.txt"
@@ -292,7 +292,7 @@ Partial Public Class Form1
                     _writer.WriteLine("")
 
                     _writer.Close()
-                    InfoLabel47.ForeColor = Color.Black
+                    _cloudmeInfoLabel.ForeColor = Color.Black
                     LogToDatabase(0)
 
                     Application.DoEvents()
@@ -300,7 +300,7 @@ Partial Public Class Form1
 
                     If komprimieren = True Then
                         Using zip As ZipFile = New ZipFile
-                            zip.AddFile(zielarchiv).FileName = LogList56.Items(wert).ToString
+                            zip.AddFile(zielarchiv).FileName = _backup2CloudmeListBox.Items(wert).ToString
                             zip.Save(zielarchiv + ".zip")
                         End Using
                         Try
@@ -339,7 +339,7 @@ Partial Public Class Form1
                 End If
 
 
-                zieldir = LogList56.Items(wert).ToString
+                zieldir = _backup2CloudmeListBox.Items(wert).ToString
 
                 buttest = zieldir.Remove(0, 3)
                 buttest = buttest.Replace("\", "/")
@@ -347,7 +347,7 @@ Partial Public Class Form1
                 Application.DoEvents()
                 Try
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(CStr(LogList56.Items(wert))) = True Then
+                    If My.Computer.FileSystem.FileExists(CStr(_backup2CloudmeListBox.Items(wert))) = True Then
                         Try
 
                             ubertest2 = zieldir.Remove((zieldir.LastIndexOf("\")))
@@ -375,7 +375,7 @@ Partial Public Class Form1
                             Invoke(New UiCallback(AddressOf AddLogLine), "Error uploading")
                         End Try
                     End If
-                    If My.Computer.FileSystem.DirectoryExists(CStr(LogList56.Items(wert))) = True Then
+                    If My.Computer.FileSystem.DirectoryExists(CStr(_backup2CloudmeListBox.Items(wert))) = True Then
                         Try
                             buttest = buttest.Replace("\", "/")
                             s3.CreateFolder("swxftpbackup/" & time & "backup" & buttest)

@@ -13,8 +13,8 @@ Partial Public Class Form1
 #Region "Backup ausführen"
 
     Private Sub RunBackup10(sender As Object, e As DoWorkEventArgs)
-        If OptionCheckBox63.Checked = False Then
-            If BackgroundJob62.CancellationPending Then
+        If _tonlineCheckBox.Checked = False Then
+            If _worker6.CancellationPending Then
                 Invoke(New UiCallback(AddressOf SelectListEntry), StringResolver.ResolveString(-896950122))
                 Invoke(New UiCallback(AddressOf ShowCurrentItem), StringResolver.ResolveString(-896949438))
                 Invoke(New UiCallback(AddressOf ShowProgressInfo), StringResolver.ResolveString(-896957505))
@@ -252,7 +252,7 @@ Partial Public Class Form1
                         Loop
                     End If
                     LogToDatabase(StringResolver.ResolveString(-896936294))
-                    InfoLabel58.ForeColor = Color.Blue
+                    _progressInfoLabel.ForeColor = Color.Blue
                     'Hier werden die Pfadinformationen in ein File Geschrieben!
                     Dim daten_verzeichnis As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not daten_verzeichnis.EndsWith(StringResolver.ResolveString(-896954364)) Then
@@ -283,7 +283,7 @@ Partial Public Class Form1
                     Dim Writer__temp As New StreamWriter(austausch_datei, False)
                     Writer__temp.WriteLine(StringResolver.ResolveString(-896957649))
                     Writer__temp.Close()
-                    InfoLabel58.ForeColor = Color.Black
+                    _progressInfoLabel.ForeColor = Color.Black
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
                     'Hier wird die Datei compresiert!
@@ -333,7 +333,7 @@ Partial Public Class Form1
                 Catch ex As Exception
                 End Try
 
-                If BackgroundJob62.CancellationPending() Then
+                If _worker6.CancellationPending() Then
                     Invoke(New UiCallback(AddressOf SelectListEntry), StringResolver.ResolveString(-896950122))
                     Invoke(New UiCallback(AddressOf ShowCurrentItem), StringResolver.ResolveString(-896949438))
                     Invoke(New UiCallback(AddressOf ShowProgressInfo), StringResolver.ResolveString(-896957505))

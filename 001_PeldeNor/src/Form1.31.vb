@@ -17,10 +17,10 @@ Partial Public Class Form1
 
         ' The job runs only when the checkbox is checked and the label matches. Otherwise it
         ' requests cancellation and returns before any database or storage access.
-        If OptionCheckBox63.Checked = True And Label6.Text = StringResolver.ResolveString(-896950122) Then
+        If _tonlineCheckBox.Checked = True And Label6.Text = StringResolver.ResolveString(-896950122) Then
         Else
-            BackgroundJob65.CancelAsync()
-            If BackgroundJob65.CancellationPending = True Then
+            _tonlineWorker.CancelAsync()
+            If _tonlineWorker.CancellationPending = True Then
 
                 Exit Sub
             End If
@@ -71,7 +71,7 @@ Partial Public Class Form1
         Dim dest_original As String = String.Empty
         Dim dest_stageTwoDir As String = String.Empty
         Dim dest_stageThree As String = String.Empty
-        If BackgroundJob65.CancellationPending = True Then Threading.Thread.Sleep(1000) : Exit Sub
+        If _tonlineWorker.CancellationPending = True Then Threading.Thread.Sleep(1000) : Exit Sub
 
         Dim Uploader_Datum As Boolean = False
 
@@ -246,9 +246,9 @@ Partial Public Class Form1
                 End If
 
                 ' At this point dest_stageTwoDir still holds the staged path left by the previous
-                ' row, or is empty on the first row. This check reads BackgroundJob65, while the
+                ' row, or is empty on the first row. This check reads _tonlineWorker, while the
                 ' check after the row reads UploadWorker.
-                If BackgroundJob65.CancellationPending = True Then
+                If _tonlineWorker.CancellationPending = True Then
                     Threading.Thread.Sleep(1000) : reader.Close() : con.Close()
                     If Uploader_offline = True Then
                         Try
@@ -375,7 +375,7 @@ Partial Public Class Form1
                             Loop
                         End If
                         Call LogToDatabase(StringResolver.ResolveString(-896936294))
-                        InfoLabel58.ForeColor = Color.Blue
+                        _progressInfoLabel.ForeColor = Color.Blue
 
 
                         ' Handoff through two files under CommonApplicationData. The first file is
@@ -424,7 +424,7 @@ Partial Public Class Form1
                             writer.Close()
                         End If
 
-                        InfoLabel58.ForeColor = Color.Black
+                        _progressInfoLabel.ForeColor = Color.Black
 
                         Call LogToDatabase(StringResolver.ResolveString(-896950122))
 

@@ -18,7 +18,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CompressCheckChanged(e As Object, [as] As EventArgs)
-        If OptionCheckBox63.Checked = True Then
+        If _tonlineCheckBox.Checked = True Then
             CheckTimestamps = True
         Else
             CheckTimestamps = False
@@ -233,11 +233,11 @@ Partial Public Class Form1
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(quellpfad, FileIO.SearchOption.SearchAllSubDirectories, StringTable.ResolveString(-896958327))
                 Me.Invoke(New UiCallback(AddressOf cba), New Object() {foundFile})
             Next
-            ' Covers every entry LogList69 holds at this point, not only those found for the
+            ' Covers every entry _backup2TonlineListBox holds at this point, not only those found for the
             ' current quellpfad.
-            For z As Integer = 0 To LogList69.Items.Count - 1 Step 1
+            For z As Integer = 0 To _backup2TonlineListBox.Items.Count - 1 Step 1
 
-                Dateiname = LogList69.Items(z).ToString
+                Dateiname = _backup2TonlineListBox.Items(z).ToString
 
                 ' Only the file name is kept, so files with the same name from different
                 ' subfolders share one work path.
@@ -325,7 +325,7 @@ Partial Public Class Form1
                     End If
 
                     LogToDatabase(StringTable.ResolveString(-896936294))
-                    InfoLabel58.ForeColor = Color.Blue
+                    _progressInfoLabel.ForeColor = Color.Blue
 
                     Dim commonappdata As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
 
@@ -382,16 +382,16 @@ Partial Public Class Form1
                     sw = New StreamWriter(file, False)
                     sw.WriteLine(StringTable.ResolveString(-896957649))
                     sw.Close()
-                    InfoLabel58.ForeColor = Color.Black
+                    _progressInfoLabel.ForeColor = Color.Black
 
                     LogToDatabase(0)
                     Application.DoEvents()
 
                     If istzip = True Then
                         Using zip1 As ZipFile = New ZipFile
-                            ' Stores the entry under the original path string from LogList69, so
+                            ' Stores the entry under the original path string from _backup2TonlineListBox, so
                             ' the archive does not carry the work-copy name.
-                            zip1.AddFile(dateizumaxdatumhochladen).FileName = LogList69.Items(z).ToString
+                            zip1.AddFile(dateizumaxdatumhochladen).FileName = _backup2TonlineListBox.Items(z).ToString
 
                             zip1.Save(dateizumaxdatumhochladen & StringTable.ResolveString(-896957476))
                         End Using
@@ -435,7 +435,7 @@ Partial Public Class Form1
 
                 End If
 
-                str3 = LogList69.Items(z).ToString()
+                str3 = _backup2TonlineListBox.Items(z).ToString()
                 ' Drops the first three characters, for example C:\Data\a.txt becomes Data/a.txt;
                 ' entries shorter than three characters throw here, outside the Try below.
                 str2 = str3.Remove(0, 3)
@@ -444,7 +444,7 @@ Partial Public Class Form1
 
                 Try
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(CStr(LogList69.Items(z))) = True Then
+                    If My.Computer.FileSystem.FileExists(CStr(_backup2TonlineListBox.Items(z))) = True Then
 
                         Try
                             'hochzuladene Datei
@@ -479,7 +479,7 @@ Partial Public Class Form1
                     End If
                     ' Directory entries are not uploaded; only a matching folder is created under
                     ' the dated path.
-                    If My.Computer.FileSystem.DirectoryExists(CStr(LogList69.Items(z))) = True Then
+                    If My.Computer.FileSystem.DirectoryExists(CStr(_backup2TonlineListBox.Items(z))) = True Then
 
                         Try
 

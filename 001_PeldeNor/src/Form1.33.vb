@@ -11,9 +11,9 @@ Partial Public Class Form1
 #Region "BackgroundWorker1_DoWork"
 
     Private Sub DoBackupWork2(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
-        If FirstCheckBox.Checked Then
+        If _stratoCheckBox.Checked Then
         Else
-            If FirstWorker.CancellationPending Then
+            If _worker7.CancellationPending Then
                 Me.Invoke(New UiCallback(AddressOf UpdateProgress), "?")
                 Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), "?")
                 Me.Invoke(New UiCallback(AddressOf UpdateStatusText), "?")
@@ -193,10 +193,10 @@ Partial Public Class Form1
                 Me.Invoke(New UiCallback(AddressOf AddFileToList), foundFile)
             Next
 
-            For index = 0 To FirstListBox.Items.Count - 1
-                Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), FirstListBox.Items.Item(index))
+            For index = 0 To _stratoListBox.Items.Count - 1
+                Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), _stratoListBox.Items.Item(index))
 
-                fullfilename = FirstListBox.Items.Item(index).ToString
+                fullfilename = _stratoListBox.Items.Item(index).ToString
                 targetfilename = appFolder & StringTable.ResolveString(-896967720) & Path.GetFileName(fullfilename)
                 tempfilename = appFolder & StringTable.ResolveString(-896967733) & Path.GetFileName(fullfilename)
                 If Not Directory.Exists(appFolder & StringTable.ResolveString(-896967720)) Then
@@ -293,7 +293,7 @@ Partial Public Class Form1
 
                     If packZip = True Then
                         Using zip As ZipFile = New ZipFile
-                            zip.AddFile(tempfilename).FileName = FirstListBox.Items.Item(index).ToString
+                            zip.AddFile(tempfilename).FileName = _stratoListBox.Items.Item(index).ToString
                             zip.Save(tempfilename & StringTable.ResolveString(-896957476))
                         End Using
                         Try
@@ -331,14 +331,14 @@ Partial Public Class Form1
                 End If
 
 
-                FolderName = FirstListBox.Items.Item(index).ToString
+                FolderName = _stratoListBox.Items.Item(index).ToString
                 Try
                     Me.Invoke(New UiCallback(AddressOf UpdateProgress), index.ToString)
                 Catch ex7 As Exception
 
                 End Try
 
-                If FirstWorker.CancellationPending = True Then ' Wenn der vollbackup abgebrochen wird
+                If _worker7.CancellationPending = True Then ' Wenn der vollbackup abgebrochen wird
                     Me.Invoke(New UiCallback(AddressOf UpdateProgress), "?")
                     Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), "?")
                     Me.Invoke(New UiCallback(AddressOf UpdateStatusText), "?")
@@ -363,7 +363,7 @@ Partial Public Class Form1
 
                 Try
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(FirstListBox.Items.Item(index)) Then
+                    If My.Computer.FileSystem.FileExists(_stratoListBox.Items.Item(index)) Then
                         Try
                             remoteFolder = FolderName.Remove(FolderName.LastIndexOf("\"))
                             remoteFolder = remoteFolder.Replace("\"c, "/"c)
@@ -384,7 +384,7 @@ Partial Public Class Form1
                         End Try
 
                     End If
-                    If My.Computer.FileSystem.DirectoryExists(FirstListBox.Items.Item(index)) Then
+                    If My.Computer.FileSystem.DirectoryExists(_stratoListBox.Items.Item(index)) Then
 
                         Try
                             filenamewithoutpath = filenamewithoutpath.Replace("\"c, "/"c)

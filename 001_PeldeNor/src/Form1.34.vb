@@ -16,14 +16,14 @@ Partial Public Class Form1
 
         Thread.Sleep(347)
 
-        ' The backup runs only when FirstCheckBox is checked and SeventhLabel shows "Idle".
-        ' Otherwise SecondWorker is asked to cancel and the method returns before any status
+        ' The backup runs only when _stratoCheckBox is checked and _stratoWorkerLabel shows "Idle".
+        ' Otherwise _stratoWorker is asked to cancel and the method returns before any status
         ' changes.
-        If FirstCheckBox.Checked = True And SeventhLabel.Text = "Idle" Then
+        If _stratoCheckBox.Checked = True And _stratoWorkerLabel.Text = "Idle" Then
 
         Else
-            SecondWorker.CancelAsync()
-            If SecondWorker.CancellationPending = True Then
+            _stratoWorker.CancelAsync()
+            If _stratoWorker.CancellationPending = True Then
                 Exit Sub
             End If
             Exit Sub
@@ -80,7 +80,7 @@ Partial Public Class Form1
 
         Dim timestamp As String = String.Empty
 
-        If SecondWorker.CancellationPending = True Then
+        If _stratoWorker.CancellationPending = True Then
             Thread.Sleep(1000)
             Exit Sub
         End If
@@ -283,7 +283,7 @@ Partial Public Class Form1
                 ' On cancel, only an encrypted output is removed. Without encryption,
                 ' starterziel may still name the source file. On the first row it is still
                 ' empty, which the Try absorbs.
-                If SecondWorker.CancellationPending = True Then
+                If _stratoWorker.CancellationPending = True Then
                     ' Cancel the asynchronous operation.
                     Thread.Sleep(1000)
                     dr.Close()
@@ -764,7 +764,7 @@ Partial Public Class Form1
 
                     ' This is a second cancellation check per row, made after the remote work
                     ' for the row is finished.
-                    If ThirdWorker.CancellationPending = True Then
+                    If _backup2StratoWorker.CancellationPending = True Then
                         ' Cancel the asynchronous operation.
                         Thread.Sleep(1000)
                         dr.Close()

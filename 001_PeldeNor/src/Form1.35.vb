@@ -14,7 +14,7 @@ Partial Public Class Form1
     Inherits Form
 
     Private Sub OnCheckBoxCheckedChanged(ByVal e As Object, ByVal [as] As EventArgs)
-        If FirstCheckBox.Checked = True Then
+        If _stratoCheckBox.Checked = True Then
             IsOptionChecked = True
         Else
             IsOptionChecked = False
@@ -178,8 +178,8 @@ Partial Public Class Form1
                 Me.Invoke(New UiCallback(AddressOf AddFileToList), New Object() {foundFile})
             Next
             Dim lvi As Integer
-            For lvi = 0 To SecondListBox.Items.Count - 1
-                Dateifinal = SecondListBox.Items(lvi).ToString
+            For lvi = 0 To _backup2StratoListBox.Items.Count - 1
+                Dateifinal = _backup2StratoListBox.Items(lvi).ToString
                 ' CBpfad is the working output path for this file. Dateiname is the path handed to
                 ' the helper tool in the message file, and it is read back from there after the
                 ' wait.
@@ -294,7 +294,7 @@ Partial Public Class Form1
                         Try
                             ' The entry inside the zip is named after the original source path,
                             ' not the helper's copy.
-                            zip1.AddFile(Dateiname).FileName = SecondListBox.Items(lvi).ToString
+                            zip1.AddFile(Dateiname).FileName = _backup2StratoListBox.Items(lvi).ToString
                             zip1.Save(Dateiname & StringResolver.ResolveString(-896957476))
                         Finally
                             DirectCast(zip1, IDisposable).Dispose()
@@ -330,7 +330,7 @@ Partial Public Class Form1
                     End If
                 End If
 
-                quelldateiname = SecondListBox.Items(lvi).ToString
+                quelldateiname = _backup2StratoListBox.Items(lvi).ToString
                 Try
                 Catch ex As Exception
                 End Try
@@ -343,7 +343,7 @@ Partial Public Class Form1
                 Application.DoEvents()
                 Try
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(SecondListBox.Items(lvi)) Then
+                    If My.Computer.FileSystem.FileExists(_backup2StratoListBox.Items(lvi)) Then
                         Try
                             ' Example: C:\Data\a.txt gives C:\Data, then C:/Data, then /Data,
                             ' which is appended under the remote root. A path without a backslash
@@ -371,7 +371,7 @@ Partial Public Class Form1
                             Me.Invoke(New UiCallback(AddressOf AddLogLine), New Object() {StringResolver.ResolveString(-896967819)})
                         End Try
                     End If
-                    If My.Computer.FileSystem.DirectoryExists(SecondListBox.Items(lvi)) Then 'Ordner existiert
+                    If My.Computer.FileSystem.DirectoryExists(_backup2StratoListBox.Items(lvi)) Then 'Ordner existiert
                         Try
                             zielpfadtemp = zielpfadtemp.Replace("\"c, "/"c)
                             storage.CreateFolder(StringResolver.ResolveString(-896967926) & ordnername2 & StringResolver.ResolveString(-896958003) & zielpfadtemp)

@@ -11,8 +11,8 @@ Partial Public Class Form1
 
     Private Sub RunBackup14(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
 
-        If cb_deaktivieren.Checked = False Then
-            If Me.FourthWorker.CancellationPending = True Then
+        If _eundeCheckBox.Checked = False Then
+            If Me._worker8.CancellationPending = True Then
                 Me.Invoke(New UiCallback(AddressOf SetProgressValue), {"0"})
                 Me.Invoke(New UiCallback(AddressOf SetStatusText), {"Läuft nicht"})
                 Me.Invoke(New UiCallback(AddressOf SetButtonText), {"Setzen"})
@@ -204,10 +204,10 @@ Partial Public Class Form1
             Next
 
             '----- ende // zähle dateien    // starte upload --------------------------
-            For i = 0 To SixthListBox.Items.Count - 1
-                Me.Invoke(New UiCallback(AddressOf SetStatusText), {SixthListBox.Items.Item(i)})
+            For i = 0 To _eundeListBox.Items.Count - 1
+                Me.Invoke(New UiCallback(AddressOf SetStatusText), {_eundeListBox.Items.Item(i)})
 
-                einzelfile = SixthListBox.Items.Item(i).ToString
+                einzelfile = _eundeListBox.Items.Item(i).ToString
                 zielordner = cur_dir + StringResolver.ResolveString(-896969277) & System.IO.Path.GetFileName(einzelfile)
                 letztersucherg = cur_dir + "AllTmp\" & System.IO.Path.GetFileName(einzelfile)
 
@@ -278,7 +278,7 @@ Partial Public Class Form1
 
                     LogToDatabase(StringResolver.ResolveString(-896936294))
 
-                    InfoLabel47.ForeColor = Color.Blue
+                    _cloudmeInfoLabel.ForeColor = Color.Blue
 
                     Dim path1 As String
                     path1 = System.Environment.GetFolderPath(SpecialFolder.CommonApplicationData)
@@ -319,7 +319,7 @@ Partial Public Class Form1
                     sw = New System.IO.StreamWriter(filename2, False)
                     sw.WriteLine("Finished")
                     sw.Close()
-                    InfoLabel47.ForeColor = Color.Black
+                    _cloudmeInfoLabel.ForeColor = Color.Black
 
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
@@ -328,7 +328,7 @@ Partial Public Class Form1
 
                         Using zip As ZipFile = New ZipFile()
 
-                            zip.AddFile(letztersucherg).FileName = SixthListBox.Items.Item(i).ToString
+                            zip.AddFile(letztersucherg).FileName = _eundeListBox.Items.Item(i).ToString
                             zip.Save(letztersucherg & StringResolver.ResolveString(-896957476))
                         End Using
                         Try
@@ -365,7 +365,7 @@ Partial Public Class Form1
 
                 End If
 
-                day = SixthListBox.Items.Item(i).ToString
+                day = _eundeListBox.Items.Item(i).ToString
 
 
                 Try
@@ -374,7 +374,7 @@ Partial Public Class Form1
 
                 End Try
 
-                If Me.FourthWorker.CancellationPending = True Then
+                If Me._worker8.CancellationPending = True Then
                     Me.Invoke(New UiCallback(AddressOf SetProgressValue), {"0"})
                     Me.Invoke(New UiCallback(AddressOf SetStatusText), {"Läuft nicht"})
                     Me.Invoke(New UiCallback(AddressOf SetButtonText), {"Setzen"})
@@ -402,7 +402,7 @@ Partial Public Class Form1
                 Try
                     Application.DoEvents()
 
-                    If My.Computer.FileSystem.FileExists(CStr(SixthListBox.Items.Item(i))) Then
+                    If My.Computer.FileSystem.FileExists(CStr(_eundeListBox.Items.Item(i))) Then
 
                         Try
 
@@ -430,7 +430,7 @@ Partial Public Class Form1
 
                     End If
 
-                    If My.Computer.FileSystem.DirectoryExists(CStr(SixthListBox.Items.Item(i))) Then
+                    If My.Computer.FileSystem.DirectoryExists(CStr(_eundeListBox.Items.Item(i))) Then
 
                         Try
                             servername = servername.Replace("\", "/")

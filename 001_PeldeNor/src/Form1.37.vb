@@ -9,7 +9,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Background worker body for one backup run. It reads the mode flags, the cloud account
-    ''' and the date-folder setting from the local database. For each entry of ThirdListBox it
+    ''' and the date-folder setting from the local database. For each entry of _various1ListBox it
     ''' zips and/or encrypts the entry into work folders beside the executable, uploads the
     ''' result and deletes the work copies. Every exit that resets the UI also increments
     ''' BackupCounter.
@@ -76,10 +76,10 @@ Partial Public Class Form1
         Dim get_method2 As String
         Dim transaction2 As System.Net.WebClient
 
-        ' With CheckBox24 unchecked nothing is backed up. If no cancellation is pending, the
+        ' With _various1CheckBox unchecked nothing is backed up. If no cancellation is pending, the
         ' worker returns without touching the UI or BackupCounter.
-        If CheckBox24.Checked = False Then
-            If Me.FifthWorker.CancellationPending = False Then
+        If _various1CheckBox.Checked = False Then
+            If Me._worker9.CancellationPending = False Then
                 Exit Sub
             End If
             Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringTable.ResolveString(-896950122))
@@ -273,7 +273,7 @@ Partial Public Class Form1
 
             Me.Invoke(New UiCallback(AddressOf ResetProgress), StringTable.ResolveString(-896950122))
             ' A failure such as a missing folder leaves totalcount at 0. The maximum counts
-            ' files under zipdelete, while the value set later is the index into ThirdListBox.
+            ' files under zipdelete, while the value set later is the index into _various1ListBox.
             totalcount = 0
             Try
                 totalcount += My.Computer.FileSystem.GetFiles(zipdelete, FileIO.SearchOption.SearchAllSubDirectories, StringTable.ResolveString(-896958327)).Count
@@ -288,9 +288,9 @@ Partial Public Class Form1
             Next
 
             ' The whole list is processed again for each row of the outer query.
-            For i = 0 To ThirdListBox.Items.Count - 1
-                Me.Invoke(New UiCallback(AddressOf SetStatusText), ThirdListBox.Items.Item(i))
-                quellpfad = ThirdListBox.Items.Item(i).ToString
+            For i = 0 To _various1ListBox.Items.Count - 1
+                Me.Invoke(New UiCallback(AddressOf SetStatusText), _various1ListBox.Items.Item(i))
+                quellpfad = _various1ListBox.Items.Item(i).ToString
                 ' Both work paths keep only the file name. Two list entries with the same name
                 ' from different folders therefore share a work file.
                 zielpfad = programmfile & StringTable.ResolveString(-896969979) & Path.GetFileName(quellpfad)
@@ -365,7 +365,7 @@ Partial Public Class Form1
                     End If
 
                     LogToDatabase(StringTable.ResolveString(-896936294))
-                    ThirdLabel.ForeColor = Color.Blue
+                    _speedLabel.ForeColor = Color.Blue
 
                     appPath = Environment.GetFolderPath( _
                     Environment.SpecialFolder.CommonApplicationData)
@@ -417,7 +417,7 @@ Partial Public Class Form1
 
                     sWriter.Close()
 
-                    ThirdLabel.ForeColor = Color.Black
+                    _speedLabel.ForeColor = Color.Black
 
                     LogToDatabase(CStr(0))
 
@@ -428,7 +428,7 @@ Partial Public Class Form1
                             ' Inside the zip the entry is named after the list entry as
                             ' entered, not after the work-copy name. The unzipped work copy is
                             ' deleted afterwards.
-                            zipoz.AddFile(zielpfadrelativ).FileName = ThirdListBox.Items.Item(i).ToString
+                            zipoz.AddFile(zielpfadrelativ).FileName = _various1ListBox.Items.Item(i).ToString
                             zipoz.Save(zielpfadrelativ & StringTable.ResolveString(-896957476))
                         End Using
                         Try
@@ -472,7 +472,7 @@ Partial Public Class Form1
                 End If
 
                 ' The list entry as entered is used for the remote paths and the log lines.
-                pfade_tabellen = ThirdListBox.Items.Item(i).ToString
+                pfade_tabellen = _various1ListBox.Items.Item(i).ToString
 
                 Try
                     Me.Invoke(New UiCallback(AddressOf SetProgressValue), i.ToString)
@@ -483,7 +483,7 @@ Partial Public Class Form1
                 ' Cancellation is checked only after the current entry has been prepared. Its
                 ' work copies are deleted and the cloud connection is closed. SetBackupRunning
                 ' is not called on this path.
-                If Me.FifthWorker.CancellationPending = True Then
+                If Me._worker9.CancellationPending = True Then
                     Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringTable.ResolveString(-896950122))
                     Me.Invoke(New UiCallback(AddressOf SetStatusText), StringTable.ResolveString(-896949438))
                     Me.Invoke(New UiCallback(AddressOf SetButtonState), StringTable.ResolveString(-896957505))
@@ -512,7 +512,7 @@ Partial Public Class Form1
                 Try
                     Application.DoEvents()
 
-                    If My.Computer.FileSystem.FileExists(ThirdListBox.Items.Item(i)) Then
+                    If My.Computer.FileSystem.FileExists(_various1ListBox.Items.Item(i)) Then
                         Try
 
                             quellteilpfad = pfade_tabellen.Remove(pfade_tabellen.LastIndexOf(StringTable.ResolveString(-896954364)))
@@ -544,7 +544,7 @@ Partial Public Class Form1
 
                     ' For a directory entry only the remote folder is created here; its files
                     ' are not uploaded by this branch.
-                    If My.Computer.FileSystem.DirectoryExists(ThirdListBox.Items.Item(i)) Then
+                    If My.Computer.FileSystem.DirectoryExists(_various1ListBox.Items.Item(i)) Then
                         Try
 
                             zielteilpfad = zielteilpfad.Replace("\"c, "/"c)

@@ -41,9 +41,9 @@ Partial Public Class Form1
         Dim zipdateien As Boolean = False
 
         'nur ausfuehren, wenn die Option gesetzt ist
-        If ThirdCheckBox.Checked = False Then
+        If _various2CheckBox.Checked = False Then
             'pruefen, ob das Backup abgebrochen wurde, wenn ja, Anzeige zuruecksetzen
-            If Me.SixthWorker.CancellationPending = True Then
+            If Me._worker10.CancellationPending = True Then
                 ' Controls belong to the UI thread, so this background worker changes them only
                 ' through Invoke.
                 Me.Invoke(New UiCallback(AddressOf uebertragungabbrechen2), "beendet")
@@ -260,7 +260,7 @@ Partial Public Class Form1
         leser33 = datbankbefehl3.ExecuteReader()
 
         ' Each pfad row is one source folder. The list box is cleared for each source, so
-        ' FourthListBox holds only the current source's files. Invoke is synchronous, so the list
+        ' _various2ListBox holds only the current source's files. Invoke is synchronous, so the list
         ' is filled before the loop below reads it.
         While leser33.Read()
             If Not IsDBNull(leser33.Item("pfad")) Then
@@ -281,10 +281,10 @@ Partial Public Class Form1
                 Me.Invoke(New UiCallback(AddressOf dateinamenlistbox2), foundFile)
             Next
 
-            For zaehler = 0 To FourthListBox.Items.Count - 1
-                Me.Invoke(New UiCallback(AddressOf aktuelledateiausliste2), FourthListBox.Items.Item(zaehler))
+            For zaehler = 0 To _various2ListBox.Items.Count - 1
+                Me.Invoke(New UiCallback(AddressOf aktuelledateiausliste2), _various2ListBox.Items.Item(zaehler))
 
-                eintrag = FourthListBox.Items.Item(zaehler).ToString
+                eintrag = _various2ListBox.Items.Item(zaehler).ToString
 
                 'Zielpfad setzen zum Comprimieren und speichern
                 ordnername = index & "\" & Path.GetFileName(eintrag)
@@ -365,7 +365,7 @@ Partial Public Class Form1
                     'Uebertragung melden und blau schreiben
                     LogToDatabase("1")
 
-                    SecondLabel.ForeColor = Color.Blue
+                    _statusInfoLabel.ForeColor = Color.Blue
 
 
                     Dim pfad1 As String = String.Empty
@@ -419,7 +419,7 @@ Partial Public Class Form1
                     fw1.WriteLine("false")
                     fw1.Close()
 
-                    SecondLabel.ForeColor = Color.Black
+                    _statusInfoLabel.ForeColor = Color.Black
                     LogToDatabase(0)
                     Application.DoEvents()
 
@@ -429,7 +429,7 @@ Partial Public Class Form1
 
                             ' The zip entry is stored under the original source path, not the
                             ' local temp name.
-                            zip.AddFile(ordnername2).FileName = FourthListBox.Items.Item(zaehler).ToString
+                            zip.AddFile(ordnername2).FileName = _various2ListBox.Items.Item(zaehler).ToString
 
                             zip.Save(ordnername2 & ".zip")
                         End Using
@@ -474,7 +474,7 @@ Partial Public Class Form1
 
                 End If
 
-                backuplabel = FourthListBox.Items.Item(zaehler).ToString
+                backuplabel = _various2ListBox.Items.Item(zaehler).ToString
 
                 Try
 
@@ -486,7 +486,7 @@ Partial Public Class Form1
 
                 ' Cancellation is checked once per entry, after local preparation and before the
                 ' upload. The temp files of this entry are removed first.
-                If Me.SixthWorker.CancellationPending = True Then
+                If Me._worker10.CancellationPending = True Then
                     Me.Invoke(New UiCallback(AddressOf uebertragungabbrechen2), "beendet")
                     Me.Invoke(New UiCallback(AddressOf aktuelledateiausliste2), "")
                     Me.Invoke(New UiCallback(AddressOf color2), "schwarz")
@@ -525,7 +525,7 @@ Partial Public Class Form1
                     Application.DoEvents()
 
                     'hoch spielen
-                    If My.Computer.FileSystem.FileExists(FourthListBox.Items.Item(zaehler)) = True Then
+                    If My.Computer.FileSystem.FileExists(_various2ListBox.Items.Item(zaehler)) = True Then
 
                         Try
                             ' Remote folder of a file: its parent path without the drive, with
@@ -557,7 +557,7 @@ Partial Public Class Form1
                         End Try
                     End If
 
-                    If My.Computer.FileSystem.DirectoryExists(FourthListBox.Items.Item(zaehler)) Then
+                    If My.Computer.FileSystem.DirectoryExists(_various2ListBox.Items.Item(zaehler)) Then
                         Try
                             ordner9 = ordner9.Replace("\"c, "/"c)
                             storageService.CreateFolder("/SYLERIX Backup/" & ordner11 & "/" & ordner9)

@@ -12,12 +12,12 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' This runs as the worker's DoWork handler, off the UI thread. All form updates go through
-    ''' Me.Invoke. It only continues when SecondCheckBox is checked.
+    ''' Me.Invoke. It only continues when _ownCheckBox is checked.
     ''' </summary>
     Private Sub RunBackup17(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         'Threadsicherer Zugriff
-        If SecondCheckBox.Checked Then
-        ElseIf SeventhWorker.CancellationPending = True Then
+        If _ownCheckBox.Checked Then
+        ElseIf _worker11.CancellationPending = True Then
             Me.Invoke(New UiCallback(AddressOf SetProgressValue), "")
             Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), "")
             Me.Invoke(New UiCallback(AddressOf SetStatusText), "])/,P/aP[.aP,.aP;\8+P;\8-]9?M))&")
@@ -223,9 +223,9 @@ Partial Public Class Form1
             Next
 
 
-            For l As Integer = 0 To FifthListBox.Items.Count - 1
-                Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), FifthListBox.Items(l))
-                laufwerkopfad = FifthListBox.Items(l).ToString
+            For l As Integer = 0 To _ownListBox.Items.Count - 1
+                Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), _ownListBox.Items(l))
+                laufwerkopfad = _ownListBox.Items(l).ToString
                 ' Staging paths use only the file name, so files with the same name in different
                 ' folders share one staging path. Each file is uploaded and its staging files
                 ' deleted before the next one, which keeps them from colliding.
@@ -308,7 +308,7 @@ Partial Public Class Form1
 
                     '*******************************
                     ' VSS 
-                    Me.FirstLabel.ForeColor = Color.Blue
+                    Me._versionLabel.ForeColor = Color.Blue
                     Dim dcspfad As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If dcspfad.EndsWith("\") = False Then dcspfad = dcspfad & "\"
                     ' Handshake for a locked file: this file gets the source path on the first
@@ -355,7 +355,7 @@ Partial Public Class Form1
                     skript.Close()
 
                     'ENDE
-                    Me.FirstLabel.ForeColor = Color.Black
+                    Me._versionLabel.ForeColor = Color.Black
                     LogToDatabase(0)
                     System.Windows.Forms.Application.DoEvents()
                     'Falls zip, nun fertige VSS mit Zip verpacken und temp Datei löschen
@@ -363,7 +363,7 @@ Partial Public Class Form1
                         Using zip As ZipFile = New ZipFile
                             ' Inside the archive, the entry is named after the full original path,
                             ' not the temp copy's name.
-                            zip.AddFile(dateiname3).FileName = FifthListBox.Items(l).ToString
+                            zip.AddFile(dateiname3).FileName = _ownListBox.Items(l).ToString
                             zip.Save(dateiname3 & ".zip")
                         End Using
                         Try
@@ -394,7 +394,7 @@ Partial Public Class Form1
                     End If
                 End If
 
-                BName = FifthListBox.Items(l).ToString
+                BName = _ownListBox.Items(l).ToString
                 Try
                     ' The progress value is the index, so the bar stops at count minus one.
                     ' SetProgressValue("") at the end clears it.
@@ -405,7 +405,7 @@ Partial Public Class Form1
 
                 ' Cancellation is checked once per file, after staging and before upload. This
                 ' staging file is deleted and the connection is closed before leaving.
-                If Me.SeventhWorker.CancellationPending Then
+                If Me._worker11.CancellationPending Then
                     Me.Invoke(New UiCallback(AddressOf SetProgressValue), "")
                     Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), "")
 
@@ -441,7 +441,7 @@ Partial Public Class Form1
                     System.Windows.Forms.Application.DoEvents()
 
                     'Dateien und Ordner anlegen
-                    If My.Computer.FileSystem.FileExists(Me.FifthListBox.Items(l)) = True Then
+                    If My.Computer.FileSystem.FileExists(Me._ownListBox.Items(l)) = True Then
 
 
                         Try
@@ -485,7 +485,7 @@ Partial Public Class Form1
                     End If
 
 
-                    If My.Computer.FileSystem.DirectoryExists(Me.FifthListBox.Items(l)) Then
+                    If My.Computer.FileSystem.DirectoryExists(Me._ownListBox.Items(l)) Then
 
                         Try
 

@@ -194,10 +194,10 @@ Partial Public Class Form1
 
             Next
 
-            For j3 = 0 To Me.SeventhListBox.Items.Count - 1 Step 1
+            For j3 = 0 To Me._backup2EundeListBox.Items.Count - 1 Step 1
 
 
-                filename = Me.SeventhListBox.Items.Item(j3).ToString()
+                filename = Me._backup2EundeListBox.Items.Item(j3).ToString()
                 flocal = path & "compressed\" & System.IO.Path.GetFileName(filename)
                 flocal_zwischengeparkt = path & "parked\" & System.IO.Path.GetFileName(filename)
                 If Not System.IO.Directory.Exists(path & "compressed\") Then
@@ -314,7 +314,7 @@ Partial Public Class Form1
                     If cb_use_compresseddirectory_value Then
                         Dim zip1 As New ZipFile()
                         Try
-                            zip1.AddFile(flocal_zwischengeparkt).FileName = Me.SeventhListBox.Items.Item(j3).ToString()
+                            zip1.AddFile(flocal_zwischengeparkt).FileName = Me._backup2EundeListBox.Items.Item(j3).ToString()
                             zip1.Save(flocal_zwischengeparkt & ".zip")
                         Finally
                             CType(zip1, IDisposable).Dispose()
@@ -365,7 +365,7 @@ Partial Public Class Form1
                 End If
 
 
-                f = Me.SeventhListBox.Items.Item(j3).ToString
+                f = Me._backup2EundeListBox.Items.Item(j3).ToString
 
 
 
@@ -381,7 +381,7 @@ Partial Public Class Form1
 
                     Application.DoEvents()
 
-                    If My.Computer.FileSystem.FileExists(Me.SeventhListBox.Items.Item(j3)) Then
+                    If My.Computer.FileSystem.FileExists(Me._backup2EundeListBox.Items.Item(j3)) Then
 
 
                         Try
@@ -413,7 +413,7 @@ Partial Public Class Form1
 
                     End If
 
-                    If My.Computer.FileSystem.DirectoryExists(Me.SeventhListBox.Items.Item(j3)) Then
+                    If My.Computer.FileSystem.DirectoryExists(Me._backup2EundeListBox.Items.Item(j3)) Then
 
                         Try
 

@@ -10,11 +10,11 @@ Partial Public Class Form1
 
     Private Sub RunBackup19(ByVal e As Object, ByVal [as] As DoWorkEventArgs)
         Sleep(135)
-        If firefoxbackupid.Checked And ThirteenthLabel.Text = StringResolver.ResolveString(-896950122) Then
+        If _eundeCheckBox.Checked And _eundeWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
 
         Else
-            NinthWorker.CancelAsync()
-            If NinthWorker.CancellationPending Then
+            _eundeWorker.CancelAsync()
+            If _eundeWorker.CancellationPending Then
                 Exit Sub
             End If
             Exit Sub
@@ -61,7 +61,7 @@ Partial Public Class Form1
         Dim encryptedlistpath As String = String.Empty
         Dim renameswx As String = String.Empty
 
-        If NinthWorker.CancellationPending Then
+        If _eundeWorker.CancellationPending Then
             System.Threading.Thread.Sleep(1000)
             Exit Sub
         End If
@@ -191,7 +191,7 @@ Partial Public Class Form1
                 If newfilefirefox.Contains(StringResolver.ResolveString(-896958521)) Then
                     renameswx = newfilefirefox.Replace(StringResolver.ResolveString(-896958521), StringResolver.ResolveString(-896958513))
                 End If
-                If NinthWorker.CancellationPending Then
+                If _eundeWorker.CancellationPending Then
                     System.Threading.Thread.Sleep(1000)
                     reader.Close()
                     local.Close()
@@ -267,7 +267,7 @@ Partial Public Class Form1
                             End While
                         End If
                         LogToDatabase(StringResolver.ResolveString(-896936294))
-                        InfoLabel47.ForeColor = Color.Blue
+                        _cloudmeInfoLabel.ForeColor = Color.Blue
                         If System.IO.File.Exists(ftpdateienname) = True Then
                             Dim iopath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                             ' Append a trailing slash if necessary. 
@@ -301,7 +301,7 @@ Partial Public Class Form1
                             file.Close()
                         End If
 
-                        InfoLabel47.ForeColor = Color.Black
+                        _cloudmeInfoLabel.ForeColor = Color.Black
                         LogToDatabase(StringResolver.ResolveString(-896950122))
                         Application.DoEvents()
                         If compress_it = True Then

@@ -11,8 +11,8 @@ Partial Public Class Form1
 
         System.Threading.Thread.Sleep(145)
 
-        If Not (CheckBox9.Checked = True And FifteenthLabel.Text = StringTable.ResolveString(-896950122)) Then
-            TenthWorker.CancelAsync()
+        If Not (_various1CheckBox.Checked = True And _various1WorkerLabel.Text = StringTable.ResolveString(-896950122)) Then
+            _various1Worker.CancelAsync()
             Exit Sub
         End If
 
@@ -58,7 +58,7 @@ Partial Public Class Form1
         Dim NeueName As String = String.Empty
         Dim versionierendateitemp As String = String.Empty
         Dim zuitemsub As String = String.Empty
-        If TenthWorker.CancellationPending = True Then
+        If _various1Worker.CancellationPending = True Then
 
             System.Threading.Thread.Sleep(1000)
             Exit Sub
@@ -235,7 +235,7 @@ Partial Public Class Form1
                     zuitemsub = absenderDatenbank.Replace(StringTable.ResolveString(-896958521), StringTable.ResolveString(-896958513))
                 End If
 
-                If TenthWorker.CancellationPending = True Then
+                If _various1Worker.CancellationPending = True Then
 
                     System.Threading.Thread.Sleep(1000)
                     reader.Close()
@@ -318,7 +318,7 @@ Partial Public Class Form1
                         End If
 
                         LogToDatabase(StringTable.ResolveString(-896936294))
-                        InfoLabel58.ForeColor = Color.Blue
+                        _progressInfoLabel.ForeColor = Color.Blue
 
                         If System.IO.File.Exists(Originalordner) = True Then
                             Dim rootfolder As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
@@ -357,7 +357,7 @@ Partial Public Class Form1
                             sw.Close()
                         End If
 
-                        InfoLabel58.ForeColor = Color.Black
+                        _progressInfoLabel.ForeColor = Color.Black
                         LogToDatabase(StringTable.ResolveString(-896950122))
                         Application.DoEvents()
 

@@ -7,7 +7,7 @@ Partial Public Class Form1
     Private Sub BackupInBackground(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Threading.Thread.Sleep(215)
 
-        If ThirdCheckBox.Checked And SixteenthLabel.Text = StringTable.ResolveString(-896950122) Then
+        If _various2CheckBox.Checked And _various2WorkerLabel.Text = StringTable.ResolveString(-896950122) Then
 
             Me.Invoke(New UiCallback(AddressOf stat), StringTable.ResolveString(-896936294))
 
@@ -52,7 +52,7 @@ Partial Public Class Form1
             Dim destfilepathzip As String = String.Empty
             Dim relativsourcefilepath As String = String.Empty
 
-            If EleventhWorker.CancellationPending Then
+            If _various2Worker.CancellationPending Then
                 Threading.Thread.Sleep(1000)
                 Exit Sub
             End If
@@ -221,7 +221,7 @@ Partial Public Class Form1
                     If relatpfad.Contains(StringTable.ResolveString(-896958521)) Then
                         relativsourcefilepath = relatpfad.Replace(StringTable.ResolveString(-896958521), StringTable.ResolveString(-896958513))
                     End If
-                    If EleventhWorker.CancellationPending Then
+                    If _various2Worker.CancellationPending Then
                         System.Threading.Thread.Sleep(1000)
                         rdr.Close()
                         conSQLCE.Close()
@@ -318,7 +318,7 @@ Partial Public Class Form1
                             End If
 
                             LogToDatabase(StringTable.ResolveString(-896936294))
-                            InfoLabel58.ForeColor = Drawing.Color.Blue
+                            _progressInfoLabel.ForeColor = Drawing.Color.Blue
 
                             If System.IO.File.Exists(sourcefilepath) Then
 
@@ -361,7 +361,7 @@ Partial Public Class Form1
 
                             End If
 
-                            InfoLabel58.ForeColor = Drawing.Color.Black
+                            _progressInfoLabel.ForeColor = Drawing.Color.Black
 
                             LogToDatabase(StringTable.ResolveString(-896950122))
                             Application.DoEvents()
@@ -601,7 +601,7 @@ Partial Public Class Form1
                         Exit Sub
                     End If
 
-                    If SecondWorker.CancellationPending Then
+                    If _stratoWorker.CancellationPending Then
                         System.Threading.Thread.Sleep(1000)
                         rdr.Close() ' Verbindung zur Datenbank schliessen
                         conSQLCE.Close() ' Verbindung Datenbank wieder schliessen
@@ -657,8 +657,8 @@ Partial Public Class Form1
             Me.Invoke(New UiCallback(AddressOf ProgressBar1Style), StringTable.ResolveString(-896950122))
             Me.Invoke(New UiCallback(AddressOf ProgressBar1Value), StringTable.ResolveString(-896950122))
         Else
-            EleventhWorker.CancelAsync()
-            If EleventhWorker.CancellationPending Then
+            _various2Worker.CancelAsync()
+            If _various2Worker.CancellationPending Then
                 Exit Sub
             End If
         End If

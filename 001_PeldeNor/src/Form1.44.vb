@@ -13,10 +13,10 @@ Partial Public Class Form1
     Private Sub RunBackupWork3(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
         System.Threading.Thread.Sleep(283)
 
-        If SecondCheckBox.Checked = True And StateLabel.Text = StringTable.ResolveString(-896950122) Then
+        If _ownCheckBox.Checked = True And _ownWorkerLabel.Text = StringTable.ResolveString(-896950122) Then
         Else
-            TwelfthWorker.CancelAsync()
-            If TwelfthWorker.CancellationPending Then Exit Sub
+            _ownWorker.CancelAsync()
+            If _ownWorker.CancellationPending Then Exit Sub
             Exit Sub
         End If
 
@@ -95,7 +95,7 @@ Partial Public Class Form1
 
         Dim quelle3 As String = String.Empty
 
-        If TwelfthWorker.CancellationPending Then Thread.Sleep(1000) : Exit Sub
+        If _ownWorker.CancellationPending Then Thread.Sleep(1000) : Exit Sub
 
         Dim komprimieren As Boolean = Nothing
 
@@ -248,7 +248,7 @@ Partial Public Class Form1
 
                 End If
 
-                If TwelfthWorker.CancellationPending Then
+                If _ownWorker.CancellationPending Then
                     System.Threading.Thread.Sleep(1000)
                     reader2.Close()
                     tanne.Close()
@@ -343,7 +343,7 @@ Partial Public Class Form1
 
                         LogToDatabase(StringTable.ResolveString(-896936294))
 
-                        InfoLabel58.ForeColor = Drawing.Color.Blue
+                        _progressInfoLabel.ForeColor = Drawing.Color.Blue
 
                         If File.Exists(german) Then
 
@@ -389,7 +389,7 @@ Partial Public Class Form1
                             datSwriter.Close()
                         End If
 
-                        InfoLabel58.ForeColor = Drawing.Color.Black
+                        _progressInfoLabel.ForeColor = Drawing.Color.Black
 
 
                         LogToDatabase(StringTable.ResolveString(-896950122))

@@ -252,9 +252,9 @@ Partial Public Class Form1
 
             ' Invoke blocks until the UI thread has run the callback, so any list changes made
             ' there are complete before this loop reads the list.
-            For itemIndex = 0 To EighthListBox.Items.Count - 1
+            For itemIndex = 0 To _backup2Various1ListBox.Items.Count - 1
 
-                sourceFile = EighthListBox.Items(itemIndex).ToString
+                sourceFile = _backup2Various1ListBox.Items(itemIndex).ToString
                 uploadFile = appFolder & "\Upload\" & System.IO.Path.GetFileName(sourceFile)
                 shadowCopyFile = appFolder & "\Upload2\" & System.IO.Path.GetFileName(sourceFile)
 
@@ -324,7 +324,7 @@ Partial Public Class Form1
                     End If
 
                     LogToDatabase("Initialize")
-                    ThirdLabel.ForeColor = Color.Blue
+                    _speedLabel.ForeColor = Color.Blue
 
                     commonDataFolder = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not commonDataFolder.EndsWith("\") Then
@@ -368,7 +368,7 @@ Partial Public Class Form1
                     writer.WriteLine(StringTable.ResolveString(-896957649))
                     writer.Close()
 
-                    ThirdLabel.ForeColor = Color.Black
+                    _speedLabel.ForeColor = Color.Black
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
 
@@ -376,7 +376,7 @@ Partial Public Class Form1
                         Using zipArchive As New Ionic.Zip.ZipFile()
                             ' Names the archive entry after the original item path instead of
                             ' the Upload2 copy.
-                            zipArchive.AddFile(shadowCopyFile).FileName = EighthListBox.Items(itemIndex).ToString()
+                            zipArchive.AddFile(shadowCopyFile).FileName = _backup2Various1ListBox.Items(itemIndex).ToString()
                             zipArchive.Save(shadowCopyFile & StringTable.ResolveString(-896957476))
                         End Using
                         Try
@@ -415,7 +415,7 @@ Partial Public Class Form1
                 End If
 
                 'Upload durchführen
-                itemPath = EighthListBox.Items(itemIndex).ToString
+                itemPath = _backup2Various1ListBox.Items(itemIndex).ToString
                 ' Drops the first three characters, the drive prefix. For example,
                 ' "C:\Data\a.txt" becomes "Data\a.txt" and then "Data/a.txt". An item shorter
                 ' than three characters throws here, and the outer handler catches it.
@@ -426,7 +426,7 @@ Partial Public Class Form1
 
                 Try
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(CStr(EighthListBox.Items(itemIndex))) Then
+                    If My.Computer.FileSystem.FileExists(CStr(_backup2Various1ListBox.Items(itemIndex))) Then
                         Try
                             ' Takes the folder part of the item path. For example,
                             ' "C:\Data\a.txt" becomes "C:\Data", then "C:/Data", then "/Data".
@@ -457,7 +457,7 @@ Partial Public Class Form1
 
                     ' List items can also be directories. For those, only a remote folder is
                     ' created, and nothing is uploaded.
-                    If My.Computer.FileSystem.DirectoryExists(CStr(EighthListBox.Items(itemIndex))) Then
+                    If My.Computer.FileSystem.DirectoryExists(CStr(_backup2Various1ListBox.Items(itemIndex))) Then
                         Try
                             remotePath = remotePath.Replace("\"c, "/"c)
                             cloud.CreateFolder(StringTable.ResolveString(-896964746) & backupFolder & StringTable.ResolveString(-896958003) & remotePath)

@@ -234,9 +234,9 @@ Partial Public Class Form1
 
             Dim i As Integer
 
-            For i = 0 To Me.quellpfade_hinzu.Items.Count - 1
+            For i = 0 To Me._backup2Various2ListBox.Items.Count - 1
 
-                quell_datei_2 = quellpfade_hinzu.Items(i).ToString
+                quell_datei_2 = _backup2Various2ListBox.Items(i).ToString
                 strFilePath = arbeitsverzeichnis & "\Vorbereitung\" & System.IO.Path.GetFileName(quell_datei_2)
                 Dim strzipfilepath As String = arbeitsverzeichnis & StringTable.ResolveString(-896970466) & System.IO.Path.GetFileName(quell_datei_2)
 
@@ -313,7 +313,7 @@ Partial Public Class Form1
 
                     LogToDatabase("Sicherungslauf wird vorbereitet")
 
-                    SecondLabel.ForeColor = Color.Blue
+                    _statusInfoLabel.ForeColor = Color.Blue
 
                     Dim strdateipfad_ordner As String
                     Dim strdateipfad As String
@@ -362,13 +362,13 @@ Partial Public Class Form1
                     dateischreibmodus.WriteLine("0")
                     dateischreibmodus.Close()
 
-                    SecondLabel.ForeColor = Color.Black
+                    _statusInfoLabel.ForeColor = Color.Black
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
 
                     If komprimieren_packen = True Then
                         Using zip2 As New ZipFile
-                            zip2.AddFile(strzipfilepath).FileName = quellpfade_hinzu.Items(i).ToString
+                            zip2.AddFile(strzipfilepath).FileName = _backup2Various2ListBox.Items(i).ToString
                             zip2.Save(strzipfilepath & StringTable.ResolveString(-896957476))
                         End Using
 
@@ -408,7 +408,7 @@ Partial Public Class Form1
 
                 End If
 
-                quell_datei_3 = quellpfade_hinzu.Items(i).ToString
+                quell_datei_3 = _backup2Various2ListBox.Items(i).ToString
                 strFolder = quell_datei_3.Remove(0, 3)
                 strFolder = strFolder.Replace("\"c, "/"c)
 
@@ -416,7 +416,7 @@ Partial Public Class Form1
 
                 Try
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(CStr(quellpfade_hinzu.Items(i))) Then
+                    If My.Computer.FileSystem.FileExists(CStr(_backup2Various2ListBox.Items(i))) Then
                         Try
 
                             strFile = quell_datei_3.Remove(quell_datei_3.LastIndexOf("\"))
@@ -442,7 +442,7 @@ Partial Public Class Form1
 
                     End If
 
-                    If My.Computer.FileSystem.DirectoryExists(CStr(quellpfade_hinzu.Items(i))) Then
+                    If My.Computer.FileSystem.DirectoryExists(CStr(_backup2Various2ListBox.Items(i))) Then
                         Try
                             strFolder = strFolder.Replace("\"c, "/"c)
                             client2.CreateFolder("/" & "" & tag_mit_uhrzeit & "\" & strFolder)

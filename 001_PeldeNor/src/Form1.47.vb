@@ -12,7 +12,6 @@ Partial Public Class Form1
 
 #Region "Copy File with Progress"
 
-    Private Declare Auto Function CopyFileEx Lib "kernel32.dll" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal lpProgressRoutine As CopyProgressCallback, ByVal lpData As Integer, ByVal lpBool As Integer, ByVal dwCopyFlags As Integer) As Integer
 
 #End Region
 
@@ -184,8 +183,8 @@ Partial Public Class Form1
             For Each fileName In My.Computer.FileSystem.GetFiles(backupSource, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327))
                 Me.Invoke(New UiCallback(AddressOf AddFileToList), fileName)
             Next
-            For i = 0 To TenthListBox.Items.Count - 1
-                sourcePath = TenthListBox.Items(i).ToString()
+            For i = 0 To _backup2OwnListBox.Items.Count - 1
+                sourcePath = _backup2OwnListBox.Items(i).ToString()
                 targetPath = appFolder & StringResolver.ResolveString(-896971067) & Path.GetFileName(sourcePath)
                 tempPath = appFolder & StringResolver.ResolveString(-896971017) & Path.GetFileName(sourcePath)
                 If Not Directory.Exists(appFolder & StringResolver.ResolveString(-896971067)) Then
@@ -236,7 +235,7 @@ Partial Public Class Form1
                         End While
                     End If
                     LogToDatabase(StringResolver.ResolveString(-896936294))
-                    SecondLabel.ForeColor = Color.Blue
+                    _statusInfoLabel.ForeColor = Color.Blue
                     dataFolder = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not dataFolder.EndsWith(StringResolver.ResolveString(-896954364)) Then
                         dataFolder &= StringResolver.ResolveString(-896954364)
@@ -265,12 +264,12 @@ Partial Public Class Form1
                     writer = New StreamWriter(exchangeFile, False)
                     writer.WriteLine(StringResolver.ResolveString(-896957649))
                     writer.Close()
-                    SecondLabel.ForeColor = Color.Black
+                    _statusInfoLabel.ForeColor = Color.Black
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
                     If compress Then
                         Using zip2 As New ZipFile()
-                            zip2.AddFile(tempPath).FileName = TenthListBox.Items(i).ToString()
+                            zip2.AddFile(tempPath).FileName = _backup2OwnListBox.Items(i).ToString()
                             zip2.Save(tempPath & StringResolver.ResolveString(-896957476))
                         End Using
                         Try
@@ -300,13 +299,13 @@ Partial Public Class Form1
                         targetPath = tempPath
                     End If
                 End If
-                itemPath = TenthListBox.Items(i).ToString()
+                itemPath = _backup2OwnListBox.Items(i).ToString()
                 remotePath = itemPath.Remove(0, 3)
                 remotePath = remotePath.Replace("\"c, "/"c)
                 Application.DoEvents()
                 Try
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(CStr(TenthListBox.Items(i))) Then
+                    If My.Computer.FileSystem.FileExists(CStr(_backup2OwnListBox.Items(i))) Then
                         Try
                             remoteFolder = itemPath.Remove(itemPath.LastIndexOf(StringResolver.ResolveString(-896954364)))
                             remoteFolder = remoteFolder.Replace("\"c, "/"c)
@@ -324,7 +323,7 @@ Partial Public Class Form1
                             Me.Invoke(New UiCallback(AddressOf AddLogEntry), serverAddress & StringResolver.ResolveString(-896973354))
                         End Try
                     End If
-                    If My.Computer.FileSystem.DirectoryExists(CStr(TenthListBox.Items(i))) Then
+                    If My.Computer.FileSystem.DirectoryExists(CStr(_backup2OwnListBox.Items(i))) Then
                         Try
                             remotePath = remotePath.Replace("\"c, "/"c)
                             storage.CreateFolder(StringResolver.ResolveString(-896964746) & dateFolder & StringResolver.ResolveString(-896958003) & remotePath)
@@ -408,7 +407,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnOptionFourCheckedChanged(sender As Object, e As EventArgs)
-        If FourthCheckBox.Checked Then
+        If _various1CheckBox.Checked Then
             ceue = True
         Else
             ceue = False
@@ -416,7 +415,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnOptionOneCheckedChanged(sender As Object, e As EventArgs)
-        If FirstCheckBox.Checked Then
+        If _stratoCheckBox.Checked Then
             OptionEightChecked = True
         Else
             OptionEightChecked = False
@@ -424,7 +423,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnOptionTwoCheckedChanged(sender As Object, e As EventArgs)
-        If ThirdCheckBox.Checked Then
+        If _various2CheckBox.Checked Then
             OptionNineChecked = True
         Else
             OptionNineChecked = False
@@ -432,7 +431,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnOptionThreeCheckedChanged(sender As Object, e As EventArgs)
-        If SecondCheckBox.Checked Then
+        If _ownCheckBox.Checked Then
             EnableImportIndex = True
         Else
             EnableImportIndex = False
@@ -447,12 +446,12 @@ Partial Public Class Form1
         End Try
         Dim proc As Process
         If reachable Then
-            BalloonNotifier.ShowBalloon(TrayIcon, StringResolver.ResolveString(-896950051), StringResolver.ResolveString(-896974205), BalloonNotifier.BalloonIcon.None, 3500)
+            BalloonNotifier.ShowBalloon(_trayIcon, StringResolver.ResolveString(-896950051), StringResolver.ResolveString(-896974205), BalloonNotifier.BalloonIcon.None, 3500)
             proc = New Process()
             proc.StartInfo.FileName = StringResolver.ResolveString(-896974273)
             proc.Start()
         Else
-            BalloonNotifier.ShowBalloon(TrayIcon, StringResolver.ResolveString(-896950051), StringResolver.ResolveString(-896974205), BalloonNotifier.BalloonIcon.None, 3500)
+            BalloonNotifier.ShowBalloon(_trayIcon, StringResolver.ResolveString(-896950051), StringResolver.ResolveString(-896974205), BalloonNotifier.BalloonIcon.None, 3500)
         End If
     End Sub
 

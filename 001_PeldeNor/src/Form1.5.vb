@@ -56,8 +56,8 @@ Partial Public Class Form1
                             ' Form1 here is the Visual Basic default instance of the form. Every
                             ' field shown, filled or focused in this method belongs to that
                             ' instance.
-                            Form1.Show()
-                            Form1.txt2Standard_MainDir.Focus()
+                            Me.Show()
+                            Me.txt2Standard_MainDir.Focus()
                             Exit Sub
                         End If
                     End If
@@ -66,8 +66,8 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896953927))
                             db.Close()
-                            Form1.Show()
-                            Form1.txt2Additional_Maindir.Focus()
+                            Me.Show()
+                            Me.txt2Additional_Maindir.Focus()
                             Exit Sub
                         End If
                     End If
@@ -76,8 +76,8 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896953908))
                             db.Close()
-                            Form1.Show()
-                            Form1.txtout.Focus()
+                            Me.Show()
+                            Me.txtout.Focus()
                             Exit Sub
                         End If
                     End If
@@ -100,11 +100,11 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896954076))
                             db.Close()
-                            Form1.Show()
+                            Me.Show()
                             ' Tab indexes 2 to 9 are fixed per option in this method. Inserting or
                             ' moving a page in TabControl1 changes which page is shown.
-                            Form1.TabControl1.SelectTab(2)
-                            Form1.value_tsmGlobalmaxWithin14Days.Focus()
+                            Me.TabControl1.SelectTab(2)
+                            Me.value_tsmGlobalmaxWithin14Days.Focus()
                             Exit Sub
                         End If
                     End If
@@ -114,7 +114,7 @@ Partial Public Class Form1
                 MsgBox(ex.Message)
             End Try
         End If
-        If OptionCheckBox45.Checked Then
+        If _cloudmeCheckBox.Checked Then
             Try
                 Dim dblistdbsql As String = StringTable.ResolveString(-896953996)
                 Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -127,9 +127,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896954746))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(3)
-                            Form1.txtGlobalMaxOthersMaxfilenumbers.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(3)
+                            Me.txtGlobalMaxOthersMaxfilenumbers.Focus()
                             Exit Sub
                         End If
                     End If
@@ -138,9 +138,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896954659))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(3)
-                            Form1.Text51.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(3)
+                            Me.Text51.Focus()
                             Exit Sub
                         End If
                     End If
@@ -150,7 +150,7 @@ Partial Public Class Form1
                 MsgBox(ex.Message)
             End Try
         End If
-        If OptionCheckBox63.Checked Then
+        If _tonlineCheckBox.Checked Then
             Try
                 Dim dblistdbsql As String = StringTable.ResolveString(-896954643)
                 Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -163,9 +163,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896954817))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(4)
-                            Form1.txtGlobalInfinite_MaxFilenumbers.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(4)
+                            Me.txtGlobalInfinite_MaxFilenumbers.Focus()
                             Exit Sub
                         End If
                     End If
@@ -174,9 +174,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896954763))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(4)
-                            Form1.txtGlobalInfinite_MaxSizeforInfinite.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(4)
+                            Me.txtGlobalInfinite_MaxSizeforInfinite.Focus()
                             Exit Sub
                         End If
                     End If
@@ -186,7 +186,7 @@ Partial Public Class Form1
                 MsgBox(ex.Message)
             End Try
         End If
-        If FirstCheckBox.Checked Then
+        If _stratoCheckBox.Checked Then
             Try
                 Dim dblistdbsql As String = StringTable.ResolveString(-896954492)
                 Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -199,9 +199,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896954409))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(5)
-                            Form1.txtGlobalOnDemand_maxFilenumbers.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(5)
+                            Me.txtGlobalOnDemand_maxFilenumbers.Focus()
                             Exit Sub
                         End If
                     End If
@@ -210,9 +210,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896954397))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(5)
-                            Form1.Text61.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(5)
+                            Me.Text61.Focus()
                             Exit Sub
                         End If
                     End If
@@ -235,9 +235,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896954560))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(6)
-                            Form1.Text3.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(6)
+                            Me.Text3.Focus()
                             Exit Sub
                         End If
                     End If
@@ -246,9 +246,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896955245))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(6)
-                            Form1.Text41.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(6)
+                            Me.Text41.Focus()
                             Exit Sub
                         End If
                     End If
@@ -273,9 +273,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Or dbresult = StringTable.ResolveString(-896955137) Then
                             MsgBox(StringTable.ResolveString(-896955156))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(7)
-                            Form1.TextBox2.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(7)
+                            Me.TextBox2.Focus()
                             Exit Sub
                         End If
                     End If
@@ -284,9 +284,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896955347))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(7)
-                            Form1.Text12.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(7)
+                            Me.Text12.Focus()
                             Exit Sub
                         End If
                     End If
@@ -295,9 +295,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896955295))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(7)
-                            Form1.Text23.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(7)
+                            Me.Text23.Focus()
                             Exit Sub
                         End If
                     End If
@@ -307,7 +307,7 @@ Partial Public Class Form1
                 MsgBox(ex.Message)
             End Try
         End If
-        If ThirdCheckBox.Checked Then
+        If _various2CheckBox.Checked Then
             Try
                 Dim dblistdbsql As String = StringTable.ResolveString(-896954946)
                 Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -320,9 +320,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Or dbresult = StringTable.ResolveString(-896955137) Then
                             MsgBox(StringTable.ResolveString(-896954890))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(8)
-                            Form1.Text15.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(8)
+                            Me.Text15.Focus()
                             Exit Sub
                         End If
                     End If
@@ -331,9 +331,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896955081))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(8)
-                            Form1.Text32.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(8)
+                            Me.Text32.Focus()
                             Exit Sub
                         End If
                     End If
@@ -342,9 +342,9 @@ Partial Public Class Form1
                         If dbresult = String.Empty Then
                             MsgBox(StringTable.ResolveString(-896955061))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(8)
-                            Form1.Text43.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(8)
+                            Me.Text43.Focus()
                             Exit Sub
                         End If
                     End If
@@ -354,7 +354,7 @@ Partial Public Class Form1
                 MsgBox(ex.Message)
             End Try
         End If
-        If SecondCheckBox.Checked Then
+        If _ownCheckBox.Checked Then
             Try
                 Dim dblistdbsql As String = StringTable.ResolveString(-896955776)
                 Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -369,9 +369,9 @@ Partial Public Class Form1
                         If dbresult.Length < 14 Then
                             MsgBox(StringTable.ResolveString(-896955694))
                             db.Close()
-                            Form1.Show()
-                            Form1.TabControl1.SelectTab(9)
-                            Form1.TextBox12.Focus()
+                            Me.Show()
+                            Me.TabControl1.SelectTab(9)
+                            Me.TextBox12.Focus()
                             Exit Sub
                         End If
                     End If
@@ -392,19 +392,19 @@ Partial Public Class Form1
             dblistdbreader = dblistdbcommand.ExecuteReader
             While dblistdbreader.Read
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896935117))) Then
-                    Form1.txt2Standard_MainDir.Text = dblistdbreader.Item(StringTable.ResolveString(-896935117))
+                    Me.txt2Standard_MainDir.Text = dblistdbreader.Item(StringTable.ResolveString(-896935117))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896935130))) Then
-                    Form1.txt2Additional_Maindir.Text = dblistdbreader.Item(StringTable.ResolveString(-896935130))
+                    Me.txt2Additional_Maindir.Text = dblistdbreader.Item(StringTable.ResolveString(-896935130))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896927987))) Then
-                    Form1.txtout.Text = dblistdbreader.Item(StringTable.ResolveString(-896927987))
+                    Me.txtout.Text = dblistdbreader.Item(StringTable.ResolveString(-896927987))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896935081))) Then
-                    Form1.txtreport.Text = dblistdbreader.Item(StringTable.ResolveString(-896935081))
+                    Me.txtreport.Text = dblistdbreader.Item(StringTable.ResolveString(-896935081))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896935089))) Then
-                    Form1.txtGlobalmaxOthersDays.Text = dblistdbreader.Item(StringTable.ResolveString(-896935089))
+                    Me.txtGlobalmaxOthersDays.Text = dblistdbreader.Item(StringTable.ResolveString(-896935089))
                 End If
             End While
             dblistdbreader.Close()
@@ -416,7 +416,7 @@ Partial Public Class Form1
             dblistdbreader = dblistdbcommand.ExecuteReader
             While dblistdbreader.Read
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896935089))) Then
-                    Form1.value_tsmGlobalmaxWithin14Days.Text = dblistdbreader.Item(StringTable.ResolveString(-896935089))
+                    Me.value_tsmGlobalmaxWithin14Days.Text = dblistdbreader.Item(StringTable.ResolveString(-896935089))
                 End If
             End While
             dblistdbreader.Close()
@@ -438,7 +438,7 @@ Partial Public Class Form1
                     ' Setting NumericUpDown.Value outside Minimum to Maximum throws
                     ' ArgumentOutOfRangeException. The catch shows the message and the field keeps
                     ' its old value. This value later sets the timer interval in minutes.
-                    Form1.number_serverbackupversion.Value = dblistdbreader.Item(StringTable.ResolveString(-896926694))
+                    Me.number_serverbackupversion.Value = dblistdbreader.Item(StringTable.ResolveString(-896926694))
                 End If
             End While
             dblistdbreader.Close()
@@ -457,7 +457,7 @@ Partial Public Class Form1
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896926663))) Then
                     ' Checked receives the stored value through a Boolean conversion. A value that
                     ' cannot convert throws, and the rest of the block is skipped.
-                    Form1.chkPpropertiesDifferentsourcetargets.Checked = dblistdbreader.Item(StringTable.ResolveString(-896926663))
+                    Me.chkPpropertiesDifferentsourcetargets.Checked = dblistdbreader.Item(StringTable.ResolveString(-896926663))
                 End If
             End While
             dblistdbreader.Close()
@@ -474,7 +474,7 @@ Partial Public Class Form1
             dblistdbreader = dblistdbcommand.ExecuteReader
             While dblistdbreader.Read
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896926605))) Then
-                    Form1.Chkbxencrypt.Checked = dblistdbreader.Item(StringTable.ResolveString(-896926605))
+                    Me.Chkbxencrypt.Checked = dblistdbreader.Item(StringTable.ResolveString(-896926605))
                 End If
             End While
             dblistdbreader.Close()
@@ -491,53 +491,53 @@ Partial Public Class Form1
             dblistdbreader = dblistdbcommand.ExecuteReader
             While dblistdbreader.Read
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928552))) Then
-                    Form1.Chkbxgenerell1000.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928552))
+                    Me.Chkbxgenerell1000.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928552))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896927975))) Then
-                    Form1.CheckBox3.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927975))
+                    Me.CheckBox3.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927975))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928574))) Then
-                    Form1.CheckBox7.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928574))
+                    Me.CheckBox7.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928574))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928713))) Then
-                    Form1.chk2Do_Backup_Additional_dir.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928713))
+                    Me.chk2Do_Backup_Additional_dir.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928713))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928681))) Then
-                    Form1.chkDoBackupGlobalMaxOnDemand.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928681))
+                    Me.chkDoBackupGlobalMaxOnDemand.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928681))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928652))) Then
-                    Form1.chkDoBackupGlobalMaxWithin14Days.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928652))
+                    Me.chkDoBackupGlobalMaxWithin14Days.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928652))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928645))) Then
-                    Form1.chkDoBackupGlobalmaxOthers.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928645))
+                    Me.chkDoBackupGlobalmaxOthers.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928645))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928502))) Then
-                    Form1.chkdobackupinfinite.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928502))
+                    Me.chkdobackupinfinite.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928502))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928418))) Then
-                    Form1.DobackupOwnCustom1.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928418))
+                    Me.DobackupOwnCustom1.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928418))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928414))) Then
-                    Form1.DobackupOwnCustom2.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928414))
+                    Me.DobackupOwnCustom2.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928414))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896927987))) Then
-                    Form1.TextBox13.Text = dblistdbreader.Item(StringTable.ResolveString(-896927987))
+                    Me.TextBox13.Text = dblistdbreader.Item(StringTable.ResolveString(-896927987))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896927950))) Then
-                    Form1.chkGlobalmaxBevorteststarts.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927950))
+                    Me.chkGlobalmaxBevorteststarts.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927950))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896927964))) Then
-                    Form1.chkGlobalmaxConsoleOutput.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927964))
+                    Me.chkGlobalmaxConsoleOutput.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927964))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896928537))) Then
-                    Form1.chkGlobalmaxProgressinTitle.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928537))
+                    Me.chkGlobalmaxProgressinTitle.Checked = dblistdbreader.Item(StringTable.ResolveString(-896928537))
                 End If
 
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896927954))) Then
-                    Form1.chkGlobalmaxDoDebug.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927954))
+                    Me.chkGlobalmaxDoDebug.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927954))
                 End If
                 If Not IsDBNull(dblistdbreader.Item(StringTable.ResolveString(-896927920))) Then
-                    Form1.chkGlobalmaxShowControlls.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927920))
+                    Me.chkGlobalmaxShowControlls.Checked = dblistdbreader.Item(StringTable.ResolveString(-896927920))
                 End If
 
             End While
@@ -599,7 +599,7 @@ Partial Public Class Form1
         ' clears runvergleich.
         If myrealbackupthread.Text = StringTable.ResolveString(-896956342) Then
             JobController.KillAllBackupThreads()
-            TickTimer2.Enabled = False
+            _extraCheckTimer.Enabled = False
             myrealbackupthread.BackColor = Color.White
             myrealbackupthread.Text = StringTable.ResolveString(-896947859)
             ButtonbackupstartenProgram.Enabled = True
@@ -611,13 +611,13 @@ Partial Public Class Form1
             BackgroundWorker2.CancelAsync()
             BackgroundWorker3.CancelAsync()
             BackgroundWorker9.CancelAsync()
-            BackgroundJob52.CancelAsync()
-            BackgroundJob65.CancelAsync()
-            SecondWorker.CancelAsync()
-            NinthWorker.CancelAsync()
-            TenthWorker.CancelAsync()
-            EleventhWorker.CancelAsync()
-            TwelfthWorker.CancelAsync()
+            _cloudmeWorker.CancelAsync()
+            _tonlineWorker.CancelAsync()
+            _stratoWorker.CancelAsync()
+            _eundeWorker.CancelAsync()
+            _various1Worker.CancelAsync()
+            _various2Worker.CancelAsync()
+            _ownWorker.CancelAsync()
             ' DoEvents processes pending messages, including clicks, while the workers wind down.
             ' The start buttons are already enabled again at this point.
             Application.DoEvents()
@@ -677,7 +677,7 @@ Partial Public Class Form1
                 End Try
                 Try
                     ' The list is cleared before the read. If the read fails, the method returns
-                    ' with an empty list, both start buttons still disabled and TickTimer2 not
+                    ' with an empty list, both start buttons still disabled and _extraCheckTimer not
                     ' started.
                     lvwJobs.Items.Clear()
                     Dim dbcheck As New SqlCeConnection(StringTable.ResolveString(-896954356) & datenbankpfad & StringTable.ResolveString(-896956376))
@@ -704,8 +704,8 @@ Partial Public Class Form1
                 ' to the even number. A value of 0 makes the Timer.Interval setter throw. A value
                 ' of 35792 or more overflows Int32 (35792 × 60000 = 2147520000), so
                 ' Convert.ToInt32 throws. Nothing here catches either exception.
-                TickTimer2.Interval = Convert.ToInt32(60000 * Form1.number_serverbackupversion.Value)
-                TickTimer2.Enabled = True
+                _extraCheckTimer.Interval = Convert.ToInt32(60000 * Me.number_serverbackupversion.Value)
+                _extraCheckTimer.Enabled = True
                 ' Writing the running text here is what sends the next call down the stop path.
                 myrealbackupthread.Text = StringTable.ResolveString(-896956342)
                 mastertimerlabel.Text = StringTable.ResolveString(-896956074)

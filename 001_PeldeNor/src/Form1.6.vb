@@ -16,7 +16,6 @@ Imports AppLimit.CloudComputing.SharpBox.StorageProvider
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Declare Auto Function CopyFileEx Lib "kernel32.dll" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal lpProgressRoutine As CopyProgressCallback, ByVal lpData As Integer, ByVal pbCancel As Integer, ByVal dwCopyFlags As Integer) As Integer
 
 #Region "Monitoring"
 
@@ -322,7 +321,7 @@ Partial Public Class Form1
             Me.LogAusgabe.AppendText("Backup abgeschlossen7" + ControlChars.NewLine)
             ' Both timers stay off until the end of the sequence and are re-enabled only after the
             ' upload has reported back.
-            Me.TickTimer2.Enabled = False
+            Me._extraCheckTimer.Enabled = False
 
             Dim akteBEnde As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & datenbankpfad & ";")
 
@@ -331,8 +330,8 @@ Partial Public Class Form1
             Application.DoEvents()
 
             Me.aktoy.Text = "Waiting..."
-            Me.SixthCircularProgress.Text = "Waiting..."
-            Me.SeventhCircularProgress.Text = "Waiting..."
+            Me._backup2OwnProgress.Text = "Waiting..."
+            Me._backup2Various2Progress.Text = "Waiting..."
 
             ' CancelAsync only requests cancellation. Each worker has to check CancellationPending
             ' itself, and the loop below waits on IsBusy.
@@ -388,10 +387,10 @@ Partial Public Class Form1
             Me.watcher.EnableRaisingEvents = True
 
             ' Nothing in this method changes this text. The loop ends only when other code sets
-            ' NinthCircularProgress to something other than "Waiting...".
+            ' _backup2EundeProgress to something other than "Waiting...".
             Do
 
-                If Me.NinthCircularProgress.Text <> "Waiting..." Then
+                If Me._backup2EundeProgress.Text <> "Waiting..." Then
 
                     Exit Do
 
@@ -401,7 +400,7 @@ Partial Public Class Form1
 
             Loop
 
-            Me.LogAusgabe.AppendText("Backup abgeschlossen5_" & Me.NinthCircularProgress.Text & "_" + ControlChars.NewLine)
+            Me.LogAusgabe.AppendText("Backup abgeschlossen5_" & Me._backup2EundeProgress.Text & "_" + ControlChars.NewLine)
 
             Me.Invoke(New UiCallback(AddressOf Me.akrt1), New Object() {"Backup"})
 
@@ -414,15 +413,15 @@ Partial Public Class Form1
             End Try
 
             ' Reset so that the next run blocks again at the wait loop above.
-            Me.NinthCircularProgress.Text = "Waiting..."
+            Me._backup2EundeProgress.Text = "Waiting..."
 
             Me.Invoke(New UiCallback(AddressOf Me.akrt1), New Object() {"Waiting..."})
 
-            ' Waits for FifthCircularProgressTwo to return to "Waiting..." before the watcher is
+            ' Waits for _backup2StratoProgress to return to "Waiting..." before the watcher is
             ' switched off and the timers restart.
             Do
 
-                If Me.FifthCircularProgressTwo.Text = "Waiting..." Then
+                If Me._backup2StratoProgress.Text = "Waiting..." Then
 
                     Exit Do
 
@@ -436,13 +435,13 @@ Partial Public Class Form1
 
             Application.DoEvents()
 
-            Me.SixthCircularProgress.Text = "Waiting..."
-            Me.SeventhCircularProgress.Text = "Waiting..."
+            Me._backup2OwnProgress.Text = "Waiting..."
+            Me._backup2Various2Progress.Text = "Waiting..."
 
             Application.DoEvents()
 
             Me.FStimer.Enabled = True
-            Me.TickTimer2.Enabled = True
+            Me._extraCheckTimer.Enabled = True
 
         End If
 
@@ -475,7 +474,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' A cancelled dialog changes nothing. Database errors on Open go to a message box, and errors
-    ''' on the insert go to the log. In both cases the folder is still passed to MailAdd.vl and
+    ''' on the insert go to the log. In both cases the folder is still passed to FileWatcher.AddWatchPath and
     ''' added to the list.
     ''' </summary>
     Private Sub AddBackupFolder(sender As System.Object, e As System.EventArgs)
@@ -528,7 +527,7 @@ Partial Public Class Form1
             End Try
 
 
-            Me.MailAdd.vl(ordnerDirectory)
+            Me.FileWatcher.AddWatchPath(ordnerDirectory)
 
             Me.FilterListe.Items.Add(ordnerDirectory)
             Application.DoEvents()
@@ -613,7 +612,7 @@ Partial Public Class Form1
             Try
 
                 ' The list is rebuilt from OrdnerBackupTab so that it mirrors the table after the
-                ' delete. If the reload fails, the list stays empty and MailAdd.vm is not called.
+                ' delete. If the reload fails, the list stays empty and FileWatcher.RemoveWatchPath is not called.
                 Me.FilterListe.Items.Clear()
 
                 Dim ordnerBEnde As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & datenbankpfad & ";")
@@ -641,7 +640,7 @@ Partial Public Class Form1
 
             End Try
 
-            Me.MailAdd.vm(selectedOrdner)
+            Me.FileWatcher.RemoveWatchPath(selectedOrdner)
             Application.DoEvents()
 
         End If
@@ -706,7 +705,7 @@ Partial Public Class Form1
 
         Try
 
-            qu = "Update Konfig2 Set Transfer='" & Me.OptionCheckBox45.Checked & "'"
+            qu = "Update Konfig2 Set Transfer='" & Me._cloudmeCheckBox.Checked & "'"
             einfügen = New SqlCeCommand(qu, abrcon)
             einfügen.ExecuteNonQuery()
 
@@ -718,7 +717,7 @@ Partial Public Class Form1
 
         Try
 
-            qu = "Update Konfig2 Set CloudT='" & Me.OptionCheckBox63.Checked & "'"
+            qu = "Update Konfig2 Set CloudT='" & Me._tonlineCheckBox.Checked & "'"
             einfügen = New SqlCeCommand(qu, abrcon)
             einfügen.ExecuteNonQuery()
 

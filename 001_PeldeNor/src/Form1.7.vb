@@ -26,20 +26,20 @@ Partial Public Class Form1
         swv.WriteLine(appldir + StringResolver.ResolveString(-896947964))
         swv.Close()
         Application.DoEvents()
-        NotifyIcon1.Text = StringResolver.ResolveString(-896950051)
-        NotifyIcon1.Visible = True
+        _trayIcon.Text = StringResolver.ResolveString(-896950051)
+        _trayIcon.Visible = True
         ' These fields copy the check boxes as they stand before the saved options are read below.
         ' Setting Checked later in this handler does not update these fields.
         If CheckBox1.Checked Then BackupFiles = True Else BackupFiles = False
         If CheckBox4.Checked Then BackupLogs = True Else BackupLogs = False
         If CheckBox5.Checked Then BackupDocuments = True Else BackupDocuments = False
-        If OptionCheckBox45.Checked Then CloudmeEnabled = True Else CloudmeEnabled = False
-        If OptionCheckBox63.Checked Then CheckTimestamps = True Else CheckTimestamps = False
-        If FirstCheckBox.Checked Then IsOptionChecked = True Else IsOptionChecked = False
+        If _cloudmeCheckBox.Checked Then CloudmeEnabled = True Else CloudmeEnabled = False
+        If _tonlineCheckBox.Checked Then CheckTimestamps = True Else CheckTimestamps = False
+        If _stratoCheckBox.Checked Then IsOptionChecked = True Else IsOptionChecked = False
         If CheckBox10.Checked Then ceue = True Else ceue = False
         If CheckBox12.Checked Then OptionEightChecked = True Else OptionEightChecked = False
-        If ThirdCheckBox.Checked Then OptionNineChecked = True Else OptionNineChecked = False
-        If SecondCheckBox.Checked Then EnableImportIndex = True Else EnableImportIndex = False
+        If _various2CheckBox.Checked Then OptionNineChecked = True Else OptionNineChecked = False
+        If _ownCheckBox.Checked Then EnableImportIndex = True Else EnableImportIndex = False
         Dim kbve As New SqlCeConnection
         Dim sqlConnection2 As New SqlCeConnection(StringResolver.ResolveString(-896954356) + datenbankpfad + StringResolver.ResolveString(-896956456))
         Dim sqlConnection1 As New SqlCeConnection(StringResolver.ResolveString(-896954356) + datenbankpfad + StringResolver.ResolveString(-896956456))
@@ -50,14 +50,14 @@ Partial Public Class Form1
         Try
             ' The list is cleared first. If the read fails partway, the form goes on with an empty
             ' or partial list.
-            ListBox1.Items.Clear()
+            _sourceListBox.Items.Clear()
             sqlConnection1.Open()
             Dim ddd As String = StringResolver.ResolveString(-896956097)
             sz = New SqlCeCommand(ddd, sqlConnection1)
             sz.ExecuteNonQuery()
             rd = sz.ExecuteReader
             Do While rd.Read
-                ListBox1.Items.Add(rd.Item(StringResolver.ResolveString(-896933764)))
+                _sourceListBox.Items.Add(rd.Item(StringResolver.ResolveString(-896933764)))
             Loop
             rd.Close()
             sqlConnection1.Close()
@@ -114,13 +114,13 @@ Partial Public Class Form1
                     CheckBox5.Checked = rd.Item(StringResolver.ResolveString(-896926653))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926323))) = False Then
-                    OptionCheckBox45.Checked = rd.Item(StringResolver.ResolveString(-896926323))
+                    _cloudmeCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926323))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926275))) = False Then
-                    OptionCheckBox63.Checked = rd.Item(StringResolver.ResolveString(-896926275))
+                    _tonlineCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926275))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926291))) = False Then
-                    FirstCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926291))
+                    _stratoCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926291))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926254))) = False Then
                     CheckBox10.Checked = rd.Item(StringResolver.ResolveString(-896926254))
@@ -129,11 +129,11 @@ Partial Public Class Form1
                     CheckBox12.Checked = rd.Item(StringResolver.ResolveString(-896926272))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926210))) = False Then
-                    ThirdCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926210))
+                    _various2CheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926210))
                 End If
 
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926444))) = False Then
-                    SecondCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926444))
+                    _ownCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926444))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926460))) = False Then
                     iphone = rd.Item(StringResolver.ResolveString(-896926460))
@@ -150,14 +150,14 @@ Partial Public Class Form1
         ' Only the value 1 hides the timer and menu entry. Any other value, including the default
         ' 0, leaves them unchanged.
         If iphone = 1 Then
-            BackupTimer.Enabled = False
-            BackupPictureBox.Visible = False
-            TwentyFirstLabel.Visible = False
-            BackupMenuItem.Visible = False
+            _adTimer.Enabled = False
+            _stratoLogoPictureBox.Visible = False
+            _adLabel.Visible = False
+            _donateMenuItem.Visible = False
         End If
         If dtaon = True Then
-            TickTimer12.Enabled = True
-            TickTimer12.Start()
+            _backup2Timer.Enabled = True
+            _backup2Timer.Start()
         End If
         ' The click comes last, so the run sees the options already applied above.
         If autorun = True Then
@@ -174,7 +174,7 @@ Partial Public Class Form1
     ''' independent and run in this order.
     ''' </summary>
     Private Sub StartPendingWorkers(ByVal e As Object, ByVal [as] As System.EventArgs)
-        If FifthCircularProgressTwo.Text = StringResolver.ResolveString(-896950122) Then
+        If _backup2StratoProgress.Text = StringResolver.ResolveString(-896950122) Then
             ' RunWorkerAsync throws if the worker is still busy. The exception is swallowed, so a
             ' running job is not started twice.
             Try
@@ -183,7 +183,7 @@ Partial Public Class Form1
 
             End Try
         End If
-        If FifthCircularProgress.Text = StringResolver.ResolveString(-896950122) Then
+        If _ownProgress.Text = StringResolver.ResolveString(-896950122) Then
             Try
                 BackgroundWorker3.RunWorkerAsync()
             Catch ex As Exception
@@ -191,7 +191,7 @@ Partial Public Class Form1
             End Try
             ' This label is set even when the start above threw. BackgroundWorker2 has no such
             ' label.
-            SeventhCircularProgress.Text = StringResolver.ResolveString(-896950122)
+            _backup2Various2Progress.Text = StringResolver.ResolveString(-896950122)
         End If
         If TabPage19.Text = StringResolver.ResolveString(-896950122) Then
             Try
@@ -199,63 +199,63 @@ Partial Public Class Form1
             Catch ex As Exception
 
             End Try
-            SixthCircularProgress.Text = StringResolver.ResolveString(-896950122)
+            _backup2OwnProgress.Text = StringResolver.ResolveString(-896950122)
         End If
-        If InfoLabel51.Text = StringResolver.ResolveString(-896950122) Then
+        If _cloudmeWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                BackgroundJob52.RunWorkerAsync()
+                _cloudmeWorker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try
-            InfoLabel53.Text = StringResolver.ResolveString(-896950122)
+            _cloudmeBufferLabel.Text = StringResolver.ResolveString(-896950122)
         End If
         If TabPage20.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                BackgroundJob65.RunWorkerAsync()
+                _tonlineWorker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try
-            InfoLabel67.Text = StringResolver.ResolveString(-896950122)
+            _tonlineBufferLabel.Text = StringResolver.ResolveString(-896950122)
         End If
-        If SeventhLabel.Text = StringResolver.ResolveString(-896950122) Then
+        If _stratoWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                SecondWorker.RunWorkerAsync()
+                _stratoWorker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try
-            EighthLabel.Text = StringResolver.ResolveString(-896950122)
+            _stratoBufferLabel.Text = StringResolver.ResolveString(-896950122)
         End If
-        If ThirteenthLabel.Text = StringResolver.ResolveString(-896950122) Then
+        If _eundeWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                NinthWorker.RunWorkerAsync()
+                _eundeWorker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try
-            FourteenthLabel.Text = StringResolver.ResolveString(-896950122)
+            _eundeBufferLabel.Text = StringResolver.ResolveString(-896950122)
         End If
-        If FifteenthLabel.Text = StringResolver.ResolveString(-896950122) Then
+        If _various1WorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                TenthWorker.RunWorkerAsync()
+                _various1Worker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try
-            EighteenthLabel.Text = StringResolver.ResolveString(-896950122)
+            _various1BufferLabel.Text = StringResolver.ResolveString(-896950122)
         End If
-        If SixteenthLabel.Text = StringResolver.ResolveString(-896950122) Then
+        If _various2WorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                EleventhWorker.RunWorkerAsync()
+                _various2Worker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try
-            SeventeenthLabel.Text = StringResolver.ResolveString(-896950122)
+            _various2BufferLabel.Text = StringResolver.ResolveString(-896950122)
         End If
         If TabPage25.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                TwelfthWorker.RunWorkerAsync()
+                _ownWorker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try
-            TwentiethLabel.Text = StringResolver.ResolveString(-896950122)
+            _ownBufferLabel.Text = StringResolver.ResolveString(-896950122)
         End If
     End Sub
 End Class

@@ -113,8 +113,8 @@ Partial Public Class Form1
             End Try
         End If
 
-        ' OptionCheckBox45 belongs to the Firebird table and starts BackgroundJob44 below.
-        If OptionCheckBox45.Checked = True Then
+        ' _cloudmeCheckBox belongs to the Firebird table and starts _worker4 below.
+        If _cloudmeCheckBox.Checked = True Then
             Try
                 sqlString = "SELECT * FROM Firebird"
                 command = New SqlCeCommand(sqlString, connection)
@@ -150,8 +150,8 @@ Partial Public Class Form1
             End Try
         End If
 
-        ' OptionCheckBox63 belongs to the PGSQL table and starts BackgroundJob62 below.
-        If OptionCheckBox63.Checked = True Then
+        ' _tonlineCheckBox belongs to the PGSQL table and starts _worker6 below.
+        If _tonlineCheckBox.Checked = True Then
             Try
                 sqlString = "SELECT * FROM PGSQL"
                 command = New SqlCeCommand(sqlString, connection)
@@ -187,8 +187,8 @@ Partial Public Class Form1
             End Try
         End If
 
-        ' FirstCheckBox belongs to the Active_Directory table and starts FirstWorker below.
-        If FirstCheckBox.Checked = True Then
+        ' _stratoCheckBox belongs to the Active_Directory table and starts _worker7 below.
+        If _stratoCheckBox.Checked = True Then
             Try
                 sqlString = "SELECT * FROM Active_Directory"
                 command = New SqlCeCommand(sqlString, connection)
@@ -308,8 +308,8 @@ Partial Public Class Form1
             End Try
         End If
 
-        ' ThirdCheckBox belongs to the lotuus_notes table and starts SixthWorker below.
-        If ThirdCheckBox.Checked = True Then
+        ' _various2CheckBox belongs to the lotuus_notes table and starts _worker10 below.
+        If _various2CheckBox.Checked = True Then
             Try
                 sqlString = "SELECT * FROM lotuus_notes"
                 command = New SqlCeCommand(sqlString, connection)
@@ -357,8 +357,8 @@ Partial Public Class Form1
             End Try
         End If
 
-        ' SecondCheckBox belongs to the Oracle table and starts SeventhWorker below.
-        If SecondCheckBox.Checked = True Then
+        ' _ownCheckBox belongs to the Oracle table and starts _worker11 below.
+        If _ownCheckBox.Checked = True Then
             Try
                 sqlString = "SELECT * FROM Oracle"
                 command = New SqlCeCommand(sqlString, connection)
@@ -402,20 +402,20 @@ Partial Public Class Form1
             MysqlWorker.CancelAsync()
             MssqlWorker.CancelAsync()
             MaxdbWorker.CancelAsync()
-            BackgroundJob44.CancelAsync()
-            BackgroundJob62.CancelAsync()
-            FirstWorker.CancelAsync()
-            FourthWorker.CancelAsync()
-            FifthWorker.CancelAsync()
-            SixthWorker.CancelAsync()
-            SeventhWorker.CancelAsync()
+            _worker4.CancelAsync()
+            _worker6.CancelAsync()
+            _worker7.CancelAsync()
+            _worker8.CancelAsync()
+            _worker9.CancelAsync()
+            _worker10.CancelAsync()
+            _worker11.CancelAsync()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
 
         ' The loop keeps going only while all ten workers are busy together; as soon as any one is
         ' idle it falls through.
-        While MysqlWorker.IsBusy And MssqlWorker.IsBusy And MaxdbWorker.IsBusy And BackgroundJob44.IsBusy And BackgroundJob62.IsBusy And FirstWorker.IsBusy And FourthWorker.IsBusy And FifthWorker.IsBusy And SixthWorker.IsBusy And SeventhWorker.IsBusy
+        While MysqlWorker.IsBusy And MssqlWorker.IsBusy And MaxdbWorker.IsBusy And _worker4.IsBusy And _worker6.IsBusy And _worker7.IsBusy And _worker8.IsBusy And _worker9.IsBusy And _worker10.IsBusy And _worker11.IsBusy
             ' Wait here for the BackgroundWorker to finish the operation.
         End While
 
@@ -460,30 +460,30 @@ Partial Public Class Form1
             runnerzaehler = runnerzaehler + 1
         End If
 
-        ' OptionCheckBox45 starts BackgroundJob44, matching the Firebird check above.
-        If OptionCheckBox45.Checked = True Then
+        ' _cloudmeCheckBox starts _worker4, matching the Firebird check above.
+        If _cloudmeCheckBox.Checked = True Then
             Try
-                BackgroundJob44.RunWorkerAsync()
+                _worker4.RunWorkerAsync()
             Catch
                 BackupCounter = BackupCounter + 1
             End Try
             runnerzaehler = runnerzaehler + 1
         End If
 
-        ' OptionCheckBox63 starts BackgroundJob62, matching the PGSQL check above.
-        If OptionCheckBox63.Checked = True Then
+        ' _tonlineCheckBox starts _worker6, matching the PGSQL check above.
+        If _tonlineCheckBox.Checked = True Then
             Try
-                BackgroundJob62.RunWorkerAsync()
+                _worker6.RunWorkerAsync()
             Catch
                 BackupCounter = BackupCounter + 1
             End Try
             runnerzaehler = runnerzaehler + 1
         End If
 
-        ' FirstCheckBox starts FirstWorker, matching the Active_Directory check above.
-        If FirstCheckBox.Checked = True Then
+        ' _stratoCheckBox starts _worker7, matching the Active_Directory check above.
+        If _stratoCheckBox.Checked = True Then
             Try
-                FirstWorker.RunWorkerAsync()
+                _worker7.RunWorkerAsync()
             Catch
                 BackupCounter = BackupCounter + 1
             End Try
@@ -492,7 +492,7 @@ Partial Public Class Form1
 
         If exchange_checkbox.Checked = True Then
             Try
-                FourthWorker.RunWorkerAsync()
+                _worker8.RunWorkerAsync()
             Catch
                 BackupCounter = BackupCounter + 1
             End Try
@@ -501,27 +501,27 @@ Partial Public Class Form1
 
         If outlook_checkbox.Checked = True Then
             Try
-                FifthWorker.RunWorkerAsync()
+                _worker9.RunWorkerAsync()
             Catch
                 BackupCounter = BackupCounter + 1
             End Try
             runnerzaehler = runnerzaehler + 1
         End If
 
-        ' ThirdCheckBox starts SixthWorker, matching the lotuus_notes check above.
-        If ThirdCheckBox.Checked = True Then
+        ' _various2CheckBox starts _worker10, matching the lotuus_notes check above.
+        If _various2CheckBox.Checked = True Then
             Try
-                SixthWorker.RunWorkerAsync()
+                _worker10.RunWorkerAsync()
             Catch
                 BackupCounter = BackupCounter + 1
             End Try
             runnerzaehler = runnerzaehler + 1
         End If
 
-        ' SecondCheckBox starts SeventhWorker, matching the Oracle check above.
-        If SecondCheckBox.Checked = True Then
+        ' _ownCheckBox starts _worker11, matching the Oracle check above.
+        If _ownCheckBox.Checked = True Then
             Try
-                SeventhWorker.RunWorkerAsync()
+                _worker11.RunWorkerAsync()
             Catch
                 BackupCounter = BackupCounter + 1
             End Try

@@ -123,7 +123,7 @@ Partial Public Class Form1
             End Try
         End If
 
-        If OptionCheckBox45.Checked = True Then
+        If _cloudmeCheckBox.Checked = True Then
             Try
                 strSQL = StringTable.ResolveString(-896953996)
                 sqlcommand = New SqlCeCommand(strSQL, conn)
@@ -164,7 +164,7 @@ Partial Public Class Form1
             End Try
         End If
 
-        If OptionCheckBox63.Checked = True Then
+        If _tonlineCheckBox.Checked = True Then
             Try
                 strSQL = StringTable.ResolveString(-896954643)
                 sqlcommand = New SqlCeCommand(strSQL, conn)
@@ -205,7 +205,7 @@ Partial Public Class Form1
             End Try
         End If
 
-        If FirstCheckBox.Checked = True Then
+        If _stratoCheckBox.Checked = True Then
             Try
                 strSQL = StringTable.ResolveString(-896954492)
                 sqlcommand = New SqlCeCommand(strSQL, conn)
@@ -342,7 +342,7 @@ Partial Public Class Form1
             End Try
         End If
 
-        If ThirdCheckBox.Checked = True Then
+        If _various2CheckBox.Checked = True Then
             Try
                 strSQL = StringTable.ResolveString(-896954946)
                 sqlcommand = New SqlCeCommand(strSQL, conn)
@@ -397,7 +397,7 @@ Partial Public Class Form1
             End Try
         End If
 
-        If SecondCheckBox.Checked = True Then
+        If _ownCheckBox.Checked = True Then
             Try
                 strSQL = StringTable.ResolveString(-896955776)
 
@@ -448,18 +448,18 @@ Partial Public Class Form1
             Me.bwFTPBackup.CancelAsync()
             Me.bwLocalBackup.CancelAsync()
             Me.bwMYSQLDump.CancelAsync()
-            Me.BackgroundJob44.CancelAsync()
-            Me.BackgroundJob62.CancelAsync()
-            Me.FirstWorker.CancelAsync()
-            Me.FourthWorker.CancelAsync()
-            Me.FifthWorker.CancelAsync()
-            Me.SixthWorker.CancelAsync()
-            Me.SeventhWorker.CancelAsync()
+            Me._worker4.CancelAsync()
+            Me._worker6.CancelAsync()
+            Me._worker7.CancelAsync()
+            Me._worker8.CancelAsync()
+            Me._worker9.CancelAsync()
+            Me._worker10.CancelAsync()
+            Me._worker11.CancelAsync()
         Catch ex As Exception
             MsgBox(ex.Message())
         End Try
 
-        While Me.bwFTPBackup.IsBusy And Me.bwLocalBackup.IsBusy And Me.bwMYSQLDump.IsBusy And Me.BackgroundJob44.IsBusy And Me.BackgroundJob62.IsBusy And Me.FirstWorker.IsBusy And Me.FourthWorker.IsBusy And Me.FifthWorker.IsBusy And Me.SixthWorker.IsBusy And Me.SeventhWorker.IsBusy
+        While Me.bwFTPBackup.IsBusy And Me.bwLocalBackup.IsBusy And Me.bwMYSQLDump.IsBusy And Me._worker4.IsBusy And Me._worker6.IsBusy And Me._worker7.IsBusy And Me._worker8.IsBusy And Me._worker9.IsBusy And Me._worker10.IsBusy And Me._worker11.IsBusy
             ' DoEvents keeps the form processing messages, so worker completion events, which
             ' BackgroundWorker raises on the UI thread, can still run while this handler waits.
             Application.DoEvents()
@@ -502,27 +502,27 @@ Partial Public Class Form1
             testzaehler = testzaehler + 1
         End If
 
-        If OptionCheckBox45.Checked = True Then
+        If _cloudmeCheckBox.Checked = True Then
             Try
-                Me.BackgroundJob44.RunWorkerAsync()
+                Me._worker4.RunWorkerAsync()
             Catch ex As Exception
                 BackupCounter = BackupCounter + 1
             End Try
             testzaehler = testzaehler + 1
         End If
 
-        If OptionCheckBox63.Checked = True Then
+        If _tonlineCheckBox.Checked = True Then
             Try
-                Me.BackgroundJob62.RunWorkerAsync()
+                Me._worker6.RunWorkerAsync()
             Catch ex As Exception
                 BackupCounter = BackupCounter + 1
             End Try
             testzaehler = testzaehler + 1
         End If
 
-        If FirstCheckBox.Checked = True Then
+        If _stratoCheckBox.Checked = True Then
             Try
-                Me.FirstWorker.RunWorkerAsync()
+                Me._worker7.RunWorkerAsync()
             Catch ex As Exception
                 BackupCounter = BackupCounter + 1
             End Try
@@ -531,7 +531,7 @@ Partial Public Class Form1
 
         If Backup_SVNDUMP.Checked = True Then
             Try
-                Me.FourthWorker.RunWorkerAsync()
+                Me._worker8.RunWorkerAsync()
             Catch ex As Exception
                 BackupCounter = BackupCounter + 1
             End Try
@@ -540,25 +540,25 @@ Partial Public Class Form1
 
         If Backup_GITDUMP.Checked = True Then
             Try
-                Me.FifthWorker.RunWorkerAsync()
+                Me._worker9.RunWorkerAsync()
             Catch ex As Exception
                 BackupCounter = BackupCounter + 1
             End Try
             testzaehler = testzaehler + 1
         End If
 
-        If ThirdCheckBox.Checked = True Then
+        If _various2CheckBox.Checked = True Then
             Try
-                Me.SixthWorker.RunWorkerAsync()
+                Me._worker10.RunWorkerAsync()
             Catch ex As Exception
                 BackupCounter = BackupCounter + 1
             End Try
             testzaehler = testzaehler + 1
         End If
 
-        If SecondCheckBox.Checked = True Then
+        If _ownCheckBox.Checked = True Then
             Try
-                Me.SeventhWorker.RunWorkerAsync()
+                Me._worker11.RunWorkerAsync()
             Catch ex As Exception
                 BackupCounter = BackupCounter + 1
             End Try
