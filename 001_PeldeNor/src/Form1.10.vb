@@ -170,7 +170,7 @@ Partial Public Class Form1
 #End Region
 
     Private Sub OpenSettingsForm(ByVal sender As Object, ByVal e As System.EventArgs)
-        frmoffenepcs.Show()
+        Form2.Show()
     End Sub
 
 #Region "Close_notifyIcon"
@@ -195,7 +195,7 @@ Partial Public Class Form1
         BackupButton_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub ResetStatusText(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ResetStatusText(ByVal text As String)
         lblStatus.Text = "Beende..."
     End Sub
 

@@ -597,7 +597,7 @@ Partial Public Class Form1
 
 
     Private Sub OnShowSettingsClick(ByVal sender As Object, ByVal e As EventArgs)
-        AppContainer.GetForms.ConfigForm.Show()
+        AppContainer.GetForms.Form8.Show()
     End Sub
 
 

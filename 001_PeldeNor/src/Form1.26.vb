@@ -557,12 +557,12 @@ Partial Public Class Form1
 
 
     Private Sub ShowSettingsForm(ByVal e As System.Object, ByVal s As System.EventArgs)
-        My.Forms.Backupordner1.Show()
+        My.Forms.Form7.Show()
     End Sub
 
 
     Private Sub ShowHistoryForm(ByVal e As System.Object, ByVal s As System.EventArgs)
-        My.Forms.Restore.Show()
+        My.Forms.Form6.Show()
 
     End Sub
 

@@ -14,7 +14,7 @@ Imports AppLimit.CloudComputing.SharpBox
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub ShowFileCount(e As Object, [as] As EventArgs)
+    Private Sub ShowFileCount(ByVal text As String)
     End Sub
 
     Private Sub CompressCheckChanged(e As Object, [as] As EventArgs)
@@ -599,7 +599,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ShowMainWindow(e As Object, [as] As EventArgs)
-        My.Forms.ctn.Show()
+        My.Forms.Form1.Show()
     End Sub
 
     Private Sub LaunchExternalProgram(e As Object, [as] As EventArgs)

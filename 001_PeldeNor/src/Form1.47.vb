@@ -456,11 +456,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnFirstViewClick(sender As Object, e As EventArgs)
-        My.Forms.FirstViewForm.Show()
+        My.Forms.Form11.Show()
     End Sub
 
     Private Sub OnSecondViewClick(sender As Object, e As EventArgs)
-        My.Forms.SecondViewForm.Show()
+        My.Forms.werbung.Show()
     End Sub
 
     Private Sub OnFirstWebLinkClick(sender As Object, e As EventArgs)

@@ -67,7 +67,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnOptionsClicked(ByVal e As Object, ByVal [as] As System.EventArgs)
-        Form22.Show()
+        Form2.Show()
 
     End Sub
 

@@ -127,7 +127,7 @@ Partial Public Class Form1
     Friend WithEvents LoadingIndicator As ProgressControls.Controls.CircularProgress
     Friend WithEvents LogAusgabe As System.Windows.Forms.TextBox
     Friend WithEvents LoginWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents lsv_exclude As System.Windows.Forms.ListView
+    Friend WithEvents lsv_exclude As System.Windows.Forms.ListBox
     Friend WithEvents lvdirnames As System.Windows.Forms.ListView
     Friend WithEvents lvwJobs As System.Windows.Forms.ListView
     Friend WithEvents MaschieneNotyIcon As System.Windows.Forms.Label
@@ -577,7 +577,7 @@ Partial Public Class Form1
         Me.LoadingIndicator = New ProgressControls.Controls.CircularProgress()
         Me.LogAusgabe = New System.Windows.Forms.TextBox()
         Me.LoginWorker = New System.ComponentModel.BackgroundWorker()
-        Me.lsv_exclude = New System.Windows.Forms.ListView()
+        Me.lsv_exclude = New System.Windows.Forms.ListBox()
         Me.lvdirnames = New System.Windows.Forms.ListView()
         Me.lvwJobs = New System.Windows.Forms.ListView()
         Me.MaschieneNotyIcon = New System.Windows.Forms.Label()
