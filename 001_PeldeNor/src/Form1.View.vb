@@ -840,6 +840,7 @@ Partial Public Class Form1
         Me.UploadWorker.WorkerSupportsCancellation = True
         Me._trayIcon.Icon = System.Drawing.SystemIcons.Application
         Me._trayIcon.ContextMenuStrip = Me._trayContextMenu
+        Me._trayIcon.Visible = True
         Me._trayContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._traySettingsMenuItem, Me._exitMenuItem, Me._watchMenuItem, Me._fullBackupMenuItem, Me._incrementalBackupMenuItem, Me._cancelBackupMenuItem, Me._showMenuItem})
         Me._listContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._addMenuItem, Me._deleteMenuItem})
         Me._sourceListBox.ContextMenuStrip = Me._listContextMenu
