@@ -223,22 +223,22 @@ Partial Public Class Form1
                         Dim compressor As New FileEncryptor()
                         If cb_logic_nicht_komprimierte_daten_value Then
 
-                            compressor.EncryptFile(filename, flocal, date_directory_value, EncryptionMode.Rijndael, 4096)
+                            compressor.EncryptFile(filename, flocal, date_directory_value, FileEncryptor.EncryptionMode.Rijndael, 4096)
                         End If
 
                         If cb_logic_schlecht_komprimierte_daten_value Then
 
-                            compressor.EncryptFile(filename, flocal, date_directory_value, EncryptionMode.DES, 4096)
+                            compressor.EncryptFile(filename, flocal, date_directory_value, FileEncryptor.EncryptionMode.DES, 4096)
                         End If
 
                         If cb_logic_gut_komprimierte_daten_value Then
 
-                            compressor.EncryptFile(filename, flocal, date_directory_value, EncryptionMode.RC2, 4096)
+                            compressor.EncryptFile(filename, flocal, date_directory_value, FileEncryptor.EncryptionMode.RC2, 4096)
                         End If
 
                         If cb_logic_sehr_gut_komprimierte_daten_value Then
 
-                            compressor.EncryptFile(filename, flocal, date_directory_value, EncryptionMode.TripleDES, 4096)
+                            compressor.EncryptFile(filename, flocal, date_directory_value, FileEncryptor.EncryptionMode.TripleDES, 4096)
                         End If
                         Application.DoEvents()
                     Else
@@ -336,22 +336,22 @@ Partial Public Class Form1
                         Dim awz As New FileEncryptor()
                         If cb_logic_nicht_komprimierte_daten_value Then
 
-                            awz.EncryptFile(flocal_zwischengeparkt, flocal, date_directory_value, EncryptionMode.Rijndael, 4096)
+                            awz.EncryptFile(flocal_zwischengeparkt, flocal, date_directory_value, FileEncryptor.EncryptionMode.Rijndael, 4096)
                         End If
 
                         If cb_logic_schlecht_komprimierte_daten_value Then
 
-                            awz.EncryptFile(flocal_zwischengeparkt, flocal, date_directory_value, EncryptionMode.DES, 4096)
+                            awz.EncryptFile(flocal_zwischengeparkt, flocal, date_directory_value, FileEncryptor.EncryptionMode.DES, 4096)
                         End If
 
                         If cb_logic_gut_komprimierte_daten_value Then
 
-                            awz.EncryptFile(flocal_zwischengeparkt, flocal, date_directory_value, EncryptionMode.RC2, 4096)
+                            awz.EncryptFile(flocal_zwischengeparkt, flocal, date_directory_value, FileEncryptor.EncryptionMode.RC2, 4096)
                         End If
 
                         If cb_logic_sehr_gut_komprimierte_daten_value Then
 
-                            awz.EncryptFile(flocal_zwischengeparkt, flocal, date_directory_value, EncryptionMode.TripleDES, 4096)
+                            awz.EncryptFile(flocal_zwischengeparkt, flocal, date_directory_value, FileEncryptor.EncryptionMode.TripleDES, 4096)
                         End If
                         Application.DoEvents()
                     Else
