@@ -76,5 +76,4 @@ Partial Class Form2
     Friend WithEvents _label28 As System.Windows.Forms.Label
     Friend WithEvents _label29 As System.Windows.Forms.Label
     Friend WithEvents _stratoCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _tabPage6 As System.Windows.Forms.TabPage
 End Class

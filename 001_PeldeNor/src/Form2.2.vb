@@ -26,8 +26,8 @@ Partial Public Class Form2
 
             ' Both lists are cleared before they are filled, so loading the form again does not
             ' add a second copy of the entries.
-            GetComboBox1.Items.Clear()
-            GetComboBox2.Items.Clear()
+            ComboBox1.Items.Clear()
+            ComboBox2.Items.Clear()
             sql = StringResolver.ResolveString(-896992333)
 
 
@@ -43,12 +43,12 @@ Partial Public Class Form2
                 Else
                     ' One column feeds both lists, and a NULL adds no entry to either, so the two
                     ' combo boxes end up with the same items.
-                    GetComboBox1.Items.Add(CStr(dr.Item(StringResolver.ResolveString(-896928025))))
+                    ComboBox1.Items.Add(CStr(dr.Item(StringResolver.ResolveString(-896928025))))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928025)))) Then
                 Else
-                    GetComboBox2.Items.Add(CStr(dr.Item(StringResolver.ResolveString(-896928025))))
+                    ComboBox2.Items.Add(CStr(dr.Item(StringResolver.ResolveString(-896928025))))
 
 
                 End If
@@ -75,17 +75,17 @@ Partial Public Class Form2
                 Else
                     ' The reader returns an Object, which Visual Basic's implicit conversion turns
                     ' into a String for Text.
-                    GetTextBox19.Text = dr.Item(StringResolver.ResolveString(-896935130))
+                    TextBox19.Text = dr.Item(StringResolver.ResolveString(-896935130))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    GetTextBox20.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    TextBox20.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928010)))) Then
                 Else
-                    GetTextBox21.Text = dr.Item(StringResolver.ResolveString(-896928010))
+                    TextBox21.Text = dr.Item(StringResolver.ResolveString(-896928010))
 
                 End If
 
@@ -106,18 +106,18 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935130)))) Then
                 Else
-                    GetTextBox17.Text = dr.Item(StringResolver.ResolveString(-896935130))
+                    TextBox17.Text = dr.Item(StringResolver.ResolveString(-896935130))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    GetTextBox18.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    TextBox18.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928010)))) Then
                 Else
                     ' The first section filled this list before this line runs, so the stored text
                     ' can match one of its entries. If the first section failed, the list is empty
                     ' here.
-                    GetComboBox2.Text = dr.Item(StringResolver.ResolveString(-896928010))
+                    ComboBox2.Text = dr.Item(StringResolver.ResolveString(-896928010))
 
                 End If
 
@@ -136,17 +136,17 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935130)))) Then
                 Else
-                    GetTextBox15.Text = dr.Item(StringResolver.ResolveString(-896935130))
+                    TextBox15.Text = dr.Item(StringResolver.ResolveString(-896935130))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    GetTextBox16.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    TextBox16.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928010)))) Then
                 Else
-                    ' As with GetComboBox2, the list was filled in the first section, so the
+                    ' As with ComboBox2, the list was filled in the first section, so the
                     ' stored text can match an entry.
-                    GetComboBox1.Text = dr.Item(StringResolver.ResolveString(-896928010))
+                    ComboBox1.Text = dr.Item(StringResolver.ResolveString(-896928010))
 
                 End If
 
@@ -166,11 +166,11 @@ Partial Public Class Form2
                 'read data from each row...
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935130)))) Then
                 Else
-                    GetTextBox13.Text = dr.Item(StringResolver.ResolveString(-896935130))
+                    TextBox13.Text = dr.Item(StringResolver.ResolveString(-896935130))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    GetTextBox14.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    TextBox14.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
 
             Loop
@@ -188,11 +188,11 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935130)))) Then
                 Else
-                    GetTextBox11.Text = dr.Item(StringResolver.ResolveString(-896935130))
+                    TextBox11.Text = dr.Item(StringResolver.ResolveString(-896935130))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    GetTextBox12.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    TextBox12.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
 
             Loop
@@ -209,11 +209,11 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935130)))) Then
                 Else
-                    TextBoxControl10.Text = dr.Item(StringResolver.ResolveString(-896935130))
+                    _textBox9.Text = dr.Item(StringResolver.ResolveString(-896935130))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    TextBoxControl02.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    _textBox10.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
 
             Loop
@@ -229,11 +229,11 @@ Partial Public Class Form2
                 'read data from each row...
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935130)))) Then
                 Else
-                    TextBoxControl08.Text = dr.Item(StringResolver.ResolveString(-896935130))
+                    _textBox7.Text = dr.Item(StringResolver.ResolveString(-896935130))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    TextBoxControl09.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    _textBox8.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
 
             Loop
@@ -252,23 +252,23 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935117)))) Then
                 Else
-                    TextBoxControl05.Text = dr.Item(StringResolver.ResolveString(-896935117))
+                    _textBox5.Text = dr.Item(StringResolver.ResolveString(-896935117))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935130)))) Then
                 Else
-                    TextBoxControl04.Text = dr.Item(StringResolver.ResolveString(-896935130))
+                    _textBox4.Text = dr.Item(StringResolver.ResolveString(-896935130))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    TextBoxControl03.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    _textBox3.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935081)))) Then
                 Else
-                    TextBoxControl11.Text = dr.Item(StringResolver.ResolveString(-896935081))
+                    _textBox2.Text = dr.Item(StringResolver.ResolveString(-896935081))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935089)))) Then
                 Else
-                    TextBoxControl01.Text = dr.Item(StringResolver.ResolveString(-896935089))
+                    _textBox1.Text = dr.Item(StringResolver.ResolveString(-896935089))
                 End If
 
             Loop
@@ -287,7 +287,7 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896935089)))) Then
                 Else
-                    TextBoxControl06.Text = dr.Item(StringResolver.ResolveString(-896935089))
+                    _textBox6.Text = dr.Item(StringResolver.ResolveString(-896935089))
                 End If
 
             Loop
@@ -316,7 +316,7 @@ Partial Public Class Form2
                     ' The value goes through implicit conversion. A number the control does not
                     ' accept raises an exception, which ends this section with a message box and
                     ' leaves the control unchanged.
-                    NumericInputControl01.Value = dr.Item(StringResolver.ResolveString(-896926694))
+                    _numericUpDown1.Value = dr.Item(StringResolver.ResolveString(-896926694))
                 End If
 
 
@@ -343,7 +343,7 @@ Partial Public Class Form2
                     ' Checked gets the column value through Visual Basic's conversion to Boolean.
                     ' A bit column maps directly; for a numeric column, zero gives False and any
                     ' other number gives True.
-                    CheckBoxControl10.Checked = dr.Item(StringResolver.ResolveString(-896926663))
+                    _checkBox2.Checked = dr.Item(StringResolver.ResolveString(-896926663))
                 End If
 
 
@@ -368,7 +368,7 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896926605)))) Then
                 Else
-                    CheckBoxControl11.Checked = dr.Item(StringResolver.ResolveString(-896926605))
+                    _checkBox3.Checked = dr.Item(StringResolver.ResolveString(-896926605))
                 End If
 
 
@@ -395,83 +395,83 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928552)))) Then
                 Else
-                    CheckBoxControl03.Checked = dr.Item(StringResolver.ResolveString(-896928552))
+                    _ftpCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896928552))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927975)))) Then
                 Else
-                    CheckBoxControl02.Checked = dr.Item(StringResolver.ResolveString(-896927975))
+                    _localCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896927975))
                 End If
 
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928574)))) Then
                 Else
-                    CheckBoxControl01.Checked = dr.Item(StringResolver.ResolveString(-896928574))
+                    _dropboxCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896928574))
                 End If
 
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928713)))) Then
                 Else
-                    CheckBoxControl12.Checked = dr.Item(StringResolver.ResolveString(-896928713))
+                    _cloudMeCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896928713))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928681)))) Then
                 Else
-                    CheckBoxControl13.Checked = dr.Item(StringResolver.ResolveString(-896928681))
+                    _toOnlineCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896928681))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928652)))) Then
                 Else
-                    CheckBoxControl14.Checked = dr.Item(StringResolver.ResolveString(-896928652))
+                    _stratoCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896928652))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928645)))) Then
                 Else
-                    GetCb1und1.Checked = dr.Item(StringResolver.ResolveString(-896928645))
+                    cb1und1.Checked = dr.Item(StringResolver.ResolveString(-896928645))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928502)))) Then
                 Else
-                    GetCbverschiedene1.Checked = dr.Item(StringResolver.ResolveString(-896928502))
+                    cbverschiedene1.Checked = dr.Item(StringResolver.ResolveString(-896928502))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928418)))) Then
                 Else
-                    GetCbverschiedene2.Checked = dr.Item(StringResolver.ResolveString(-896928418))
+                    cbverschiedene2.Checked = dr.Item(StringResolver.ResolveString(-896928418))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928414)))) Then
                 Else
-                    GetCbeigener.Checked = dr.Item(StringResolver.ResolveString(-896928414))
+                    cbeigener.Checked = dr.Item(StringResolver.ResolveString(-896928414))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927987)))) Then
                 Else
-                    TextBoxControl07.Text = dr.Item(StringResolver.ResolveString(-896927987))
+                    _passwordTextBox.Text = dr.Item(StringResolver.ResolveString(-896927987))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927950)))) Then
                 Else
-                    CheckBoxControl04.Checked = dr.Item(StringResolver.ResolveString(-896927950))
+                    _rijndaelCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896927950))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927964)))) Then
                 Else
-                    CheckBoxControl05.Checked = dr.Item(StringResolver.ResolveString(-896927964))
+                    _desCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896927964))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896928537)))) Then
                 Else
-                    CheckBoxControl07.Checked = dr.Item(StringResolver.ResolveString(-896928537))
+                    _rc2CheckBox.Checked = dr.Item(StringResolver.ResolveString(-896928537))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927954)))) Then
                 Else
-                    CheckBoxControl06.Checked = dr.Item(StringResolver.ResolveString(-896927954))
+                    _tripleDesCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896927954))
                 End If
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896927920)))) Then
                 Else
-                    CheckBoxControl08.Checked = dr.Item(StringResolver.ResolveString(-896927920))
+                    _zipCheckBox.Checked = dr.Item(StringResolver.ResolveString(-896927920))
                 End If
 
             Loop
@@ -494,7 +494,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCbftpversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cbftpversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -505,7 +505,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCbdropboxversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cbdropboxversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -516,7 +516,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCblokalversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cblokalversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -527,7 +527,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCbcloudmeversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cbcloudmeversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -538,7 +538,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCbtonlineversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cbtonlineversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -549,7 +549,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCbstratoversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cbstratoversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -560,7 +560,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCb1u1version.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cb1u1version.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -571,7 +571,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCbverschiedene1version.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cbverschiedene1version.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -582,7 +582,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCbverschiedene2version.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cbverschiedene2version.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -593,7 +593,7 @@ Partial Public Class Form2
             Do While dr.Read()
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896925837)))) Then
                 Else
-                    GetCbeigenerversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
+                    cbeigenerversion.Checked = dr.Item(StringResolver.ResolveString(-896925837))
                 End If
             Loop
 
@@ -615,7 +615,7 @@ Partial Public Class Form2
 
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896992265)))) Then
                 Else
-                    GetCheckBox4.Checked = dr.Item(StringResolver.ResolveString(-896992265))
+                    CheckBox4.Checked = dr.Item(StringResolver.ResolveString(-896992265))
                 End If
 
             Loop
@@ -640,27 +640,27 @@ Partial Public Class Form2
                 Else
                     ' Both notification switches and their four text fields come from one row. A
                     ' failure partway through leaves the later fields as they were.
-                    GetCbemail.Checked = dr.Item(StringResolver.ResolveString(-896932581))
+                    cbemail.Checked = dr.Item(StringResolver.ResolveString(-896932581))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896932552)))) Then
                 Else
-                    GetCbsms.Checked = dr.Item(StringResolver.ResolveString(-896932552))
+                    cbsms.Checked = dr.Item(StringResolver.ResolveString(-896932552))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896932593)))) Then
                 Else
-                    GetTbemail.Text = dr.Item(StringResolver.ResolveString(-896932593))
+                    emailTextBox.Text = dr.Item(StringResolver.ResolveString(-896932593))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896932574)))) Then
                 Else
-                    GetTextBox22.Text = dr.Item(StringResolver.ResolveString(-896932574))
+                    smsNumberTextBox.Text = dr.Item(StringResolver.ResolveString(-896932574))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896932526)))) Then
                 Else
-                    GetTbsmsbenutzer.Text = dr.Item(StringResolver.ResolveString(-896932526))
+                    smsUserTextBox.Text = dr.Item(StringResolver.ResolveString(-896932526))
                 End If
                 If (IsDBNull(dr.Item(StringResolver.ResolveString(-896932532)))) Then
                 Else
-                    GetTbsmspasswort.Text = dr.Item(StringResolver.ResolveString(-896932532))
+                    smsPasswordTextBox.Text = dr.Item(StringResolver.ResolveString(-896932532))
                 End If
 
             Loop
@@ -704,156 +704,156 @@ Partial Public Class Form2
         ' control left out of one branch keeps its caption from before Load in that language.
         If code = 1 Then
             Me.Text = StringResolver.ResolveString(-896975490)
-            LabelControl01.Text = StringResolver.ResolveString(-896976226)
-            LabelControl05.Text = StringResolver.ResolveString(-896976202)
-            LabelControl06.Text = StringResolver.ResolveString(-896976218)
+            _label1.Text = StringResolver.ResolveString(-896976226)
+            _label5.Text = StringResolver.ResolveString(-896976202)
+            _label4.Text = StringResolver.ResolveString(-896976218)
             ' Within a branch, all the versioning check boxes get the same resolved string. The
-            ' labels that share LabelControl05's string, and those that share LabelControl06's,
+            ' labels that share _label5's string, and those that share _label4's,
             ' follow the same rule.
-            GetCbftpversion.Text = StringResolver.ResolveString(-896976170)
-            LabelControl08.Text = StringResolver.ResolveString(-896976191)
-            LabelControl16.Text = StringResolver.ResolveString(-896976138)
-            LabelControl15.Text = StringResolver.ResolveString(-896976156)
-            GetCbdropboxversion.Text = StringResolver.ResolveString(-896976170)
-            ' This caption uses the same resolved string in both branches, as do TabPageControl03,
-            ' GetLabel40 and GetLabel41.
-            ButtonControl02.Text = StringResolver.ResolveString(-896976150)
-            TabPageControl03.Text = StringResolver.ResolveString(-896975453)
-            LabelControl07.Text = StringResolver.ResolveString(-896976369)
-            LabelControl09.Text = StringResolver.ResolveString(-896976191)
-            GetCblokalversion.Text = StringResolver.ResolveString(-896976170)
-            LabelControl28.Text = StringResolver.ResolveString(-896976202)
-            LabelControl29.Text = StringResolver.ResolveString(-896976218)
-            GetCbcloudmeversion.Text = StringResolver.ResolveString(-896976170)
-            LabelControl30.Text = StringResolver.ResolveString(-896976202)
-            LabelControl31.Text = StringResolver.ResolveString(-896976218)
-            GetCbtonlineversion.Text = StringResolver.ResolveString(-896976170)
-            GetLabel30.Text = StringResolver.ResolveString(-896976202)
-            GetLabel31.Text = StringResolver.ResolveString(-896976218)
-            GetCbstratoversion.Text = StringResolver.ResolveString(-896976170)
-            GetLabel32.Text = StringResolver.ResolveString(-896976202)
-            GetLabel33.Text = StringResolver.ResolveString(-896976218)
-            GetCb1u1version.Text = StringResolver.ResolveString(-896976170)
-            ' In each branch this tab title and GetCbverschiedene1 use the same string. The same
-            ' pairing holds for GetTabPage9 with GetCbverschiedene2, and GetTabPage10 with
-            ' GetCbeigener.
-            GetTabPage8.Text = StringResolver.ResolveString(-896974852)
-            GetLabel34.Text = StringResolver.ResolveString(-896976202)
-            GetLabel35.Text = StringResolver.ResolveString(-896976218)
-            GetCbverschiedene1version.Text = StringResolver.ResolveString(-896976170)
-            GetLabel40.Text = StringResolver.ResolveString(-896976333)
-            GetButton5.Text = StringResolver.ResolveString(-896976352)
-            GetLabel43.Text = StringResolver.ResolveString(-896976307)
-            GetTabPage9.Text = StringResolver.ResolveString(-896974865)
-            GetLabel36.Text = StringResolver.ResolveString(-896976202)
-            GetLabel37.Text = StringResolver.ResolveString(-896976218)
-            GetCbverschiedene2version.Text = StringResolver.ResolveString(-896976170)
-            GetLabel41.Text = StringResolver.ResolveString(-896976333)
-            GetButton6.Text = StringResolver.ResolveString(-896976352)
-            GetTabPage10.Text = StringResolver.ResolveString(-896975074)
-            GetLabel38.Text = StringResolver.ResolveString(-896976202)
-            GetLabel39.Text = StringResolver.ResolveString(-896976218)
-            GetCbeigenerversion.Text = StringResolver.ResolveString(-896976170)
-            LabelControl24.Text = StringResolver.ResolveString(-896976078)
-            GroupBoxControl01.Text = StringResolver.ResolveString(-896976093)
-            LabelControl17.Text = StringResolver.ResolveString(-896976218)
-            CheckBoxControl02.Text = StringResolver.ResolveString(-896976063)
-            LabelControl19.Text = StringResolver.ResolveString(-896976013)
-            LabelControl20.Text = StringResolver.ResolveString(-896976747)
-            GroupBoxControl02.Text = StringResolver.ResolveString(-896976742)
-            CheckBoxControl08.Text = StringResolver.ResolveString(-896976720)
-            ButtonControl03.Text = StringResolver.ResolveString(-896976653)
-            ButtonControl04.Text = StringResolver.ResolveString(-896976660)
-            GroupBoxControl04.Text = StringResolver.ResolveString(-896976886)
-            LabelControl25.Text = StringResolver.ResolveString(-896976818)
-            LabelControl26.Text = StringResolver.ResolveString(-896976796)
-            GroupBoxControl05.Text = StringResolver.ResolveString(-896977207)
-            CheckBoxControl09.Text = StringResolver.ResolveString(-896977180)
-            CheckBoxControl10.Text = StringResolver.ResolveString(-896977395)
-            CheckBoxControl11.Text = StringResolver.ResolveString(-896977364)
-            GetCheckBox4.Text = StringResolver.ResolveString(-896977318)
-            GetGroupBox7.Text = StringResolver.ResolveString(-896977310)
-            GetLabel48.Text = StringResolver.ResolveString(-896977017)
-            GetLabel49.Text = StringResolver.ResolveString(-896977013)
-            GetLabel50.Text = StringResolver.ResolveString(-896976968)
-            ButtonControl01.Text = StringResolver.ResolveString(-896977040)
+            cbftpversion.Text = StringResolver.ResolveString(-896976170)
+            _label8.Text = StringResolver.ResolveString(-896976191)
+            _label16.Text = StringResolver.ResolveString(-896976138)
+            _label15.Text = StringResolver.ResolveString(-896976156)
+            cbdropboxversion.Text = StringResolver.ResolveString(-896976170)
+            ' This caption uses the same resolved string in both branches, as do _tabPage3,
+            ' Label40 and Label41.
+            _button2.Text = StringResolver.ResolveString(-896976150)
+            _tabPage3.Text = StringResolver.ResolveString(-896975453)
+            _label7.Text = StringResolver.ResolveString(-896976369)
+            _label23.Text = StringResolver.ResolveString(-896976191)
+            cblokalversion.Text = StringResolver.ResolveString(-896976170)
+            _label26.Text = StringResolver.ResolveString(-896976202)
+            _label27.Text = StringResolver.ResolveString(-896976218)
+            cbcloudmeversion.Text = StringResolver.ResolveString(-896976170)
+            _label28.Text = StringResolver.ResolveString(-896976202)
+            _label29.Text = StringResolver.ResolveString(-896976218)
+            cbtonlineversion.Text = StringResolver.ResolveString(-896976170)
+            Label30.Text = StringResolver.ResolveString(-896976202)
+            Label31.Text = StringResolver.ResolveString(-896976218)
+            cbstratoversion.Text = StringResolver.ResolveString(-896976170)
+            Label32.Text = StringResolver.ResolveString(-896976202)
+            Label33.Text = StringResolver.ResolveString(-896976218)
+            cb1u1version.Text = StringResolver.ResolveString(-896976170)
+            ' In each branch this tab title and cbverschiedene1 use the same string. The same
+            ' pairing holds for TabPage9 with cbverschiedene2, and TabPage10 with
+            ' cbeigener.
+            TabPage8.Text = StringResolver.ResolveString(-896974852)
+            Label34.Text = StringResolver.ResolveString(-896976202)
+            Label35.Text = StringResolver.ResolveString(-896976218)
+            cbverschiedene1version.Text = StringResolver.ResolveString(-896976170)
+            Label40.Text = StringResolver.ResolveString(-896976333)
+            Button5.Text = StringResolver.ResolveString(-896976352)
+            Label43.Text = StringResolver.ResolveString(-896976307)
+            TabPage9.Text = StringResolver.ResolveString(-896974865)
+            Label36.Text = StringResolver.ResolveString(-896976202)
+            Label37.Text = StringResolver.ResolveString(-896976218)
+            cbverschiedene2version.Text = StringResolver.ResolveString(-896976170)
+            Label41.Text = StringResolver.ResolveString(-896976333)
+            Button6.Text = StringResolver.ResolveString(-896976352)
+            TabPage10.Text = StringResolver.ResolveString(-896975074)
+            Label38.Text = StringResolver.ResolveString(-896976202)
+            Label39.Text = StringResolver.ResolveString(-896976218)
+            cbeigenerversion.Text = StringResolver.ResolveString(-896976170)
+            _label22.Text = StringResolver.ResolveString(-896976078)
+            _groupBox4.Text = StringResolver.ResolveString(-896976093)
+            _label17.Text = StringResolver.ResolveString(-896976218)
+            _localCheckBox.Text = StringResolver.ResolveString(-896976063)
+            _label19.Text = StringResolver.ResolveString(-896976013)
+            _label20.Text = StringResolver.ResolveString(-896976747)
+            _groupBox1.Text = StringResolver.ResolveString(-896976742)
+            _zipCheckBox.Text = StringResolver.ResolveString(-896976720)
+            _button3.Text = StringResolver.ResolveString(-896976653)
+            _button4.Text = StringResolver.ResolveString(-896976660)
+            _groupBox3.Text = StringResolver.ResolveString(-896976886)
+            _label25.Text = StringResolver.ResolveString(-896976818)
+            _label24.Text = StringResolver.ResolveString(-896976796)
+            _groupBox5.Text = StringResolver.ResolveString(-896977207)
+            _checkBox1.Text = StringResolver.ResolveString(-896977180)
+            _checkBox2.Text = StringResolver.ResolveString(-896977395)
+            _checkBox3.Text = StringResolver.ResolveString(-896977364)
+            CheckBox4.Text = StringResolver.ResolveString(-896977318)
+            GroupBox7.Text = StringResolver.ResolveString(-896977310)
+            Label48.Text = StringResolver.ResolveString(-896977017)
+            Label49.Text = StringResolver.ResolveString(-896977013)
+            Label47.Text = StringResolver.ResolveString(-896976968)
+            _button1.Text = StringResolver.ResolveString(-896977040)
             ' These three check boxes reuse the tab strings, so changing a tab string also changes
             ' the matching check box caption.
-            GetCbverschiedene1.Text = StringResolver.ResolveString(-896974852)
-            GetCbverschiedene2.Text = StringResolver.ResolveString(-896974865)
-            GetCbeigener.Text = StringResolver.ResolveString(-896975074)
+            cbverschiedene1.Text = StringResolver.ResolveString(-896974852)
+            cbverschiedene2.Text = StringResolver.ResolveString(-896974865)
+            cbeigener.Text = StringResolver.ResolveString(-896975074)
         Else
             ' This set applies for any code other than 1. Keep its assignment list parallel to the
             ' one above so that every control gets a caption in both languages.
             Me.Text = StringResolver.ResolveString(-896981207)
-            LabelControl01.Text = StringResolver.ResolveString(-896981132)
-            LabelControl05.Text = StringResolver.ResolveString(-896981143)
-            LabelControl06.Text = StringResolver.ResolveString(-896981883)
-            GetCbftpversion.Text = StringResolver.ResolveString(-896981835)
-            LabelControl08.Text = StringResolver.ResolveString(-896981844)
-            LabelControl16.Text = StringResolver.ResolveString(-896981796)
-            LabelControl15.Text = StringResolver.ResolveString(-896981809)
-            GetCbdropboxversion.Text = StringResolver.ResolveString(-896981835)
-            ButtonControl02.Text = StringResolver.ResolveString(-896976150)
-            TabPageControl03.Text = StringResolver.ResolveString(-896975453)
-            LabelControl07.Text = StringResolver.ResolveString(-896981762)
-            LabelControl09.Text = StringResolver.ResolveString(-896981844)
-            GetCblokalversion.Text = StringResolver.ResolveString(-896981835)
-            LabelControl28.Text = StringResolver.ResolveString(-896981143)
-            LabelControl29.Text = StringResolver.ResolveString(-896981883)
-            GetCbcloudmeversion.Text = StringResolver.ResolveString(-896981835)
-            LabelControl30.Text = StringResolver.ResolveString(-896981143)
-            LabelControl31.Text = StringResolver.ResolveString(-896981883)
-            GetCbtonlineversion.Text = StringResolver.ResolveString(-896981835)
-            GetLabel30.Text = StringResolver.ResolveString(-896981143)
-            GetLabel31.Text = StringResolver.ResolveString(-896981883)
-            GetCbstratoversion.Text = StringResolver.ResolveString(-896981835)
-            GetLabel32.Text = StringResolver.ResolveString(-896981143)
-            GetLabel33.Text = StringResolver.ResolveString(-896981883)
-            GetCb1u1version.Text = StringResolver.ResolveString(-896981835)
-            GetTabPage8.Text = StringResolver.ResolveString(-896981073)
-            GetLabel34.Text = StringResolver.ResolveString(-896981143)
-            GetLabel35.Text = StringResolver.ResolveString(-896981883)
-            GetCbverschiedene1version.Text = StringResolver.ResolveString(-896981835)
-            GetLabel40.Text = StringResolver.ResolveString(-896976333)
-            GetButton5.Text = StringResolver.ResolveString(-896981790)
-            GetLabel43.Text = StringResolver.ResolveString(-896982001)
-            GetTabPage9.Text = StringResolver.ResolveString(-896981051)
-            GetLabel36.Text = StringResolver.ResolveString(-896981143)
-            GetLabel37.Text = StringResolver.ResolveString(-896981883)
-            GetCbverschiedene2version.Text = StringResolver.ResolveString(-896981835)
-            GetLabel41.Text = StringResolver.ResolveString(-896976333)
-            GetButton6.Text = StringResolver.ResolveString(-896981790)
-            GetTabPage10.Text = StringResolver.ResolveString(-896949628)
-            GetLabel38.Text = StringResolver.ResolveString(-896981143)
-            GetLabel39.Text = StringResolver.ResolveString(-896981883)
-            GetCbeigenerversion.Text = StringResolver.ResolveString(-896981835)
-            LabelControl24.Text = StringResolver.ResolveString(-896981757)
-            GroupBoxControl01.Text = StringResolver.ResolveString(-896981709)
-            LabelControl17.Text = StringResolver.ResolveString(-896981883)
-            CheckBoxControl02.Text = StringResolver.ResolveString(-896981672)
-            LabelControl19.Text = StringResolver.ResolveString(-896981643)
-            LabelControl20.Text = StringResolver.ResolveString(-896981662)
-            GroupBoxControl02.Text = StringResolver.ResolveString(-896982372)
-            CheckBoxControl08.Text = StringResolver.ResolveString(-896982348)
-            ButtonControl03.Text = StringResolver.ResolveString(-896982286)
-            ButtonControl04.Text = StringResolver.ResolveString(-896982511)
-            GroupBoxControl04.Text = StringResolver.ResolveString(-896982496)
-            LabelControl25.Text = StringResolver.ResolveString(-896982430)
-            LabelControl26.Text = StringResolver.ResolveString(-896982120)
-            GroupBoxControl05.Text = StringResolver.ResolveString(-896983025)
-            CheckBoxControl09.Text = StringResolver.ResolveString(-896982982)
-            CheckBoxControl10.Text = StringResolver.ResolveString(-896982976)
-            CheckBoxControl11.Text = StringResolver.ResolveString(-896982935)
-            GetCheckBox4.Text = StringResolver.ResolveString(-896982655)
-            GetGroupBox7.Text = StringResolver.ResolveString(-896982573)
-            GetLabel48.Text = StringResolver.ResolveString(-896982541)
-            GetLabel49.Text = StringResolver.ResolveString(-896982557)
-            GetLabel50.Text = StringResolver.ResolveString(-896982768)
-            ButtonControl01.Text = StringResolver.ResolveString(-896983351)
-            GetCbverschiedene1.Text = StringResolver.ResolveString(-896981073)
-            GetCbverschiedene2.Text = StringResolver.ResolveString(-896981051)
-            GetCbeigener.Text = StringResolver.ResolveString(-896949628)
+            _label1.Text = StringResolver.ResolveString(-896981132)
+            _label5.Text = StringResolver.ResolveString(-896981143)
+            _label4.Text = StringResolver.ResolveString(-896981883)
+            cbftpversion.Text = StringResolver.ResolveString(-896981835)
+            _label8.Text = StringResolver.ResolveString(-896981844)
+            _label16.Text = StringResolver.ResolveString(-896981796)
+            _label15.Text = StringResolver.ResolveString(-896981809)
+            cbdropboxversion.Text = StringResolver.ResolveString(-896981835)
+            _button2.Text = StringResolver.ResolveString(-896976150)
+            _tabPage3.Text = StringResolver.ResolveString(-896975453)
+            _label7.Text = StringResolver.ResolveString(-896981762)
+            _label23.Text = StringResolver.ResolveString(-896981844)
+            cblokalversion.Text = StringResolver.ResolveString(-896981835)
+            _label26.Text = StringResolver.ResolveString(-896981143)
+            _label27.Text = StringResolver.ResolveString(-896981883)
+            cbcloudmeversion.Text = StringResolver.ResolveString(-896981835)
+            _label28.Text = StringResolver.ResolveString(-896981143)
+            _label29.Text = StringResolver.ResolveString(-896981883)
+            cbtonlineversion.Text = StringResolver.ResolveString(-896981835)
+            Label30.Text = StringResolver.ResolveString(-896981143)
+            Label31.Text = StringResolver.ResolveString(-896981883)
+            cbstratoversion.Text = StringResolver.ResolveString(-896981835)
+            Label32.Text = StringResolver.ResolveString(-896981143)
+            Label33.Text = StringResolver.ResolveString(-896981883)
+            cb1u1version.Text = StringResolver.ResolveString(-896981835)
+            TabPage8.Text = StringResolver.ResolveString(-896981073)
+            Label34.Text = StringResolver.ResolveString(-896981143)
+            Label35.Text = StringResolver.ResolveString(-896981883)
+            cbverschiedene1version.Text = StringResolver.ResolveString(-896981835)
+            Label40.Text = StringResolver.ResolveString(-896976333)
+            Button5.Text = StringResolver.ResolveString(-896981790)
+            Label43.Text = StringResolver.ResolveString(-896982001)
+            TabPage9.Text = StringResolver.ResolveString(-896981051)
+            Label36.Text = StringResolver.ResolveString(-896981143)
+            Label37.Text = StringResolver.ResolveString(-896981883)
+            cbverschiedene2version.Text = StringResolver.ResolveString(-896981835)
+            Label41.Text = StringResolver.ResolveString(-896976333)
+            Button6.Text = StringResolver.ResolveString(-896981790)
+            TabPage10.Text = StringResolver.ResolveString(-896949628)
+            Label38.Text = StringResolver.ResolveString(-896981143)
+            Label39.Text = StringResolver.ResolveString(-896981883)
+            cbeigenerversion.Text = StringResolver.ResolveString(-896981835)
+            _label22.Text = StringResolver.ResolveString(-896981757)
+            _groupBox4.Text = StringResolver.ResolveString(-896981709)
+            _label17.Text = StringResolver.ResolveString(-896981883)
+            _localCheckBox.Text = StringResolver.ResolveString(-896981672)
+            _label19.Text = StringResolver.ResolveString(-896981643)
+            _label20.Text = StringResolver.ResolveString(-896981662)
+            _groupBox1.Text = StringResolver.ResolveString(-896982372)
+            _zipCheckBox.Text = StringResolver.ResolveString(-896982348)
+            _button3.Text = StringResolver.ResolveString(-896982286)
+            _button4.Text = StringResolver.ResolveString(-896982511)
+            _groupBox3.Text = StringResolver.ResolveString(-896982496)
+            _label25.Text = StringResolver.ResolveString(-896982430)
+            _label24.Text = StringResolver.ResolveString(-896982120)
+            _groupBox5.Text = StringResolver.ResolveString(-896983025)
+            _checkBox1.Text = StringResolver.ResolveString(-896982982)
+            _checkBox2.Text = StringResolver.ResolveString(-896982976)
+            _checkBox3.Text = StringResolver.ResolveString(-896982935)
+            CheckBox4.Text = StringResolver.ResolveString(-896982655)
+            GroupBox7.Text = StringResolver.ResolveString(-896982573)
+            Label48.Text = StringResolver.ResolveString(-896982541)
+            Label49.Text = StringResolver.ResolveString(-896982557)
+            Label47.Text = StringResolver.ResolveString(-896982768)
+            _button1.Text = StringResolver.ResolveString(-896983351)
+            cbverschiedene1.Text = StringResolver.ResolveString(-896981073)
+            cbverschiedene2.Text = StringResolver.ResolveString(-896981051)
+            cbeigener.Text = StringResolver.ResolveString(-896949628)
         End If
 
     End Sub

@@ -39,37 +39,37 @@ Partial Public Class Form2
     ''' no loop.
     ''' </summary>
     Private Sub OnOptionOneChecked(sender As Object, e As EventArgs)
-        If Ohne_SQL_beim_Umkopieren.Checked = True Then
-            CheckBoxControl05.Checked = False
-            CheckBoxControl07.Checked = False
-            CheckBoxControl06.Checked = False
+        If _rijndaelCheckBox.Checked = True Then
+            _desCheckBox.Checked = False
+            _rc2CheckBox.Checked = False
+            _tripleDesCheckBox.Checked = False
         End If
 
     End Sub
 
     Private Sub OnOptionTwoChecked(sender As Object, e As EventArgs)
-        If CheckBoxControl05.Checked = True Then
-            Ohne_SQL_beim_Umkopieren.Checked = False
-            CheckBoxControl07.Checked = False
-            CheckBoxControl06.Checked = False
+        If _desCheckBox.Checked = True Then
+            _rijndaelCheckBox.Checked = False
+            _rc2CheckBox.Checked = False
+            _tripleDesCheckBox.Checked = False
         End If
 
     End Sub
 
     Private Sub OnOptionThreeChecked(sender As Object, e As EventArgs)
-        If CheckBoxControl07.Checked = True Then
-            Ohne_SQL_beim_Umkopieren.Checked = False
-            CheckBoxControl05.Checked = False
-            CheckBoxControl06.Checked = False
+        If _rc2CheckBox.Checked = True Then
+            _rijndaelCheckBox.Checked = False
+            _desCheckBox.Checked = False
+            _tripleDesCheckBox.Checked = False
         End If
 
     End Sub
 
     Private Sub OnOptionFourChecked(sender As Object, e As EventArgs)
-        If CheckBoxControl06.Checked = True Then
-            Ohne_SQL_beim_Umkopieren.Checked = False
-            CheckBoxControl07.Checked = False
-            CheckBoxControl05.Checked = False
+        If _tripleDesCheckBox.Checked = True Then
+            _rijndaelCheckBox.Checked = False
+            _rc2CheckBox.Checked = False
+            _desCheckBox.Checked = False
         End If
 
     End Sub
@@ -179,7 +179,7 @@ Partial Public Class Form2
 
         ' CType of a checked Boolean to Integer gives -1 in VB, so this sum runs from 0 to -3; two
         ' checked boxes give -2. Only the comparison with zero below matters.
-        verschlüsselt = CType(CheckBoxControl02.Checked, Integer) + CType(SecondModeCheckBox.Checked, Integer) + CType(CheckBoxControl03.Checked, Integer)
+        verschlüsselt = CType(_localCheckBox.Checked, Integer) + CType(_dropboxCheckBox.Checked, Integer) + CType(_ftpCheckBox.Checked, Integer)
 
 
         Dim aDirectories() As String = Directory.GetFiles(sSrcPath)
@@ -189,9 +189,9 @@ Partial Public Class Form2
                 ' Maximum is the file count of the whole source tree, one step per file. If Value
                 ' would pass Maximum it throws, and the empty Catch absorbs that so the file is
                 ' still copied.
-                Form20.ProgressBar1.Value = Form20.ProgressBar1.Value + 1
-                Form20.ProgressLabel1.Text = Form20.ProgressBar1.Value.ToString
-                Form20.Label5.Text = CStr(path)
+                Form4.ProgressBar1.Value = Form4.ProgressBar1.Value + 1
+                Form4.lblzahl.Text = Form4.ProgressBar1.Value.ToString
+                Form4.lblname.Text = CStr(path)
 
             Catch ex As Exception
 
@@ -256,7 +256,7 @@ Partial Public Class Form2
                     targetDirectory = sDestPath
 
 
-                    Using zip1 As ZipFile = ZipFile.Read(filename)
+                    Using zip1 As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(filename)
                         Dim e1 As ZipEntry
                         For Each e1 In zip1
                             ' Entries whose resolved path falls outside sDestPath are skipped
@@ -278,7 +278,7 @@ Partial Public Class Form2
             End If
             ' The status label text doubles as the cancel signal. It is checked after every file
             ' and before every subfolder.
-            If Form20.StatusLabel.Text = StringTable.ResolveString(-896936294) Then
+            If Form4.lblstop.Text = StringTable.ResolveString(-896936294) Then
                 Exit Sub
             End If
         Next
@@ -288,7 +288,7 @@ Partial Public Class Form2
             Dim aSubFolders() As String = Directory.GetDirectories(sSrcPath)
 
             For Each subfolder As String In aSubFolders
-                If Form20.StatusLabel.Text = StringTable.ResolveString(-896936294) Then
+                If Form4.lblstop.Text = StringTable.ResolveString(-896936294) Then
                     Exit Sub
                 End If
                 ' This skips the destination itself when it lies inside the source, so the copy
@@ -306,14 +306,14 @@ Partial Public Class Form2
     End Sub
 
     Private Sub BackupWorkerDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        Form20.Show()
+        Form4.Show()
         Try
-            Form20.StatusLabel.Text = StringTable.ResolveString(-896950122)
-            Form20.ProgressBar1.Value = 0
-            Form20.ProgressBar1.Maximum = My.Computer.FileSystem.GetFiles(Textbox_umkopieren1.Text.ToString, FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
-            Form20.ProgressLabel2.Text = Form20.ProgressBar1.Maximum.ToString
+            Form4.lblstop.Text = StringTable.ResolveString(-896950122)
+            Form4.ProgressBar1.Value = 0
+            Form4.ProgressBar1.Maximum = My.Computer.FileSystem.GetFiles(_pathLabel.Text.ToString, FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
+            Form4.lblmax.Text = Form4.ProgressBar1.Maximum.ToString
 
-            Me.CopyFolder(Textbox_umkopieren1.Text.ToString, LabelControl22.Text.ToString, True, True)
+            Me.CopyFolder(_pathLabel.Text.ToString, _pathLabel2.Text.ToString, True, True)
 
         Catch ex As Exception
 
@@ -323,9 +323,9 @@ Partial Public Class Form2
 
         End Try
 
-        ' Keeps Form20 open for two seconds after the copy ends before closing it.
+        ' Keeps Form4 open for two seconds after the copy ends before closing it.
         System.Threading.Thread.Sleep(2000)
-        Form20.Close()
+        Form4.Close()
 
     End Sub
 
@@ -364,32 +364,32 @@ Partial Public Class Form2
             If fbdresult1 = DialogResult.OK Then
                 sigla = fbd1.SelectedPath
 
-                Textbox_umkopieren1.Text = velig
-                LabelControl22.Text = sigla
+                _pathLabel.Text = velig
+                _pathLabel2.Text = sigla
 
                 Application.DoEvents()
 
-                efertig = False
+                Form1.efertig = False
 
-                Form24.Show()
+                Form10.Show()
 
                 Application.DoEvents()
 
-                ' Pumps messages until Form24 sets efertig. eabbruch is then reset so the next run
-                ' is not cancelled at once.
-                While efertig = False
+                ' Pumps messages until Form10 sets Form1.efertig. Form1.eabbruch is then reset so the
+                ' next run is not cancelled at once.
+                While Form1.efertig = False
                     Application.DoEvents()
 
                 End While
 
-                If eabbruch = True Then
+                If Form1.eabbruch = True Then
 
-                    eabbruch = False
+                    Form1.eabbruch = False
 
                     Exit Sub
                 End If
 
-                BackupWorker.RunWorkerAsync()
+                _recodeWorker.RunWorkerAsync()
 
             End If
 
@@ -401,7 +401,7 @@ Partial Public Class Form2
 
         ' The LocalMachine key is tried first. If that throws, for example without write access
         ' there, a message is shown and the CurrentUser key is used.
-        If CheckBoxControl09.Checked = True Then
+        If _checkBox1.Checked = True Then
             Try
                 Autostart(True)
             Catch ex As Exception
@@ -465,7 +465,7 @@ Partial Public Class Form2
 
         Connection.Open()
 
-        If CheckBoxControl10.Checked = True Then
+        If _checkBox2.Checked = True Then
             Try
 
                 ' There is no WHERE clause, so every row of Optionen gets the flag, stored as the
@@ -504,7 +504,7 @@ Partial Public Class Form2
 
         Connection.Open()
 
-        If CheckBoxControl11.Checked = True Then
+        If _checkBox3.Checked = True Then
             Try
 
                 ' As above, every row of Optionen is updated.
@@ -632,8 +632,8 @@ Partial Public Class Form2
 
             ' The lists are refilled from the table, so pairs whose insert failed do not appear.
             ' Both boxes get the same names.
-            GetComboBox1.Items.Clear()
-            GetComboBox2.Items.Clear()
+            ComboBox1.Items.Clear()
+            ComboBox2.Items.Clear()
 
             vor = "Select * from Updateserverliste"
 
@@ -644,11 +644,11 @@ Partial Public Class Form2
             While reader.Read()
 
                 If Not IsDBNull(reader("aaaa")) Then
-                    GetComboBox1.Items.Add(CStr(reader("aaaa")))
+                    ComboBox1.Items.Add(CStr(reader("aaaa")))
                 End If
 
                 If Not IsDBNull(reader("aaaa")) Then
-                    GetComboBox2.Items.Add(CStr(reader("aaaa")))
+                    ComboBox2.Items.Add(CStr(reader("aaaa")))
                 End If
             End While
             reader.Close()
@@ -743,8 +743,8 @@ Partial Public Class Form2
 
         Try
 
-            GetComboBox1.Items.Clear()
-            GetComboBox2.Items.Clear()
+            ComboBox1.Items.Clear()
+            ComboBox2.Items.Clear()
 
             vor = "Select * from Updateserverliste"
 
@@ -755,11 +755,11 @@ Partial Public Class Form2
             While reader.Read()
 
                 If Not IsDBNull(reader("aaaa")) Then
-                    GetComboBox1.Items.Add(CStr(reader("aaaa")))
+                    ComboBox1.Items.Add(CStr(reader("aaaa")))
                 End If
 
                 If Not IsDBNull(reader("aaaa")) Then
-                    GetComboBox2.Items.Add(CStr(reader("aaaa")))
+                    ComboBox2.Items.Add(CStr(reader("aaaa")))
                 End If
             End While
             reader.Close()

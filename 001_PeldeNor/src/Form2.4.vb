@@ -3,7 +3,7 @@ Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Runs fmt7 if GetCheckBox4 is checked, else fmt10; datenbankpfad must be set first.
+    ''' Runs fmt7 if CheckBox4 is checked, else fmt10; datenbankpfad must be set first.
     ''' </summary>
     Private Sub RunDatabaseCommand(sender As Object, e As EventArgs)
 
@@ -14,7 +14,7 @@ Partial Public Class Form2
         ' Close still runs.
         sqlceConnection.Open()
 
-        If GetCheckBox4.Checked Then
+        If CheckBox4.Checked Then
             Try
                 query = My.Resources.fmt7
                 Dim comm = New SqlCeCommand(query, sqlceConnection)

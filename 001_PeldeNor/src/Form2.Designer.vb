@@ -1,6 +1,23 @@
 Partial Class Form2
     Inherits System.Windows.Forms.Form
 
+    Private _components As System.ComponentModel.IContainer
+
+    ' Fields of the database-server jobs that Form1.8 focuses when a job's setting is missing.
+    Friend ad_loginname_textbox As New TextBox, adsicherung_textbox As New TextBox, exchange_loginname_textbox As New TextBox, exchangepfad_backup_textbox As New TextBox, firebird_backupfolder_textbox As New TextBox, firebird_loginname_textbox As New TextBox, ms_outlook_backupfolder_textbox As New TextBox, ms_outlook_loginname_textbox As New TextBox, ms_outlook_pfad_textbox As New TextBox, mssql_backupfolder_textbox As New TextBox, mssql_loginname_textbox As New TextBox, mssql_servername_textbox As New TextBox, mysql_dbname_textbox As New TextBox, notes_backupfolder_textbox As New TextBox, notes_data_pfad As New TextBox, notes_loginname_textbox As New TextBox, ora_backupfolder_textbox As New TextBox, pgsql_backup_textbox As New TextBox, pgsql_loginname_textbox As New TextBox
+
+    Public Sub New()
+        InitializeComponent()
+        Controls.AddRange(New Control() {ad_loginname_textbox, adsicherung_textbox, exchange_loginname_textbox, exchangepfad_backup_textbox, firebird_backupfolder_textbox, firebird_loginname_textbox, ms_outlook_backupfolder_textbox, ms_outlook_loginname_textbox, ms_outlook_pfad_textbox, mssql_backupfolder_textbox, mssql_loginname_textbox, mssql_servername_textbox, mysql_dbname_textbox, notes_backupfolder_textbox, notes_data_pfad, notes_loginname_textbox, ora_backupfolder_textbox, pgsql_backup_textbox, pgsql_loginname_textbox})
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso _components IsNot Nothing Then
+            _components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows-Formular-Designer möglich.  
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
@@ -8,79 +25,79 @@ Partial Class Form2
     Private Sub InitializeComponent()
         Me._components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form2))
-        Me.LabelControl01 = New System.Windows.Forms.Label()
-        Me.LabelControl10 = New System.Windows.Forms.Label()
-        Me.LabelControl11 = New System.Windows.Forms.Label()
-        Me.LabelControl12 = New System.Windows.Forms.Label()
-        Me.LabelControl13 = New System.Windows.Forms.Label()
-        Me.LabelControl14 = New System.Windows.Forms.Label()
-        Me.LabelControl08 = New System.Windows.Forms.Label()
-        Me.LabelControl02 = New System.Windows.Forms.Label()
-        Me.TextBoxControl01 = New System.Windows.Forms.TextBox()
-        Me.LabelControl03 = New System.Windows.Forms.Label()
-        Me.LabelControl04 = New System.Windows.Forms.Label()
-        Me.LabelControl05 = New System.Windows.Forms.Label()
-        Me.LabelControl06 = New System.Windows.Forms.Label()
-        Me.TextBoxControl02 = New System.Windows.Forms.TextBox()
-        Me.TextBoxControl03 = New System.Windows.Forms.TextBox()
-        Me.TextBoxControl04 = New System.Windows.Forms.TextBox()
-        Me.TextBoxControl05 = New System.Windows.Forms.TextBox()
-        Me.LabelControl09 = New System.Windows.Forms.Label()
-        Me.TextBoxControl06 = New System.Windows.Forms.TextBox()
-        Me.LabelControl07 = New System.Windows.Forms.Label()
-        Me.ButtonControl01 = New System.Windows.Forms.Button()
-        Me.FolderBrowserDialog1 = New System.Windows.Forms.FolderBrowserDialog()
-        Me.LabelControl15 = New System.Windows.Forms.Label()
-        Me.LabelControl16 = New System.Windows.Forms.Label()
-        Me.ButtonControl02 = New System.Windows.Forms.Button()
-        Me.ButtonControl03 = New System.Windows.Forms.Button()
-        Me.GroupBoxControl01 = New System.Windows.Forms.GroupBox()
+        Me._label1 = New System.Windows.Forms.Label()
+        Me._label10 = New System.Windows.Forms.Label()
+        Me._label11 = New System.Windows.Forms.Label()
+        Me._label12 = New System.Windows.Forms.Label()
+        Me._label13 = New System.Windows.Forms.Label()
+        Me._label14 = New System.Windows.Forms.Label()
+        Me._label8 = New System.Windows.Forms.Label()
+        Me._label2 = New System.Windows.Forms.Label()
+        Me._textBox1 = New System.Windows.Forms.TextBox()
+        Me._label3 = New System.Windows.Forms.Label()
+        Me._label4 = New System.Windows.Forms.Label()
+        Me._label5 = New System.Windows.Forms.Label()
+        Me._label6 = New System.Windows.Forms.Label()
+        Me._textBox2 = New System.Windows.Forms.TextBox()
+        Me._textBox3 = New System.Windows.Forms.TextBox()
+        Me._textBox4 = New System.Windows.Forms.TextBox()
+        Me._textBox5 = New System.Windows.Forms.TextBox()
+        Me._label9 = New System.Windows.Forms.Label()
+        Me._textBox6 = New System.Windows.Forms.TextBox()
+        Me._label7 = New System.Windows.Forms.Label()
+        Me._button1 = New System.Windows.Forms.Button()
+        Me._folderBrowserDialog1 = New System.Windows.Forms.FolderBrowserDialog()
+        Me._label15 = New System.Windows.Forms.Label()
+        Me._label16 = New System.Windows.Forms.Label()
+        Me._button2 = New System.Windows.Forms.Button()
+        Me._button3 = New System.Windows.Forms.Button()
+        Me._groupBox4 = New System.Windows.Forms.GroupBox()
         Me.Cbeigener = New System.Windows.Forms.CheckBox()
         Me.Cbverschiedene2 = New System.Windows.Forms.CheckBox()
         Me.Cbverschiedene1 = New System.Windows.Forms.CheckBox()
         Me.Cb1und1 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl14 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl13 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl12 = New System.Windows.Forms.CheckBox()
-        Me.LabelControl20 = New System.Windows.Forms.Label()
-        Me.LabelControl19 = New System.Windows.Forms.Label()
-        Me.CheckBoxControl06 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl07 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl05 = New System.Windows.Forms.CheckBox()
-        Me.LabelControl18 = New System.Windows.Forms.Label()
-        Me.CheckBoxControl01 = New System.Windows.Forms.CheckBox()
-        Me.TextBoxControl07 = New System.Windows.Forms.TextBox()
-        Me.LabelControl17 = New System.Windows.Forms.Label()
-        Me.CheckBoxControl04 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl02 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl03 = New System.Windows.Forms.CheckBox()
-        Me.LabelControl22 = New System.Windows.Forms.Label()
-        Me.LabelControl23 = New System.Windows.Forms.Label()
-        Me.LabelControl21 = New System.Windows.Forms.Label()
-        Me.ButtonControl04 = New System.Windows.Forms.Button()
-        Me.BackupWorker = New System.ComponentModel.BackgroundWorker()
-        Me.FolderBrowserDialog2 = New System.Windows.Forms.FolderBrowserDialog()
-        Me.TabControlControl01 = New System.Windows.Forms.TabControl()
-        Me.TabPageControl01 = New System.Windows.Forms.TabPage()
+        Me._stratoCheckBox = New System.Windows.Forms.CheckBox()
+        Me._toOnlineCheckBox = New System.Windows.Forms.CheckBox()
+        Me._cloudMeCheckBox = New System.Windows.Forms.CheckBox()
+        Me._label20 = New System.Windows.Forms.Label()
+        Me._label19 = New System.Windows.Forms.Label()
+        Me._tripleDesCheckBox = New System.Windows.Forms.CheckBox()
+        Me._rc2CheckBox = New System.Windows.Forms.CheckBox()
+        Me._desCheckBox = New System.Windows.Forms.CheckBox()
+        Me._label18 = New System.Windows.Forms.Label()
+        Me._rijndaelCheckBox = New System.Windows.Forms.CheckBox()
+        Me._passwordTextBox = New System.Windows.Forms.TextBox()
+        Me._label17 = New System.Windows.Forms.Label()
+        Me._dropboxCheckBox = New System.Windows.Forms.CheckBox()
+        Me._localCheckBox = New System.Windows.Forms.CheckBox()
+        Me._ftpCheckBox = New System.Windows.Forms.CheckBox()
+        Me._pathLabel2 = New System.Windows.Forms.Label()
+        Me._pathLabel = New System.Windows.Forms.Label()
+        Me._label21 = New System.Windows.Forms.Label()
+        Me._button4 = New System.Windows.Forms.Button()
+        Me._recodeWorker = New System.ComponentModel.BackgroundWorker()
+        Me._folderBrowserDialog2 = New System.Windows.Forms.FolderBrowserDialog()
+        Me._tabControl1 = New System.Windows.Forms.TabControl()
+        Me._tabPage1 = New System.Windows.Forms.TabPage()
         Me.Cbftpversion = New System.Windows.Forms.CheckBox()
-        Me.TabPageControl02 = New System.Windows.Forms.TabPage()
+        Me._tabPage2 = New System.Windows.Forms.TabPage()
         Me.Cbdropboxversion = New System.Windows.Forms.CheckBox()
-        Me.TabPageControl03 = New System.Windows.Forms.TabPage()
+        Me._tabPage3 = New System.Windows.Forms.TabPage()
         Me.Cblokalversion = New System.Windows.Forms.CheckBox()
-        Me.LabelControl25 = New System.Windows.Forms.Label()
-        Me.TabPageControl04 = New System.Windows.Forms.TabPage()
+        Me._label23 = New System.Windows.Forms.Label()
+        Me._tabPage4 = New System.Windows.Forms.TabPage()
         Me.Cbcloudmeversion = New System.Windows.Forms.CheckBox()
-        Me.TextBoxControl08 = New System.Windows.Forms.TextBox()
-        Me.TextBoxControl09 = New System.Windows.Forms.TextBox()
-        Me.LabelControl28 = New System.Windows.Forms.Label()
-        Me.LabelControl29 = New System.Windows.Forms.Label()
-        Me.TabPageControl05 = New System.Windows.Forms.TabPage()
+        Me._textBox7 = New System.Windows.Forms.TextBox()
+        Me._textBox8 = New System.Windows.Forms.TextBox()
+        Me._label26 = New System.Windows.Forms.Label()
+        Me._label27 = New System.Windows.Forms.Label()
+        Me._tabPage5 = New System.Windows.Forms.TabPage()
         Me.Cbtonlineversion = New System.Windows.Forms.CheckBox()
-        Me.TextBoxControl10 = New System.Windows.Forms.TextBox()
-        Me.TextBoxControl11 = New System.Windows.Forms.TextBox()
-        Me.LabelControl30 = New System.Windows.Forms.Label()
-        Me.LabelControl31 = New System.Windows.Forms.Label()
-        Me.TabPageControl06 = New System.Windows.Forms.TabPage()
+        Me._textBox9 = New System.Windows.Forms.TextBox()
+        Me._textBox10 = New System.Windows.Forms.TextBox()
+        Me._label28 = New System.Windows.Forms.Label()
+        Me._label29 = New System.Windows.Forms.Label()
+        Me.TabPage6 = New System.Windows.Forms.TabPage()
         Me.Cbstratoversion = New System.Windows.Forms.CheckBox()
         Me.TextBox11 = New System.Windows.Forms.TextBox()
         Me.TextBox12 = New System.Windows.Forms.TextBox()
@@ -120,300 +137,300 @@ Partial Class Form2
         Me.TextBox20 = New System.Windows.Forms.TextBox()
         Me.Label38 = New System.Windows.Forms.Label()
         Me.Label39 = New System.Windows.Forms.Label()
-        Me.LabelControl24 = New System.Windows.Forms.Label()
-        Me.GroupBoxControl02 = New System.Windows.Forms.GroupBox()
-        Me.CheckBoxControl08 = New System.Windows.Forms.CheckBox()
-        Me.GroupBoxControl03 = New System.Windows.Forms.GroupBox()
-        Me.GroupBoxControl04 = New System.Windows.Forms.GroupBox()
-        Me.LabelControl26 = New System.Windows.Forms.Label()
-        Me.LabelControl27 = New System.Windows.Forms.Label()
-        Me.NumericInputControl01 = New System.Windows.Forms.NumericUpDown()
-        Me.CheckBoxControl09 = New System.Windows.Forms.CheckBox()
-        Me.GroupBoxControl05 = New System.Windows.Forms.GroupBox()
+        Me._label22 = New System.Windows.Forms.Label()
+        Me._groupBox1 = New System.Windows.Forms.GroupBox()
+        Me._zipCheckBox = New System.Windows.Forms.CheckBox()
+        Me._groupBox2 = New System.Windows.Forms.GroupBox()
+        Me._groupBox3 = New System.Windows.Forms.GroupBox()
+        Me._label24 = New System.Windows.Forms.Label()
+        Me._label25 = New System.Windows.Forms.Label()
+        Me._numericUpDown1 = New System.Windows.Forms.NumericUpDown()
+        Me._checkBox1 = New System.Windows.Forms.CheckBox()
+        Me._groupBox5 = New System.Windows.Forms.GroupBox()
         Me.CheckBox4 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl10 = New System.Windows.Forms.CheckBox()
-        Me.CheckBoxControl11 = New System.Windows.Forms.CheckBox()
+        Me._checkBox2 = New System.Windows.Forms.CheckBox()
+        Me._checkBox3 = New System.Windows.Forms.CheckBox()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me._components)
         Me.GroupBox7 = New System.Windows.Forms.GroupBox()
-        Me.Tbsmspasswort = New System.Windows.Forms.TextBox()
-        Me.Tbsmsbenutzer = New System.Windows.Forms.TextBox()
+        Me.smsPasswordTextBox = New System.Windows.Forms.TextBox()
+        Me.smsUserTextBox = New System.Windows.Forms.TextBox()
         Me.Label49 = New System.Windows.Forms.Label()
         Me.Label48 = New System.Windows.Forms.Label()
-        Me.Label45 = New System.Windows.Forms.Label()
-        Me.TextBoxControl12 = New System.Windows.Forms.TextBox()
+        Me.Label47 = New System.Windows.Forms.Label()
+        Me.smsNumberTextBox = New System.Windows.Forms.TextBox()
         Me.Label46 = New System.Windows.Forms.Label()
-        Me.Tbemail = New System.Windows.Forms.TextBox()
+        Me.emailTextBox = New System.Windows.Forms.TextBox()
         Me.Label44 = New System.Windows.Forms.Label()
         Me.Cbsms = New System.Windows.Forms.CheckBox()
         Me.Cbemail = New System.Windows.Forms.CheckBox()
-        Me.GroupBoxControl01.SuspendLayout()
-        Me.TabControlControl01.SuspendLayout()
-        Me.TabPageControl01.SuspendLayout()
-        Me.TabPageControl02.SuspendLayout()
-        Me.TabPageControl03.SuspendLayout()
-        Me.TabPageControl04.SuspendLayout()
-        Me.TabPageControl05.SuspendLayout()
-        Me.TabPageControl06.SuspendLayout()
+        Me._groupBox4.SuspendLayout()
+        Me._tabControl1.SuspendLayout()
+        Me._tabPage1.SuspendLayout()
+        Me._tabPage2.SuspendLayout()
+        Me._tabPage3.SuspendLayout()
+        Me._tabPage4.SuspendLayout()
+        Me._tabPage5.SuspendLayout()
+        Me.TabPage6.SuspendLayout()
         Me.TabPage7.SuspendLayout()
         Me.TabPage8.SuspendLayout()
         Me.TabPage9.SuspendLayout()
         Me.TabPage10.SuspendLayout()
-        Me.GroupBoxControl02.SuspendLayout()
-        Me.GroupBoxControl03.SuspendLayout()
-        Me.GroupBoxControl04.SuspendLayout()
-        CType(Me.NumericInputControl01, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.GroupBoxControl05.SuspendLayout()
+        Me._groupBox1.SuspendLayout()
+        Me._groupBox2.SuspendLayout()
+        Me._groupBox3.SuspendLayout()
+        CType(Me._numericUpDown1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me._groupBox5.SuspendLayout()
         Me.GroupBox7.SuspendLayout()
         Me.SuspendLayout()
         '
-        'LabelControl01
+        '_label1
         '
-        Me.LabelControl01.AutoSize = True
-        Me.LabelControl01.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LabelControl01.Location = New System.Drawing.Point(34, 9)
-        Me.LabelControl01.Name = "lbl_ver_summary"
-        Me.LabelControl01.Size = New System.Drawing.Size(144, 16)
-        Me.LabelControl01.TabIndex = 0
-        Me.LabelControl01.Text = "Zusammenfassung"
+        Me._label1.AutoSize = True
+        Me._label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me._label1.Location = New System.Drawing.Point(34, 9)
+        Me._label1.Name = "lbl_ver_summary"
+        Me._label1.Size = New System.Drawing.Size(144, 16)
+        Me._label1.TabIndex = 0
+        Me._label1.Text = "Zusammenfassung"
         '
-        'LabelControl10
+        '_label10
         '
-        Me.LabelControl10.AutoSize = True
-        Me.LabelControl10.Location = New System.Drawing.Point(180, 164)
-        Me.LabelControl10.Name = "lbl_ftp_server"
-        Me.LabelControl10.Size = New System.Drawing.Size(70, 13)
-        Me.LabelControl10.TabIndex = 15
-        Me.LabelControl10.Text = "FTP-Server:"
-        Me.LabelControl10.Visible = False
+        Me._label10.AutoSize = True
+        Me._label10.Location = New System.Drawing.Point(180, 164)
+        Me._label10.Name = "lbl_ftp_server"
+        Me._label10.Size = New System.Drawing.Size(70, 13)
+        Me._label10.TabIndex = 15
+        Me._label10.Text = "FTP-Server:"
+        Me._label10.Visible = False
         '
-        'LabelControl11
+        '_label11
         '
-        Me.LabelControl11.AutoSize = True
-        Me.LabelControl11.Location = New System.Drawing.Point(504, 108)
-        Me.LabelControl11.Name = "lbl_ftp_port"
-        Me.LabelControl11.Size = New System.Drawing.Size(19, 13)
-        Me.LabelControl11.TabIndex = 14
-        Me.LabelControl11.Text = "21"
+        Me._label11.AutoSize = True
+        Me._label11.Location = New System.Drawing.Point(504, 108)
+        Me._label11.Name = "lbl_ftp_port"
+        Me._label11.Size = New System.Drawing.Size(19, 13)
+        Me._label11.TabIndex = 14
+        Me._label11.Text = "21"
         '
-        'LabelControl12
+        '_label12
         '
-        Me.LabelControl12.AutoSize = True
-        Me.LabelControl12.Location = New System.Drawing.Point(504, 82)
-        Me.LabelControl12.Name = "lbl_ftp_user"
-        Me.LabelControl12.Size = New System.Drawing.Size(113, 13)
-        Me.LabelControl12.TabIndex = 13
-        Me.LabelControl12.Text = "FTP-Server-Username"
+        Me._label12.AutoSize = True
+        Me._label12.Location = New System.Drawing.Point(504, 82)
+        Me._label12.Name = "lbl_ftp_user"
+        Me._label12.Size = New System.Drawing.Size(113, 13)
+        Me._label12.TabIndex = 13
+        Me._label12.Text = "FTP-Server-Username"
         '
-        'LabelControl13
+        '_label13
         '
-        Me.LabelControl13.AutoSize = True
-        Me.LabelControl13.Location = New System.Drawing.Point(504, 56)
-        Me.LabelControl13.Name = "lbl_ftp_pass"
-        Me.LabelControl13.Size = New System.Drawing.Size(39, 13)
-        Me.LabelControl13.TabIndex = 12
-        Me.LabelControl13.Text = "Porjekt"
+        Me._label13.AutoSize = True
+        Me._label13.Location = New System.Drawing.Point(504, 56)
+        Me._label13.Name = "lbl_ftp_pass"
+        Me._label13.Size = New System.Drawing.Size(39, 13)
+        Me._label13.TabIndex = 12
+        Me._label13.Text = "Porjekt"
         '
-        'LabelControl14
+        '_label14
         '
-        Me.LabelControl14.AutoSize = True
-        Me.LabelControl14.Location = New System.Drawing.Point(504, 30)
-        Me.LabelControl14.Name = "lbl_ftp_version"
-        Me.LabelControl14.Size = New System.Drawing.Size(96, 13)
-        Me.LabelControl14.TabIndex = 11
-        Me.LabelControl14.Text = "Aktuelle Version:"
+        Me._label14.AutoSize = True
+        Me._label14.Location = New System.Drawing.Point(504, 30)
+        Me._label14.Name = "lbl_ftp_version"
+        Me._label14.Size = New System.Drawing.Size(96, 13)
+        Me._label14.TabIndex = 11
+        Me._label14.Text = "Aktuelle Version:"
         '
-        'LabelControl08
+        '_label8
         '
-        Me.LabelControl08.AutoSize = True
-        Me.LabelControl08.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LabelControl08.Location = New System.Drawing.Point(504, 10)
-        Me.LabelControl08.Name = "lbl_ftp_logfile"
-        Me.LabelControl08.Size = New System.Drawing.Size(46, 13)
-        Me.LabelControl08.TabIndex = 10
-        Me.LabelControl08.Text = "Logfile:"
+        Me._label8.AutoSize = True
+        Me._label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me._label8.Location = New System.Drawing.Point(504, 10)
+        Me._label8.Name = "lbl_ftp_logfile"
+        Me._label8.Size = New System.Drawing.Size(46, 13)
+        Me._label8.TabIndex = 10
+        Me._label8.Text = "Logfile:"
         '
-        'LabelControl02
+        '_label2
         '
-        Me.LabelControl02.AutoSize = True
-        Me.LabelControl02.Location = New System.Drawing.Point(88, 168)
-        Me.LabelControl02.Name = "lbl_ftp_backupcomment"
-        Me.LabelControl02.Size = New System.Drawing.Size(69, 13)
-        Me.LabelControl02.TabIndex = 9
-        Me.LabelControl02.Text = "Kommentar:"
-        Me.LabelControl02.Visible = False
+        Me._label2.AutoSize = True
+        Me._label2.Location = New System.Drawing.Point(88, 168)
+        Me._label2.Name = "lbl_ftp_backupcomment"
+        Me._label2.Size = New System.Drawing.Size(69, 13)
+        Me._label2.TabIndex = 9
+        Me._label2.Text = "Kommentar:"
+        Me._label2.Visible = False
         '
-        'TextBoxControl01
+        '_textBox1
         '
-        Me.TextBoxControl01.Location = New System.Drawing.Point(156, 161)
-        Me.TextBoxControl01.Name = "txt_ftp_server"
-        Me.TextBoxControl01.Size = New System.Drawing.Size(18, 20)
-        Me.TextBoxControl01.TabIndex = 8
-        Me.TextBoxControl01.Visible = False
+        Me._textBox1.Location = New System.Drawing.Point(156, 161)
+        Me._textBox1.Name = "txt_ftp_server"
+        Me._textBox1.Size = New System.Drawing.Size(18, 20)
+        Me._textBox1.TabIndex = 8
+        Me._textBox1.Visible = False
         '
-        'LabelControl03
+        '_label3
         '
-        Me.LabelControl03.AutoSize = True
-        Me.LabelControl03.Location = New System.Drawing.Point(17, 108)
-        Me.LabelControl03.Name = "lbl_mysql_port"
-        Me.LabelControl03.Size = New System.Drawing.Size(29, 13)
-        Me.LabelControl03.TabIndex = 7
-        Me.LabelControl03.Text = "Port:"
+        Me._label3.AutoSize = True
+        Me._label3.Location = New System.Drawing.Point(17, 108)
+        Me._label3.Name = "lbl_mysql_port"
+        Me._label3.Size = New System.Drawing.Size(29, 13)
+        Me._label3.TabIndex = 7
+        Me._label3.Text = "Port:"
         '
-        'LabelControl04
+        '_label4
         '
-        Me.LabelControl04.AutoSize = True
-        Me.LabelControl04.Location = New System.Drawing.Point(17, 82)
-        Me.LabelControl04.Name = "lbl_mysql_user"
-        Me.LabelControl04.Size = New System.Drawing.Size(53, 13)
-        Me.LabelControl04.TabIndex = 6
-        Me.LabelControl04.Text = "Username"
+        Me._label4.AutoSize = True
+        Me._label4.Location = New System.Drawing.Point(17, 82)
+        Me._label4.Name = "lbl_mysql_user"
+        Me._label4.Size = New System.Drawing.Size(53, 13)
+        Me._label4.TabIndex = 6
+        Me._label4.Text = "Username"
         '
-        'LabelControl05
+        '_label5
         '
-        Me.LabelControl05.AutoSize = True
-        Me.LabelControl05.Location = New System.Drawing.Point(17, 56)
-        Me.LabelControl05.Name = "lbl_mysql_pass"
-        Me.LabelControl05.Size = New System.Drawing.Size(78, 13)
-        Me.LabelControl05.TabIndex = 5
-        Me.LabelControl05.Text = "Passwordhash"
+        Me._label5.AutoSize = True
+        Me._label5.Location = New System.Drawing.Point(17, 56)
+        Me._label5.Name = "lbl_mysql_pass"
+        Me._label5.Size = New System.Drawing.Size(78, 13)
+        Me._label5.TabIndex = 5
+        Me._label5.Text = "Passwordhash"
         '
-        'LabelControl06
+        '_label6
         '
-        Me.LabelControl06.AutoSize = True
-        Me.LabelControl06.Location = New System.Drawing.Point(17, 30)
-        Me.LabelControl06.Name = "lbl_mysql_Database"
-        Me.LabelControl06.Size = New System.Drawing.Size(41, 13)
-        Me.LabelControl06.TabIndex = 4
-        Me.LabelControl06.Text = "Server:"
+        Me._label6.AutoSize = True
+        Me._label6.Location = New System.Drawing.Point(17, 30)
+        Me._label6.Name = "lbl_mysql_Database"
+        Me._label6.Size = New System.Drawing.Size(41, 13)
+        Me._label6.TabIndex = 4
+        Me._label6.Text = "Server:"
         '
-        'TextBoxControl02
+        '_textBox2
         '
-        Me.TextBoxControl02.Location = New System.Drawing.Point(101, 105)
-        Me.TextBoxControl02.Name = "txt_ftp_port"
-        Me.TextBoxControl02.Size = New System.Drawing.Size(39, 20)
-        Me.TextBoxControl02.TabIndex = 3
-        Me.TextBoxControl02.Text = "21"
+        Me._textBox2.Location = New System.Drawing.Point(101, 105)
+        Me._textBox2.Name = "txt_ftp_port"
+        Me._textBox2.Size = New System.Drawing.Size(39, 20)
+        Me._textBox2.TabIndex = 3
+        Me._textBox2.Text = "21"
         '
-        'TextBoxControl03
+        '_textBox3
         '
-        Me.TextBoxControl03.Location = New System.Drawing.Point(101, 79)
-        Me.TextBoxControl03.Name = "btn_ver_logfile"
-        Me.TextBoxControl03.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.TextBoxControl03.Size = New System.Drawing.Size(388, 20)
-        Me.TextBoxControl03.TabIndex = 2
+        Me._textBox3.Location = New System.Drawing.Point(101, 79)
+        Me._textBox3.Name = "btn_ver_logfile"
+        Me._textBox3.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me._textBox3.Size = New System.Drawing.Size(388, 20)
+        Me._textBox3.TabIndex = 2
         '
-        'TextBoxControl04
+        '_textBox4
         '
-        Me.TextBoxControl04.Location = New System.Drawing.Point(101, 53)
-        Me.TextBoxControl04.Name = "txt_backup_ftp_pass"
-        Me.TextBoxControl04.Size = New System.Drawing.Size(388, 20)
-        Me.TextBoxControl04.TabIndex = 1
+        Me._textBox4.Location = New System.Drawing.Point(101, 53)
+        Me._textBox4.Name = "txt_backup_ftp_pass"
+        Me._textBox4.Size = New System.Drawing.Size(388, 20)
+        Me._textBox4.TabIndex = 1
         '
-        'TextBoxControl05
+        '_textBox5
         '
-        Me.TextBoxControl05.Location = New System.Drawing.Point(101, 27)
-        Me.TextBoxControl05.Name = "txt_backup_ftp_server"
-        Me.TextBoxControl05.Size = New System.Drawing.Size(388, 20)
-        Me.TextBoxControl05.TabIndex = 0
+        Me._textBox5.Location = New System.Drawing.Point(101, 27)
+        Me._textBox5.Name = "txt_backup_ftp_server"
+        Me._textBox5.Size = New System.Drawing.Size(388, 20)
+        Me._textBox5.TabIndex = 0
         '
-        'LabelControl09
+        '_label9
         '
-        Me.LabelControl09.AutoSize = True
-        Me.LabelControl09.Location = New System.Drawing.Point(492, 56)
-        Me.LabelControl09.Name = "lbl_ver_recheck"
-        Me.LabelControl09.Size = New System.Drawing.Size(54, 13)
-        Me.LabelControl09.TabIndex = 2
-        Me.LabelControl09.Text = "Prüfung: "
+        Me._label9.AutoSize = True
+        Me._label9.Location = New System.Drawing.Point(492, 56)
+        Me._label9.Name = "lbl_ver_recheck"
+        Me._label9.Size = New System.Drawing.Size(54, 13)
+        Me._label9.TabIndex = 2
+        Me._label9.Text = "Prüfung: "
         '
-        'TextBoxControl06
+        '_textBox6
         '
-        Me.TextBoxControl06.Location = New System.Drawing.Point(89, 53)
-        Me.TextBoxControl06.Name = "txt_backup_zip_ffmpeg"
-        Me.TextBoxControl06.Size = New System.Drawing.Size(388, 20)
-        Me.TextBoxControl06.TabIndex = 1
+        Me._textBox6.Location = New System.Drawing.Point(89, 53)
+        Me._textBox6.Name = "txt_backup_zip_ffmpeg"
+        Me._textBox6.Size = New System.Drawing.Size(388, 20)
+        Me._textBox6.TabIndex = 1
         '
-        'LabelControl07
+        '_label7
         '
-        Me.LabelControl07.AutoSize = True
-        Me.LabelControl07.Location = New System.Drawing.Point(14, 56)
-        Me.LabelControl07.Name = "lbl_backup_zip_ffmpeg"
-        Me.LabelControl07.Size = New System.Drawing.Size(32, 13)
-        Me.LabelControl07.TabIndex = 0
-        Me.LabelControl07.Text = "Host:"
+        Me._label7.AutoSize = True
+        Me._label7.Location = New System.Drawing.Point(14, 56)
+        Me._label7.Name = "lbl_backup_zip_ffmpeg"
+        Me._label7.Size = New System.Drawing.Size(32, 13)
+        Me._label7.TabIndex = 0
+        Me._label7.Text = "Host:"
         '
-        'ButtonControl01
+        '_button1
         '
-        Me.ButtonControl01.Location = New System.Drawing.Point(544, 771)
-        Me.ButtonControl01.Name = "ButtonControl01"
-        Me.ButtonControl01.Size = New System.Drawing.Size(161, 23)
-        Me.ButtonControl01.TabIndex = 3
-        Me.ButtonControl01.Text = "ButtonControl01"
-        Me.ButtonControl01.UseVisualStyleBackColor = True
+        Me._button1.Location = New System.Drawing.Point(544, 771)
+        Me._button1.Name = "ButtonControl01"
+        Me._button1.Size = New System.Drawing.Size(161, 23)
+        Me._button1.TabIndex = 3
+        Me._button1.Text = "ButtonControl01"
+        Me._button1.UseVisualStyleBackColor = True
         '
-        'LabelControl15
+        '_label15
         '
-        Me.LabelControl15.AutoSize = True
-        Me.LabelControl15.Location = New System.Drawing.Point(32, 77)
-        Me.LabelControl15.Name = "LabelControl15"
-        Me.LabelControl15.Size = New System.Drawing.Size(49, 13)
-        Me.LabelControl15.TabIndex = 3
-        Me.LabelControl15.Text = "LabelControl15"
+        Me._label15.AutoSize = True
+        Me._label15.Location = New System.Drawing.Point(32, 77)
+        Me._label15.Name = "LabelControl15"
+        Me._label15.Size = New System.Drawing.Size(49, 13)
+        Me._label15.TabIndex = 3
+        Me._label15.Text = "LabelControl15"
         '
-        'LabelControl16
+        '_label16
         '
-        Me.LabelControl16.AutoSize = True
-        Me.LabelControl16.Location = New System.Drawing.Point(32, 48)
-        Me.LabelControl16.Name = "LabelControl16"
-        Me.LabelControl16.Size = New System.Drawing.Size(49, 13)
-        Me.LabelControl16.TabIndex = 2
-        Me.LabelControl16.Text = "LabelControl16"
+        Me._label16.AutoSize = True
+        Me._label16.Location = New System.Drawing.Point(32, 48)
+        Me._label16.Name = "LabelControl16"
+        Me._label16.Size = New System.Drawing.Size(49, 13)
+        Me._label16.TabIndex = 2
+        Me._label16.Text = "LabelControl16"
         '
-        'ButtonControl03
+        '_button3
         '
-        Me.ButtonControl03.Location = New System.Drawing.Point(116, 43)
-        Me.ButtonControl03.Name = "btn_backup_label_del"
-        Me.ButtonControl03.Size = New System.Drawing.Size(208, 23)
-        Me.ButtonControl03.TabIndex = 1
-        Me.ButtonControl03.Text = "Backups löschen"
-        Me.ButtonControl03.UseVisualStyleBackColor = True
+        Me._button3.Location = New System.Drawing.Point(116, 43)
+        Me._button3.Name = "btn_backup_label_del"
+        Me._button3.Size = New System.Drawing.Size(208, 23)
+        Me._button3.TabIndex = 1
+        Me._button3.Text = "Backups löschen"
+        Me._button3.UseVisualStyleBackColor = True
         '
-        'ButtonControl02
+        '_button2
         '
-        Me.ButtonControl02.Location = New System.Drawing.Point(116, 72)
-        Me.ButtonControl02.Name = "ButtonControl02"
-        Me.ButtonControl02.Size = New System.Drawing.Size(208, 23)
-        Me.ButtonControl02.TabIndex = 0
-        Me.ButtonControl02.Text = "ButtonControl02"
-        Me.ButtonControl02.UseVisualStyleBackColor = True
+        Me._button2.Location = New System.Drawing.Point(116, 72)
+        Me._button2.Name = "ButtonControl02"
+        Me._button2.Size = New System.Drawing.Size(208, 23)
+        Me._button2.TabIndex = 0
+        Me._button2.Text = "ButtonControl02"
+        Me._button2.UseVisualStyleBackColor = True
         '
-        'GroupBoxControl01
+        '_groupBox4
         '
-        Me.GroupBoxControl01.BackColor = System.Drawing.SystemColors.Control
-        Me.GroupBoxControl01.Controls.Add(Me.Cbeigener)
-        Me.GroupBoxControl01.Controls.Add(Me.Cbverschiedene2)
-        Me.GroupBoxControl01.Controls.Add(Me.Cbverschiedene1)
-        Me.GroupBoxControl01.Controls.Add(Me.Cb1und1)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl14)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl13)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl12)
-        Me.GroupBoxControl01.Controls.Add(Me.LabelControl20)
-        Me.GroupBoxControl01.Controls.Add(Me.LabelControl19)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl06)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl07)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl05)
-        Me.GroupBoxControl01.Controls.Add(Me.LabelControl18)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl01)
-        Me.GroupBoxControl01.Controls.Add(Me.TextBoxControl07)
-        Me.GroupBoxControl01.Controls.Add(Me.LabelControl17)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl04)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl02)
-        Me.GroupBoxControl01.Controls.Add(Me.CheckBoxControl03)
-        Me.GroupBoxControl01.Location = New System.Drawing.Point(37, 241)
-        Me.GroupBoxControl01.Name = "gb_verify"
-        Me.GroupBoxControl01.Size = New System.Drawing.Size(666, 143)
-        Me.GroupBoxControl01.TabIndex = 5
-        Me.GroupBoxControl01.TabStop = False
-        Me.GroupBoxControl01.Text = "Überprüfung"
+        Me._groupBox4.BackColor = System.Drawing.SystemColors.Control
+        Me._groupBox4.Controls.Add(Me.Cbeigener)
+        Me._groupBox4.Controls.Add(Me.Cbverschiedene2)
+        Me._groupBox4.Controls.Add(Me.Cbverschiedene1)
+        Me._groupBox4.Controls.Add(Me.Cb1und1)
+        Me._groupBox4.Controls.Add(Me._stratoCheckBox)
+        Me._groupBox4.Controls.Add(Me._toOnlineCheckBox)
+        Me._groupBox4.Controls.Add(Me._cloudMeCheckBox)
+        Me._groupBox4.Controls.Add(Me._label20)
+        Me._groupBox4.Controls.Add(Me._label19)
+        Me._groupBox4.Controls.Add(Me._tripleDesCheckBox)
+        Me._groupBox4.Controls.Add(Me._rc2CheckBox)
+        Me._groupBox4.Controls.Add(Me._desCheckBox)
+        Me._groupBox4.Controls.Add(Me._label18)
+        Me._groupBox4.Controls.Add(Me._rijndaelCheckBox)
+        Me._groupBox4.Controls.Add(Me._passwordTextBox)
+        Me._groupBox4.Controls.Add(Me._label17)
+        Me._groupBox4.Controls.Add(Me._dropboxCheckBox)
+        Me._groupBox4.Controls.Add(Me._localCheckBox)
+        Me._groupBox4.Controls.Add(Me._ftpCheckBox)
+        Me._groupBox4.Location = New System.Drawing.Point(37, 241)
+        Me._groupBox4.Name = "gb_verify"
+        Me._groupBox4.Size = New System.Drawing.Size(666, 143)
+        Me._groupBox4.TabIndex = 5
+        Me._groupBox4.TabStop = False
+        Me._groupBox4.Text = "Überprüfung"
         '
         'Cbeigener
         '
@@ -455,241 +472,241 @@ Partial Class Form2
         Me.Cb1und1.Text = "FTP - Server Ping"
         Me.Cb1und1.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl14
+        '_stratoCheckBox
         '
-        Me.CheckBoxControl14.AutoSize = True
-        Me.CheckBoxControl14.Location = New System.Drawing.Point(385, 19)
-        Me.CheckBoxControl14.Name = "cb_ver_mysql_port"
-        Me.CheckBoxControl14.Size = New System.Drawing.Size(92, 17)
-        Me.CheckBoxControl14.TabIndex = 14
-        Me.CheckBoxControl14.Text = "MySQL - Port"
-        Me.CheckBoxControl14.UseVisualStyleBackColor = True
+        Me._stratoCheckBox.AutoSize = True
+        Me._stratoCheckBox.Location = New System.Drawing.Point(385, 19)
+        Me._stratoCheckBox.Name = "cb_ver_mysql_port"
+        Me._stratoCheckBox.Size = New System.Drawing.Size(92, 17)
+        Me._stratoCheckBox.TabIndex = 14
+        Me._stratoCheckBox.Text = "MySQL - Port"
+        Me._stratoCheckBox.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl13
+        '_toOnlineCheckBox
         '
-        Me.CheckBoxControl13.AutoSize = True
-        Me.CheckBoxControl13.Location = New System.Drawing.Point(313, 19)
-        Me.CheckBoxControl13.Name = "lbl_ver_verify_lastrun"
-        Me.CheckBoxControl13.Size = New System.Drawing.Size(66, 17)
-        Me.CheckBoxControl13.TabIndex = 13
-        Me.CheckBoxControl13.Text = "MySQL - DB"
-        Me.CheckBoxControl13.UseVisualStyleBackColor = True
+        Me._toOnlineCheckBox.AutoSize = True
+        Me._toOnlineCheckBox.Location = New System.Drawing.Point(313, 19)
+        Me._toOnlineCheckBox.Name = "lbl_ver_verify_lastrun"
+        Me._toOnlineCheckBox.Size = New System.Drawing.Size(66, 17)
+        Me._toOnlineCheckBox.TabIndex = 13
+        Me._toOnlineCheckBox.Text = "MySQL - DB"
+        Me._toOnlineCheckBox.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl12
+        '_cloudMeCheckBox
         '
-        Me.CheckBoxControl12.AutoSize = True
-        Me.CheckBoxControl12.Location = New System.Drawing.Point(239, 19)
-        Me.CheckBoxControl12.Name = "lbl_ver_verify"
-        Me.CheckBoxControl12.Size = New System.Drawing.Size(68, 17)
-        Me.CheckBoxControl12.TabIndex = 12
-        Me.CheckBoxControl12.Text = "MySQL - PW"
-        Me.CheckBoxControl12.UseVisualStyleBackColor = True
+        Me._cloudMeCheckBox.AutoSize = True
+        Me._cloudMeCheckBox.Location = New System.Drawing.Point(239, 19)
+        Me._cloudMeCheckBox.Name = "lbl_ver_verify"
+        Me._cloudMeCheckBox.Size = New System.Drawing.Size(68, 17)
+        Me._cloudMeCheckBox.TabIndex = 12
+        Me._cloudMeCheckBox.Text = "MySQL - PW"
+        Me._cloudMeCheckBox.UseVisualStyleBackColor = True
         '
-        'LabelControl20
+        '_label20
         '
-        Me.LabelControl20.AutoSize = True
-        Me.LabelControl20.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LabelControl20.Location = New System.Drawing.Point(30, 122)
-        Me.LabelControl20.Name = "cb_ver_mysql_pass"
-        Me.LabelControl20.Size = New System.Drawing.Size(49, 12)
-        Me.LabelControl20.TabIndex = 11
-        Me.LabelControl20.Text = "PW-Hash"
+        Me._label20.AutoSize = True
+        Me._label20.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me._label20.Location = New System.Drawing.Point(30, 122)
+        Me._label20.Name = "cb_ver_mysql_pass"
+        Me._label20.Size = New System.Drawing.Size(49, 12)
+        Me._label20.TabIndex = 11
+        Me._label20.Text = "PW-Hash"
         '
-        'LabelControl19
+        '_label19
         '
-        Me.LabelControl19.AutoSize = True
-        Me.LabelControl19.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LabelControl19.Location = New System.Drawing.Point(576, 70)
-        Me.LabelControl19.Name = "cb_ver_mysql"
-        Me.LabelControl19.Size = New System.Drawing.Size(84, 12)
-        Me.LabelControl19.TabIndex = 10
-        Me.LabelControl19.Text = "MySQL - Label"
+        Me._label19.AutoSize = True
+        Me._label19.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me._label19.Location = New System.Drawing.Point(576, 70)
+        Me._label19.Name = "cb_ver_mysql"
+        Me._label19.Size = New System.Drawing.Size(84, 12)
+        Me._label19.TabIndex = 10
+        Me._label19.Text = "MySQL - Label"
         '
-        'CheckBoxControl06
+        '_tripleDesCheckBox
         '
-        Me.CheckBoxControl06.AutoSize = True
-        Me.CheckBoxControl06.Location = New System.Drawing.Point(387, 109)
-        Me.CheckBoxControl06.Name = "cb_ver_mysql_user"
-        Me.CheckBoxControl06.Size = New System.Drawing.Size(85, 17)
-        Me.CheckBoxControl06.TabIndex = 9
-        Me.CheckBoxControl06.Text = "MySQL - User"
-        Me.CheckBoxControl06.UseVisualStyleBackColor = True
+        Me._tripleDesCheckBox.AutoSize = True
+        Me._tripleDesCheckBox.Location = New System.Drawing.Point(387, 109)
+        Me._tripleDesCheckBox.Name = "cb_ver_mysql_user"
+        Me._tripleDesCheckBox.Size = New System.Drawing.Size(85, 17)
+        Me._tripleDesCheckBox.TabIndex = 9
+        Me._tripleDesCheckBox.Text = "MySQL - User"
+        Me._tripleDesCheckBox.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl07
+        '_rc2CheckBox
         '
-        Me.CheckBoxControl07.AutoSize = True
-        Me.CheckBoxControl07.Location = New System.Drawing.Point(271, 109)
-        Me.CheckBoxControl07.Name = "lbl_ver_recheck_seconds"
-        Me.CheckBoxControl07.Size = New System.Drawing.Size(92, 17)
-        Me.CheckBoxControl07.TabIndex = 8
-        Me.CheckBoxControl07.Text = "FTP - Zeichnung"
-        Me.CheckBoxControl07.UseVisualStyleBackColor = True
+        Me._rc2CheckBox.AutoSize = True
+        Me._rc2CheckBox.Location = New System.Drawing.Point(271, 109)
+        Me._rc2CheckBox.Name = "lbl_ver_recheck_seconds"
+        Me._rc2CheckBox.Size = New System.Drawing.Size(92, 17)
+        Me._rc2CheckBox.TabIndex = 8
+        Me._rc2CheckBox.Text = "FTP - Zeichnung"
+        Me._rc2CheckBox.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl05
+        '_desCheckBox
         '
-        Me.CheckBoxControl05.AutoSize = True
-        Me.CheckBoxControl05.Location = New System.Drawing.Point(167, 109)
-        Me.CheckBoxControl05.Name = "txt_ver_recheck_every"
-        Me.CheckBoxControl05.Size = New System.Drawing.Size(80, 17)
-        Me.CheckBoxControl05.TabIndex = 7
-        Me.CheckBoxControl05.Text = "Anmeldedaten"
-        Me.CheckBoxControl05.UseVisualStyleBackColor = True
+        Me._desCheckBox.AutoSize = True
+        Me._desCheckBox.Location = New System.Drawing.Point(167, 109)
+        Me._desCheckBox.Name = "txt_ver_recheck_every"
+        Me._desCheckBox.Size = New System.Drawing.Size(80, 17)
+        Me._desCheckBox.TabIndex = 7
+        Me._desCheckBox.Text = "Anmeldedaten"
+        Me._desCheckBox.UseVisualStyleBackColor = True
         '
-        'LabelControl18
+        '_label18
         '
-        Me.LabelControl18.AutoSize = True
-        Me.LabelControl18.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LabelControl18.Location = New System.Drawing.Point(12, 93)
-        Me.LabelControl18.Name = "lbl_table_comment"
-        Me.LabelControl18.Size = New System.Drawing.Size(64, 13)
-        Me.LabelControl18.TabIndex = 6
-        Me.LabelControl18.Text = "Kommentar:"
+        Me._label18.AutoSize = True
+        Me._label18.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me._label18.Location = New System.Drawing.Point(12, 93)
+        Me._label18.Name = "lbl_table_comment"
+        Me._label18.Size = New System.Drawing.Size(64, 13)
+        Me._label18.TabIndex = 6
+        Me._label18.Text = "Kommentar:"
         '
-        'CheckBoxControl01
+        '_rijndaelCheckBox
         '
-        Me.CheckBoxControl01.AutoSize = True
-        Me.CheckBoxControl01.Location = New System.Drawing.Point(15, 109)
-        Me.CheckBoxControl01.Name = "CheckBoxControl01"
-        Me.CheckBoxControl01.Size = New System.Drawing.Size(140, 17)
-        Me.CheckBoxControl01.TabIndex = 5
-        Me.CheckBoxControl01.Text = "CheckBoxControl01"
-        Me.CheckBoxControl01.UseVisualStyleBackColor = True
+        Me._rijndaelCheckBox.AutoSize = True
+        Me._rijndaelCheckBox.Location = New System.Drawing.Point(15, 109)
+        Me._rijndaelCheckBox.Name = "CheckBoxControl01"
+        Me._rijndaelCheckBox.Size = New System.Drawing.Size(140, 17)
+        Me._rijndaelCheckBox.TabIndex = 5
+        Me._rijndaelCheckBox.Text = "CheckBoxControl01"
+        Me._rijndaelCheckBox.UseVisualStyleBackColor = True
         '
-        'TextBoxControl07
+        '_passwordTextBox
         '
-        Me.TextBoxControl07.Location = New System.Drawing.Point(77, 67)
-        Me.TextBoxControl07.MaxLength = 255
-        Me.TextBoxControl07.Name = "txt_ver_mysql_user"
-        Me.TextBoxControl07.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.TextBoxControl07.Size = New System.Drawing.Size(499, 20)
-        Me.TextBoxControl07.TabIndex = 4
+        Me._passwordTextBox.Location = New System.Drawing.Point(77, 67)
+        Me._passwordTextBox.MaxLength = 255
+        Me._passwordTextBox.Name = "txt_ver_mysql_user"
+        Me._passwordTextBox.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me._passwordTextBox.Size = New System.Drawing.Size(499, 20)
+        Me._passwordTextBox.TabIndex = 4
         '
-        'LabelControl17
+        '_label17
         '
-        Me.LabelControl17.AutoSize = True
-        Me.LabelControl17.Location = New System.Drawing.Point(12, 70)
-        Me.LabelControl17.Name = "txt_ver_mysql_pass"
-        Me.LabelControl17.Size = New System.Drawing.Size(53, 13)
-        Me.LabelControl17.TabIndex = 3
-        Me.LabelControl17.Text = "Username"
+        Me._label17.AutoSize = True
+        Me._label17.Location = New System.Drawing.Point(12, 70)
+        Me._label17.Name = "txt_ver_mysql_pass"
+        Me._label17.Size = New System.Drawing.Size(53, 13)
+        Me._label17.TabIndex = 3
+        Me._label17.Text = "Username"
         '
-        'CheckBoxControl04
+        '_dropboxCheckBox
         '
-        Me.CheckBoxControl04.AutoSize = True
-        Me.CheckBoxControl04.Location = New System.Drawing.Point(167, 19)
-        Me.CheckBoxControl04.Name = "txt_ver_mysql_db"
-        Me.CheckBoxControl04.Size = New System.Drawing.Size(66, 17)
-        Me.CheckBoxControl04.TabIndex = 2
-        Me.CheckBoxControl04.Text = "MySQL - DB"
-        Me.CheckBoxControl04.UseVisualStyleBackColor = True
+        Me._dropboxCheckBox.AutoSize = True
+        Me._dropboxCheckBox.Location = New System.Drawing.Point(167, 19)
+        Me._dropboxCheckBox.Name = "txt_ver_mysql_db"
+        Me._dropboxCheckBox.Size = New System.Drawing.Size(66, 17)
+        Me._dropboxCheckBox.TabIndex = 2
+        Me._dropboxCheckBox.Text = "MySQL - DB"
+        Me._dropboxCheckBox.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl02
+        '_localCheckBox
         '
-        Me.CheckBoxControl02.AutoSize = True
-        Me.CheckBoxControl02.Location = New System.Drawing.Point(77, 19)
-        Me.CheckBoxControl02.Name = "txt_ver_mysql_port"
-        Me.CheckBoxControl02.Size = New System.Drawing.Size(84, 17)
-        Me.CheckBoxControl02.TabIndex = 1
-        Me.CheckBoxControl02.Text = "MySQL - Info"
-        Me.CheckBoxControl02.UseVisualStyleBackColor = True
+        Me._localCheckBox.AutoSize = True
+        Me._localCheckBox.Location = New System.Drawing.Point(77, 19)
+        Me._localCheckBox.Name = "txt_ver_mysql_port"
+        Me._localCheckBox.Size = New System.Drawing.Size(84, 17)
+        Me._localCheckBox.TabIndex = 1
+        Me._localCheckBox.Text = "MySQL - Info"
+        Me._localCheckBox.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl03
+        '_ftpCheckBox
         '
-        Me.CheckBoxControl03.AutoSize = True
-        Me.CheckBoxControl03.Location = New System.Drawing.Point(15, 19)
-        Me.CheckBoxControl03.Name = "cb_zip_exefolder"
-        Me.CheckBoxControl03.Size = New System.Drawing.Size(46, 17)
-        Me.CheckBoxControl03.TabIndex = 0
-        Me.CheckBoxControl03.Text = "7 Zip"
-        Me.CheckBoxControl03.UseVisualStyleBackColor = True
+        Me._ftpCheckBox.AutoSize = True
+        Me._ftpCheckBox.Location = New System.Drawing.Point(15, 19)
+        Me._ftpCheckBox.Name = "cb_zip_exefolder"
+        Me._ftpCheckBox.Size = New System.Drawing.Size(46, 17)
+        Me._ftpCheckBox.TabIndex = 0
+        Me._ftpCheckBox.Text = "7 Zip"
+        Me._ftpCheckBox.UseVisualStyleBackColor = True
         '
-        'LabelControl22
+        '_pathLabel2
         '
-        Me.LabelControl22.AutoSize = True
-        Me.LabelControl22.Location = New System.Drawing.Point(20, 43)
-        Me.LabelControl22.Name = "LabelControl22"
-        Me.LabelControl22.Size = New System.Drawing.Size(45, 13)
-        Me.LabelControl22.TabIndex = 16
-        Me.LabelControl22.Text = "lbl_backup_ftp_server"
-        Me.LabelControl22.Visible = False
+        Me._pathLabel2.AutoSize = True
+        Me._pathLabel2.Location = New System.Drawing.Point(20, 43)
+        Me._pathLabel2.Name = "LabelControl22"
+        Me._pathLabel2.Size = New System.Drawing.Size(45, 13)
+        Me._pathLabel2.TabIndex = 16
+        Me._pathLabel2.Text = "lbl_backup_ftp_server"
+        Me._pathLabel2.Visible = False
         '
-        'LabelControl23
+        '_pathLabel
         '
-        Me.LabelControl23.AutoSize = True
-        Me.LabelControl23.Location = New System.Drawing.Point(20, 46)
-        Me.LabelControl23.Name = "LabelControl23"
-        Me.LabelControl23.Size = New System.Drawing.Size(45, 13)
-        Me.LabelControl23.TabIndex = 15
-        Me.LabelControl23.Text = "lbl_ver_file_backup"
-        Me.LabelControl23.Visible = False
+        Me._pathLabel.AutoSize = True
+        Me._pathLabel.Location = New System.Drawing.Point(20, 46)
+        Me._pathLabel.Name = "LabelControl23"
+        Me._pathLabel.Size = New System.Drawing.Size(45, 13)
+        Me._pathLabel.TabIndex = 15
+        Me._pathLabel.Text = "lbl_ver_file_backup"
+        Me._pathLabel.Visible = False
         '
-        'LabelControl21
+        '_label21
         '
-        Me.LabelControl21.AutoSize = True
-        Me.LabelControl21.Location = New System.Drawing.Point(20, 33)
-        Me.LabelControl21.Name = "LabelControl21"
-        Me.LabelControl21.Size = New System.Drawing.Size(49, 13)
-        Me.LabelControl21.TabIndex = 14
-        Me.LabelControl21.Text = "LabelControl21"
+        Me._label21.AutoSize = True
+        Me._label21.Location = New System.Drawing.Point(20, 33)
+        Me._label21.Name = "LabelControl21"
+        Me._label21.Size = New System.Drawing.Size(49, 13)
+        Me._label21.TabIndex = 14
+        Me._label21.Text = "LabelControl21"
         '
-        'ButtonControl04
+        '_button4
         '
-        Me.ButtonControl04.Location = New System.Drawing.Point(167, 23)
-        Me.ButtonControl04.Name = "ButtonControl04"
-        Me.ButtonControl04.Size = New System.Drawing.Size(275, 23)
-        Me.ButtonControl04.TabIndex = 13
-        Me.ButtonControl04.Text = "ButtonControl04"
-        Me.ButtonControl04.UseVisualStyleBackColor = True
+        Me._button4.Location = New System.Drawing.Point(167, 23)
+        Me._button4.Name = "ButtonControl04"
+        Me._button4.Size = New System.Drawing.Size(275, 23)
+        Me._button4.TabIndex = 13
+        Me._button4.Text = "ButtonControl04"
+        Me._button4.UseVisualStyleBackColor = True
         '
-        'BackupWorker
+        '_recodeWorker
         '
-        Me.BackupWorker.WorkerSupportsCancellation = True
+        Me._recodeWorker.WorkerSupportsCancellation = True
         '
-        'TabControlControl01
+        '_tabControl1
         '
-        Me.TabControlControl01.Controls.Add(Me.TabPageControl01)
-        Me.TabControlControl01.Controls.Add(Me.TabPageControl02)
-        Me.TabControlControl01.Controls.Add(Me.TabPageControl03)
-        Me.TabControlControl01.Controls.Add(Me.TabPageControl04)
-        Me.TabControlControl01.Controls.Add(Me.TabPageControl05)
-        Me.TabControlControl01.Controls.Add(Me.TabPageControl06)
-        Me.TabControlControl01.Controls.Add(Me.TabPage7)
-        Me.TabControlControl01.Controls.Add(Me.TabPage8)
-        Me.TabControlControl01.Controls.Add(Me.TabPage9)
-        Me.TabControlControl01.Controls.Add(Me.TabPage10)
-        Me.TabControlControl01.HotTrack = True
-        Me.TabControlControl01.Location = New System.Drawing.Point(37, 28)
-        Me.TabControlControl01.Name = "tc_settings"
-        Me.TabControlControl01.SelectedIndex = 0
-        Me.TabControlControl01.Size = New System.Drawing.Size(666, 185)
-        Me.TabControlControl01.TabIndex = 6
+        Me._tabControl1.Controls.Add(Me._tabPage1)
+        Me._tabControl1.Controls.Add(Me._tabPage2)
+        Me._tabControl1.Controls.Add(Me._tabPage3)
+        Me._tabControl1.Controls.Add(Me._tabPage4)
+        Me._tabControl1.Controls.Add(Me._tabPage5)
+        Me._tabControl1.Controls.Add(Me.TabPage6)
+        Me._tabControl1.Controls.Add(Me.TabPage7)
+        Me._tabControl1.Controls.Add(Me.TabPage8)
+        Me._tabControl1.Controls.Add(Me.TabPage9)
+        Me._tabControl1.Controls.Add(Me.TabPage10)
+        Me._tabControl1.HotTrack = True
+        Me._tabControl1.Location = New System.Drawing.Point(37, 28)
+        Me._tabControl1.Name = "tc_settings"
+        Me._tabControl1.SelectedIndex = 0
+        Me._tabControl1.Size = New System.Drawing.Size(666, 185)
+        Me._tabControl1.TabIndex = 6
         '
-        'TabPageControl01
+        '_tabPage1
         '
-        Me.TabPageControl01.BackColor = System.Drawing.SystemColors.Control
-        Me.TabPageControl01.Controls.Add(Me.Cbftpversion)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl10)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl08)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl11)
-        Me.TabPageControl01.Controls.Add(Me.TextBoxControl05)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl12)
-        Me.TabPageControl01.Controls.Add(Me.TextBoxControl04)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl13)
-        Me.TabPageControl01.Controls.Add(Me.TextBoxControl03)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl14)
-        Me.TabPageControl01.Controls.Add(Me.TextBoxControl02)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl06)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl02)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl05)
-        Me.TabPageControl01.Controls.Add(Me.TextBoxControl01)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl04)
-        Me.TabPageControl01.Controls.Add(Me.LabelControl03)
-        Me.TabPageControl01.Location = New System.Drawing.Point(4, 22)
-        Me.TabPageControl01.Name = "tp_verify"
-        Me.TabPageControl01.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPageControl01.Size = New System.Drawing.Size(658, 159)
-        Me.TabPageControl01.TabIndex = 0
-        Me.TabPageControl01.Text = "VER"
+        Me._tabPage1.BackColor = System.Drawing.SystemColors.Control
+        Me._tabPage1.Controls.Add(Me.Cbftpversion)
+        Me._tabPage1.Controls.Add(Me._label10)
+        Me._tabPage1.Controls.Add(Me._label8)
+        Me._tabPage1.Controls.Add(Me._label11)
+        Me._tabPage1.Controls.Add(Me._textBox5)
+        Me._tabPage1.Controls.Add(Me._label12)
+        Me._tabPage1.Controls.Add(Me._textBox4)
+        Me._tabPage1.Controls.Add(Me._label13)
+        Me._tabPage1.Controls.Add(Me._textBox3)
+        Me._tabPage1.Controls.Add(Me._label14)
+        Me._tabPage1.Controls.Add(Me._textBox2)
+        Me._tabPage1.Controls.Add(Me._label6)
+        Me._tabPage1.Controls.Add(Me._label2)
+        Me._tabPage1.Controls.Add(Me._label5)
+        Me._tabPage1.Controls.Add(Me._textBox1)
+        Me._tabPage1.Controls.Add(Me._label4)
+        Me._tabPage1.Controls.Add(Me._label3)
+        Me._tabPage1.Location = New System.Drawing.Point(4, 22)
+        Me._tabPage1.Name = "tp_verify"
+        Me._tabPage1.Padding = New System.Windows.Forms.Padding(3)
+        Me._tabPage1.Size = New System.Drawing.Size(658, 159)
+        Me._tabPage1.TabIndex = 0
+        Me._tabPage1.Text = "VER"
         '
         'Cbftpversion
         '
@@ -702,20 +719,20 @@ Partial Class Form2
         Me.ToolTip1.SetToolTip(Me.Cbftpversion, resources.GetString("Cbftpversion.ToolTip"))
         Me.Cbftpversion.UseVisualStyleBackColor = True
         '
-        'TabPageControl02
+        '_tabPage2
         '
-        Me.TabPageControl02.BackColor = System.Drawing.SystemColors.Control
-        Me.TabPageControl02.Controls.Add(Me.Cbdropboxversion)
-        Me.TabPageControl02.Controls.Add(Me.LabelControl15)
-        Me.TabPageControl02.Controls.Add(Me.ButtonControl02)
-        Me.TabPageControl02.Controls.Add(Me.LabelControl16)
-        Me.TabPageControl02.Controls.Add(Me.ButtonControl03)
-        Me.TabPageControl02.Location = New System.Drawing.Point(4, 22)
-        Me.TabPageControl02.Name = "tp_backup_tray"
-        Me.TabPageControl02.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPageControl02.Size = New System.Drawing.Size(658, 159)
-        Me.TabPageControl02.TabIndex = 1
-        Me.TabPageControl02.Text = "MySQL - DB"
+        Me._tabPage2.BackColor = System.Drawing.SystemColors.Control
+        Me._tabPage2.Controls.Add(Me.Cbdropboxversion)
+        Me._tabPage2.Controls.Add(Me._label15)
+        Me._tabPage2.Controls.Add(Me._button2)
+        Me._tabPage2.Controls.Add(Me._label16)
+        Me._tabPage2.Controls.Add(Me._button3)
+        Me._tabPage2.Location = New System.Drawing.Point(4, 22)
+        Me._tabPage2.Name = "tp_backup_tray"
+        Me._tabPage2.Padding = New System.Windows.Forms.Padding(3)
+        Me._tabPage2.Size = New System.Drawing.Size(658, 159)
+        Me._tabPage2.TabIndex = 1
+        Me._tabPage2.Text = "MySQL - DB"
         '
         'Cbdropboxversion
         '
@@ -728,20 +745,20 @@ Partial Class Form2
         Me.ToolTip1.SetToolTip(Me.Cbdropboxversion, resources.GetString("Cbdropboxversion.ToolTip"))
         Me.Cbdropboxversion.UseVisualStyleBackColor = True
         '
-        'TabPageControl03
+        '_tabPage3
         '
-        Me.TabPageControl03.BackColor = System.Drawing.SystemColors.Control
-        Me.TabPageControl03.Controls.Add(Me.Cblokalversion)
-        Me.TabPageControl03.Controls.Add(Me.LabelControl25)
-        Me.TabPageControl03.Controls.Add(Me.LabelControl09)
-        Me.TabPageControl03.Controls.Add(Me.LabelControl07)
-        Me.TabPageControl03.Controls.Add(Me.TextBoxControl06)
-        Me.TabPageControl03.Location = New System.Drawing.Point(4, 22)
-        Me.TabPageControl03.Name = "tp_zip"
-        Me.TabPageControl03.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPageControl03.Size = New System.Drawing.Size(658, 159)
-        Me.TabPageControl03.TabIndex = 2
-        Me.TabPageControl03.Text = "ZIP"
+        Me._tabPage3.BackColor = System.Drawing.SystemColors.Control
+        Me._tabPage3.Controls.Add(Me.Cblokalversion)
+        Me._tabPage3.Controls.Add(Me._label23)
+        Me._tabPage3.Controls.Add(Me._label9)
+        Me._tabPage3.Controls.Add(Me._label7)
+        Me._tabPage3.Controls.Add(Me._textBox6)
+        Me._tabPage3.Location = New System.Drawing.Point(4, 22)
+        Me._tabPage3.Name = "tp_zip"
+        Me._tabPage3.Padding = New System.Windows.Forms.Padding(3)
+        Me._tabPage3.Size = New System.Drawing.Size(658, 159)
+        Me._tabPage3.TabIndex = 2
+        Me._tabPage3.Text = "ZIP"
         '
         'Cblokalversion
         '
@@ -754,30 +771,30 @@ Partial Class Form2
         Me.ToolTip1.SetToolTip(Me.Cblokalversion, resources.GetString("Cblokalversion.ToolTip"))
         Me.Cblokalversion.UseVisualStyleBackColor = True
         '
-        'LabelControl25
+        '_label23
         '
-        Me.LabelControl25.AutoSize = True
-        Me.LabelControl25.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LabelControl25.Location = New System.Drawing.Point(492, 29)
-        Me.LabelControl25.Name = "lbl_backup_ftp_server"
-        Me.LabelControl25.Size = New System.Drawing.Size(46, 13)
-        Me.LabelControl25.TabIndex = 11
-        Me.LabelControl25.Text = "Logfile:"
+        Me._label23.AutoSize = True
+        Me._label23.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me._label23.Location = New System.Drawing.Point(492, 29)
+        Me._label23.Name = "lbl_backup_ftp_server"
+        Me._label23.Size = New System.Drawing.Size(46, 13)
+        Me._label23.TabIndex = 11
+        Me._label23.Text = "Logfile:"
         '
-        'TabPageControl04
+        '_tabPage4
         '
-        Me.TabPageControl04.BackColor = System.Drawing.SystemColors.Control
-        Me.TabPageControl04.Controls.Add(Me.Cbcloudmeversion)
-        Me.TabPageControl04.Controls.Add(Me.TextBoxControl08)
-        Me.TabPageControl04.Controls.Add(Me.TextBoxControl09)
-        Me.TabPageControl04.Controls.Add(Me.LabelControl28)
-        Me.TabPageControl04.Controls.Add(Me.LabelControl29)
-        Me.TabPageControl04.Location = New System.Drawing.Point(4, 22)
-        Me.TabPageControl04.Name = "TabPageControl04"
-        Me.TabPageControl04.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPageControl04.Size = New System.Drawing.Size(658, 159)
-        Me.TabPageControl04.TabIndex = 3
-        Me.TabPageControl04.Text = "MySQL - PW"
+        Me._tabPage4.BackColor = System.Drawing.SystemColors.Control
+        Me._tabPage4.Controls.Add(Me.Cbcloudmeversion)
+        Me._tabPage4.Controls.Add(Me._textBox7)
+        Me._tabPage4.Controls.Add(Me._textBox8)
+        Me._tabPage4.Controls.Add(Me._label26)
+        Me._tabPage4.Controls.Add(Me._label27)
+        Me._tabPage4.Location = New System.Drawing.Point(4, 22)
+        Me._tabPage4.Name = "TabPageControl04"
+        Me._tabPage4.Padding = New System.Windows.Forms.Padding(3)
+        Me._tabPage4.Size = New System.Drawing.Size(658, 159)
+        Me._tabPage4.TabIndex = 3
+        Me._tabPage4.Text = "MySQL - PW"
         '
         'Cbcloudmeversion
         '
@@ -790,53 +807,53 @@ Partial Class Form2
         Me.ToolTip1.SetToolTip(Me.Cbcloudmeversion, resources.GetString("Cbcloudmeversion.ToolTip"))
         Me.Cbcloudmeversion.UseVisualStyleBackColor = True
         '
-        'TextBoxControl08
+        '_textBox7
         '
-        Me.TextBoxControl08.Location = New System.Drawing.Point(109, 54)
-        Me.TextBoxControl08.Name = "TextBoxControl08"
-        Me.TextBoxControl08.Size = New System.Drawing.Size(510, 20)
-        Me.TextBoxControl08.TabIndex = 7
+        Me._textBox7.Location = New System.Drawing.Point(109, 54)
+        Me._textBox7.Name = "TextBoxControl08"
+        Me._textBox7.Size = New System.Drawing.Size(510, 20)
+        Me._textBox7.TabIndex = 7
         '
-        'TextBoxControl09
+        '_textBox8
         '
-        Me.TextBoxControl09.Location = New System.Drawing.Point(109, 80)
-        Me.TextBoxControl09.Name = "txt_backup_gdrive_folder"
-        Me.TextBoxControl09.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.TextBoxControl09.Size = New System.Drawing.Size(510, 20)
-        Me.TextBoxControl09.TabIndex = 8
+        Me._textBox8.Location = New System.Drawing.Point(109, 80)
+        Me._textBox8.Name = "txt_backup_gdrive_folder"
+        Me._textBox8.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me._textBox8.Size = New System.Drawing.Size(510, 20)
+        Me._textBox8.TabIndex = 8
         '
-        'LabelControl28
+        '_label26
         '
-        Me.LabelControl28.AutoSize = True
-        Me.LabelControl28.Location = New System.Drawing.Point(25, 57)
-        Me.LabelControl28.Name = "lbl_backup_zip_pass"
-        Me.LabelControl28.Size = New System.Drawing.Size(78, 13)
-        Me.LabelControl28.TabIndex = 9
-        Me.LabelControl28.Text = "Passwordhash"
+        Me._label26.AutoSize = True
+        Me._label26.Location = New System.Drawing.Point(25, 57)
+        Me._label26.Name = "lbl_backup_zip_pass"
+        Me._label26.Size = New System.Drawing.Size(78, 13)
+        Me._label26.TabIndex = 9
+        Me._label26.Text = "Passwordhash"
         '
-        'LabelControl29
+        '_label27
         '
-        Me.LabelControl29.AutoSize = True
-        Me.LabelControl29.Location = New System.Drawing.Point(25, 83)
-        Me.LabelControl29.Name = "lbl_backup_gdrive_folder"
-        Me.LabelControl29.Size = New System.Drawing.Size(53, 13)
-        Me.LabelControl29.TabIndex = 10
-        Me.LabelControl29.Text = "Username"
+        Me._label27.AutoSize = True
+        Me._label27.Location = New System.Drawing.Point(25, 83)
+        Me._label27.Name = "lbl_backup_gdrive_folder"
+        Me._label27.Size = New System.Drawing.Size(53, 13)
+        Me._label27.TabIndex = 10
+        Me._label27.Text = "Username"
         '
-        'TabPageControl05
+        '_tabPage5
         '
-        Me.TabPageControl05.BackColor = System.Drawing.SystemColors.Control
-        Me.TabPageControl05.Controls.Add(Me.Cbtonlineversion)
-        Me.TabPageControl05.Controls.Add(Me.TextBoxControl10)
-        Me.TabPageControl05.Controls.Add(Me.TextBoxControl11)
-        Me.TabPageControl05.Controls.Add(Me.LabelControl30)
-        Me.TabPageControl05.Controls.Add(Me.LabelControl31)
-        Me.TabPageControl05.Location = New System.Drawing.Point(4, 22)
-        Me.TabPageControl05.Name = "tp_mysql"
-        Me.TabPageControl05.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPageControl05.Size = New System.Drawing.Size(658, 159)
-        Me.TabPageControl05.TabIndex = 4
-        Me.TabPageControl05.Text = "GMAIL"
+        Me._tabPage5.BackColor = System.Drawing.SystemColors.Control
+        Me._tabPage5.Controls.Add(Me.Cbtonlineversion)
+        Me._tabPage5.Controls.Add(Me._textBox9)
+        Me._tabPage5.Controls.Add(Me._textBox10)
+        Me._tabPage5.Controls.Add(Me._label28)
+        Me._tabPage5.Controls.Add(Me._label29)
+        Me._tabPage5.Location = New System.Drawing.Point(4, 22)
+        Me._tabPage5.Name = "tp_mysql"
+        Me._tabPage5.Padding = New System.Windows.Forms.Padding(3)
+        Me._tabPage5.Size = New System.Drawing.Size(658, 159)
+        Me._tabPage5.TabIndex = 4
+        Me._tabPage5.Text = "GMAIL"
         '
         'Cbtonlineversion
         '
@@ -849,53 +866,53 @@ Partial Class Form2
         Me.ToolTip1.SetToolTip(Me.Cbtonlineversion, resources.GetString("Cbtonlineversion.ToolTip"))
         Me.Cbtonlineversion.UseVisualStyleBackColor = True
         '
-        'TextBoxControl10
+        '_textBox9
         '
-        Me.TextBoxControl10.Location = New System.Drawing.Point(116, 56)
-        Me.TextBoxControl10.Name = "txt_backup_mysql_user"
-        Me.TextBoxControl10.Size = New System.Drawing.Size(510, 20)
-        Me.TextBoxControl10.TabIndex = 11
+        Me._textBox9.Location = New System.Drawing.Point(116, 56)
+        Me._textBox9.Name = "txt_backup_mysql_user"
+        Me._textBox9.Size = New System.Drawing.Size(510, 20)
+        Me._textBox9.TabIndex = 11
         '
-        'TextBoxControl11
+        '_textBox10
         '
-        Me.TextBoxControl11.Location = New System.Drawing.Point(116, 82)
-        Me.TextBoxControl11.Name = "txt_backup_mysql_pass"
-        Me.TextBoxControl11.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.TextBoxControl11.Size = New System.Drawing.Size(510, 20)
-        Me.TextBoxControl11.TabIndex = 12
+        Me._textBox10.Location = New System.Drawing.Point(116, 82)
+        Me._textBox10.Name = "txt_backup_mysql_pass"
+        Me._textBox10.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me._textBox10.Size = New System.Drawing.Size(510, 20)
+        Me._textBox10.TabIndex = 12
         '
-        'LabelControl30
+        '_label28
         '
-        Me.LabelControl30.AutoSize = True
-        Me.LabelControl30.Location = New System.Drawing.Point(32, 59)
-        Me.LabelControl30.Name = "lbl_backup_mysql_user"
-        Me.LabelControl30.Size = New System.Drawing.Size(78, 13)
-        Me.LabelControl30.TabIndex = 13
-        Me.LabelControl30.Text = "Passwordhash"
+        Me._label28.AutoSize = True
+        Me._label28.Location = New System.Drawing.Point(32, 59)
+        Me._label28.Name = "lbl_backup_mysql_user"
+        Me._label28.Size = New System.Drawing.Size(78, 13)
+        Me._label28.TabIndex = 13
+        Me._label28.Text = "Passwordhash"
         '
-        'LabelControl31
+        '_label29
         '
-        Me.LabelControl31.AutoSize = True
-        Me.LabelControl31.Location = New System.Drawing.Point(32, 85)
-        Me.LabelControl31.Name = "lbl_backup_mysql_pass"
-        Me.LabelControl31.Size = New System.Drawing.Size(53, 13)
-        Me.LabelControl31.TabIndex = 14
-        Me.LabelControl31.Text = "Username"
+        Me._label29.AutoSize = True
+        Me._label29.Location = New System.Drawing.Point(32, 85)
+        Me._label29.Name = "lbl_backup_mysql_pass"
+        Me._label29.Size = New System.Drawing.Size(53, 13)
+        Me._label29.TabIndex = 14
+        Me._label29.Text = "Username"
         '
-        'TabPageControl06
+        'TabPage6
         '
-        Me.TabPageControl06.BackColor = System.Drawing.SystemColors.Control
-        Me.TabPageControl06.Controls.Add(Me.Cbstratoversion)
-        Me.TabPageControl06.Controls.Add(Me.TextBox11)
-        Me.TabPageControl06.Controls.Add(Me.TextBox12)
-        Me.TabPageControl06.Controls.Add(Me.Label30)
-        Me.TabPageControl06.Controls.Add(Me.Label31)
-        Me.TabPageControl06.Location = New System.Drawing.Point(4, 22)
-        Me.TabPageControl06.Name = "tp_dropbox"
-        Me.TabPageControl06.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPageControl06.Size = New System.Drawing.Size(658, 159)
-        Me.TabPageControl06.TabIndex = 5
-        Me.TabPageControl06.Text = "MySQL - Port"
+        Me.TabPage6.BackColor = System.Drawing.SystemColors.Control
+        Me.TabPage6.Controls.Add(Me.Cbstratoversion)
+        Me.TabPage6.Controls.Add(Me.TextBox11)
+        Me.TabPage6.Controls.Add(Me.TextBox12)
+        Me.TabPage6.Controls.Add(Me.Label30)
+        Me.TabPage6.Controls.Add(Me.Label31)
+        Me.TabPage6.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage6.Name = "tp_dropbox"
+        Me.TabPage6.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage6.Size = New System.Drawing.Size(658, 159)
+        Me.TabPage6.TabIndex = 5
+        Me.TabPage6.Text = "MySQL - Port"
         '
         'Cbstratoversion
         '
@@ -1276,114 +1293,114 @@ Partial Class Form2
         Me.Label39.TabIndex = 22
         Me.Label39.Text = "Username"
         '
-        'LabelControl24
+        '_label22
         '
-        Me.LabelControl24.AutoSize = True
-        Me.LabelControl24.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LabelControl24.Location = New System.Drawing.Point(34, 219)
-        Me.LabelControl24.Name = "lbl_ver_file_backup"
-        Me.LabelControl24.Size = New System.Drawing.Size(65, 16)
-        Me.LabelControl24.TabIndex = 7
-        Me.LabelControl24.Text = "Backupinfo"
+        Me._label22.AutoSize = True
+        Me._label22.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me._label22.Location = New System.Drawing.Point(34, 219)
+        Me._label22.Name = "lbl_ver_file_backup"
+        Me._label22.Size = New System.Drawing.Size(65, 16)
+        Me._label22.TabIndex = 7
+        Me._label22.Text = "Backupinfo"
         '
-        'GroupBoxControl02
+        '_groupBox1
         '
-        Me.GroupBoxControl02.BackColor = System.Drawing.SystemColors.Control
-        Me.GroupBoxControl02.Controls.Add(Me.CheckBoxControl08)
-        Me.GroupBoxControl02.Location = New System.Drawing.Point(37, 380)
-        Me.GroupBoxControl02.Name = "btn_ver_now"
-        Me.GroupBoxControl02.Size = New System.Drawing.Size(666, 64)
-        Me.GroupBoxControl02.TabIndex = 8
-        Me.GroupBoxControl02.TabStop = False
-        Me.GroupBoxControl02.Text = "Zeitplanung"
+        Me._groupBox1.BackColor = System.Drawing.SystemColors.Control
+        Me._groupBox1.Controls.Add(Me._zipCheckBox)
+        Me._groupBox1.Location = New System.Drawing.Point(37, 380)
+        Me._groupBox1.Name = "btn_ver_now"
+        Me._groupBox1.Size = New System.Drawing.Size(666, 64)
+        Me._groupBox1.TabIndex = 8
+        Me._groupBox1.TabStop = False
+        Me._groupBox1.Text = "Zeitplanung"
         '
-        'CheckBoxControl08
+        '_zipCheckBox
         '
-        Me.CheckBoxControl08.AutoSize = True
-        Me.CheckBoxControl08.Location = New System.Drawing.Point(15, 29)
-        Me.CheckBoxControl08.Name = "lbl_ver_ftp_verify_total"
-        Me.CheckBoxControl08.Size = New System.Drawing.Size(340, 17)
-        Me.CheckBoxControl08.TabIndex = 0
-        Me.CheckBoxControl08.Text = "Nur bei einem Backup überprüfen und online verifizieren"
-        Me.CheckBoxControl08.UseVisualStyleBackColor = True
+        Me._zipCheckBox.AutoSize = True
+        Me._zipCheckBox.Location = New System.Drawing.Point(15, 29)
+        Me._zipCheckBox.Name = "lbl_ver_ftp_verify_total"
+        Me._zipCheckBox.Size = New System.Drawing.Size(340, 17)
+        Me._zipCheckBox.TabIndex = 0
+        Me._zipCheckBox.Text = "Nur bei einem Backup überprüfen und online verifizieren"
+        Me._zipCheckBox.UseVisualStyleBackColor = True
         '
-        'GroupBoxControl03
+        '_groupBox2
         '
-        Me.GroupBoxControl03.BackColor = System.Drawing.SystemColors.Control
-        Me.GroupBoxControl03.Controls.Add(Me.LabelControl22)
-        Me.GroupBoxControl03.Controls.Add(Me.ButtonControl04)
-        Me.GroupBoxControl03.Controls.Add(Me.LabelControl23)
-        Me.GroupBoxControl03.Controls.Add(Me.LabelControl21)
-        Me.GroupBoxControl03.Location = New System.Drawing.Point(37, 450)
-        Me.GroupBoxControl03.Name = "lbl_ver_ftp_verify"
-        Me.GroupBoxControl03.Size = New System.Drawing.Size(666, 64)
-        Me.GroupBoxControl03.TabIndex = 9
-        Me.GroupBoxControl03.TabStop = False
-        Me.GroupBoxControl03.Text = "Backupinfo"
+        Me._groupBox2.BackColor = System.Drawing.SystemColors.Control
+        Me._groupBox2.Controls.Add(Me._pathLabel2)
+        Me._groupBox2.Controls.Add(Me._button4)
+        Me._groupBox2.Controls.Add(Me._pathLabel)
+        Me._groupBox2.Controls.Add(Me._label21)
+        Me._groupBox2.Location = New System.Drawing.Point(37, 450)
+        Me._groupBox2.Name = "lbl_ver_ftp_verify"
+        Me._groupBox2.Size = New System.Drawing.Size(666, 64)
+        Me._groupBox2.TabIndex = 9
+        Me._groupBox2.TabStop = False
+        Me._groupBox2.Text = "Backupinfo"
         '
-        'GroupBoxControl04
+        '_groupBox3
         '
-        Me.GroupBoxControl04.BackColor = System.Drawing.SystemColors.Control
-        Me.GroupBoxControl04.Controls.Add(Me.LabelControl26)
-        Me.GroupBoxControl04.Controls.Add(Me.LabelControl27)
-        Me.GroupBoxControl04.Controls.Add(Me.NumericInputControl01)
-        Me.GroupBoxControl04.Location = New System.Drawing.Point(37, 515)
-        Me.GroupBoxControl04.Name = "btn_ver_check_ftp"
-        Me.GroupBoxControl04.Size = New System.Drawing.Size(666, 84)
-        Me.GroupBoxControl04.TabIndex = 10
-        Me.GroupBoxControl04.TabStop = False
-        Me.GroupBoxControl04.Text = "Online überprüfen"
+        Me._groupBox3.BackColor = System.Drawing.SystemColors.Control
+        Me._groupBox3.Controls.Add(Me._label24)
+        Me._groupBox3.Controls.Add(Me._label25)
+        Me._groupBox3.Controls.Add(Me._numericUpDown1)
+        Me._groupBox3.Location = New System.Drawing.Point(37, 515)
+        Me._groupBox3.Name = "btn_ver_check_ftp"
+        Me._groupBox3.Size = New System.Drawing.Size(666, 84)
+        Me._groupBox3.TabIndex = 10
+        Me._groupBox3.TabStop = False
+        Me._groupBox3.Text = "Online überprüfen"
         '
-        'LabelControl26
+        '_label24
         '
-        Me.LabelControl26.Location = New System.Drawing.Point(202, 13)
-        Me.LabelControl26.Name = "LabelControl26"
-        Me.LabelControl26.Size = New System.Drawing.Size(458, 68)
-        Me.LabelControl26.TabIndex = 58
-        Me.LabelControl26.Text = resources.GetString("LabelControl26.Text")
+        Me._label24.Location = New System.Drawing.Point(202, 13)
+        Me._label24.Name = "LabelControl26"
+        Me._label24.Size = New System.Drawing.Size(458, 68)
+        Me._label24.TabIndex = 58
+        Me._label24.Text = resources.GetString("LabelControl26.Text")
         '
-        'LabelControl27
+        '_label25
         '
-        Me.LabelControl27.AutoSize = True
-        Me.LabelControl27.Location = New System.Drawing.Point(75, 30)
-        Me.LabelControl27.Name = "lbl_ver_count"
-        Me.LabelControl27.Size = New System.Drawing.Size(121, 13)
-        Me.LabelControl27.TabIndex = 57
-        Me.LabelControl27.Text = "Prüfung wiederholen"
+        Me._label25.AutoSize = True
+        Me._label25.Location = New System.Drawing.Point(75, 30)
+        Me._label25.Name = "lbl_ver_count"
+        Me._label25.Size = New System.Drawing.Size(121, 13)
+        Me._label25.TabIndex = 57
+        Me._label25.Text = "Prüfung wiederholen"
         '
-        'NumericInputControl01
+        '_numericUpDown1
         '
-        Me.NumericInputControl01.Location = New System.Drawing.Point(15, 28)
-        Me.NumericInputControl01.Maximum = New Decimal(New Integer() {10000, 0, 0, 0})
-        Me.NumericInputControl01.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
-        Me.NumericInputControl01.Name = "nud_ziplevel"
-        Me.NumericInputControl01.Size = New System.Drawing.Size(54, 20)
-        Me.NumericInputControl01.TabIndex = 56
-        Me.NumericInputControl01.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        Me._numericUpDown1.Location = New System.Drawing.Point(15, 28)
+        Me._numericUpDown1.Maximum = New Decimal(New Integer() {10000, 0, 0, 0})
+        Me._numericUpDown1.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me._numericUpDown1.Name = "nud_ziplevel"
+        Me._numericUpDown1.Size = New System.Drawing.Size(54, 20)
+        Me._numericUpDown1.TabIndex = 56
+        Me._numericUpDown1.Value = New Decimal(New Integer() {1, 0, 0, 0})
         '
-        'CheckBoxControl09
+        '_checkBox1
         '
-        Me.CheckBoxControl09.AutoSize = True
-        Me.CheckBoxControl09.Location = New System.Drawing.Point(12, 19)
-        Me.CheckBoxControl09.Name = "cb_ftp_label"
-        Me.CheckBoxControl09.Size = New System.Drawing.Size(181, 17)
-        Me.CheckBoxControl09.TabIndex = 11
-        Me.CheckBoxControl09.Text = "Sperren, wenn ein Backup läuft"
-        Me.CheckBoxControl09.UseVisualStyleBackColor = True
+        Me._checkBox1.AutoSize = True
+        Me._checkBox1.Location = New System.Drawing.Point(12, 19)
+        Me._checkBox1.Name = "cb_ftp_label"
+        Me._checkBox1.Size = New System.Drawing.Size(181, 17)
+        Me._checkBox1.TabIndex = 11
+        Me._checkBox1.Text = "Sperren, wenn ein Backup läuft"
+        Me._checkBox1.UseVisualStyleBackColor = True
         '
-        'GroupBoxControl05
+        '_groupBox5
         '
-        Me.GroupBoxControl05.BackColor = System.Drawing.SystemColors.Control
-        Me.GroupBoxControl05.Controls.Add(Me.CheckBox4)
-        Me.GroupBoxControl05.Controls.Add(Me.CheckBoxControl11)
-        Me.GroupBoxControl05.Controls.Add(Me.CheckBoxControl10)
-        Me.GroupBoxControl05.Controls.Add(Me.CheckBoxControl09)
-        Me.GroupBoxControl05.Location = New System.Drawing.Point(40, 605)
-        Me.GroupBoxControl05.Name = "gb_backup_tray"
-        Me.GroupBoxControl05.Size = New System.Drawing.Size(663, 57)
-        Me.GroupBoxControl05.TabIndex = 12
-        Me.GroupBoxControl05.TabStop = False
-        Me.GroupBoxControl05.Text = "Im Tray anzeigen"
+        Me._groupBox5.BackColor = System.Drawing.SystemColors.Control
+        Me._groupBox5.Controls.Add(Me.CheckBox4)
+        Me._groupBox5.Controls.Add(Me._checkBox3)
+        Me._groupBox5.Controls.Add(Me._checkBox2)
+        Me._groupBox5.Controls.Add(Me._checkBox1)
+        Me._groupBox5.Location = New System.Drawing.Point(40, 605)
+        Me._groupBox5.Name = "gb_backup_tray"
+        Me._groupBox5.Size = New System.Drawing.Size(663, 57)
+        Me._groupBox5.TabIndex = 12
+        Me._groupBox5.TabStop = False
+        Me._groupBox5.Text = "Im Tray anzeigen"
         '
         'CheckBox4
         '
@@ -1395,25 +1412,25 @@ Partial Class Form2
         Me.CheckBox4.Text = "Icon anzeigen, wenn Benutzerangemeldet ist"
         Me.CheckBox4.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl11
+        '_checkBox3
         '
-        Me.CheckBoxControl11.AutoSize = True
-        Me.CheckBoxControl11.Location = New System.Drawing.Point(12, 34)
-        Me.CheckBoxControl11.Name = "cb_tray_what"
-        Me.CheckBoxControl11.Size = New System.Drawing.Size(101, 17)
-        Me.CheckBoxControl11.TabIndex = 13
-        Me.CheckBoxControl11.Text = "Verlauf anzeigen"
-        Me.CheckBoxControl11.UseVisualStyleBackColor = True
+        Me._checkBox3.AutoSize = True
+        Me._checkBox3.Location = New System.Drawing.Point(12, 34)
+        Me._checkBox3.Name = "cb_tray_what"
+        Me._checkBox3.Size = New System.Drawing.Size(101, 17)
+        Me._checkBox3.TabIndex = 13
+        Me._checkBox3.Text = "Verlauf anzeigen"
+        Me._checkBox3.UseVisualStyleBackColor = True
         '
-        'CheckBoxControl10
+        '_checkBox2
         '
-        Me.CheckBoxControl10.AutoSize = True
-        Me.CheckBoxControl10.Location = New System.Drawing.Point(215, 19)
-        Me.CheckBoxControl10.Name = "cb_tray_when"
-        Me.CheckBoxControl10.Size = New System.Drawing.Size(194, 17)
-        Me.CheckBoxControl10.TabIndex = 12
-        Me.CheckBoxControl10.Text = "Icon anzeigen, wenn kein Dienst läuft"
-        Me.CheckBoxControl10.UseVisualStyleBackColor = True
+        Me._checkBox2.AutoSize = True
+        Me._checkBox2.Location = New System.Drawing.Point(215, 19)
+        Me._checkBox2.Name = "cb_tray_when"
+        Me._checkBox2.Size = New System.Drawing.Size(194, 17)
+        Me._checkBox2.TabIndex = 12
+        Me._checkBox2.Text = "Icon anzeigen, wenn kein Dienst läuft"
+        Me._checkBox2.UseVisualStyleBackColor = True
         '
         'ToolTip1
         '
@@ -1427,14 +1444,14 @@ Partial Class Form2
         'GroupBox7
         '
         Me.GroupBox7.BackColor = System.Drawing.SystemColors.Control
-        Me.GroupBox7.Controls.Add(Me.Tbsmspasswort)
-        Me.GroupBox7.Controls.Add(Me.Tbsmsbenutzer)
+        Me.GroupBox7.Controls.Add(Me.smsPasswordTextBox)
+        Me.GroupBox7.Controls.Add(Me.smsUserTextBox)
         Me.GroupBox7.Controls.Add(Me.Label49)
         Me.GroupBox7.Controls.Add(Me.Label48)
-        Me.GroupBox7.Controls.Add(Me.Label45)
-        Me.GroupBox7.Controls.Add(Me.TextBoxControl12)
+        Me.GroupBox7.Controls.Add(Me.Label47)
+        Me.GroupBox7.Controls.Add(Me.smsNumberTextBox)
         Me.GroupBox7.Controls.Add(Me.Label46)
-        Me.GroupBox7.Controls.Add(Me.Tbemail)
+        Me.GroupBox7.Controls.Add(Me.emailTextBox)
         Me.GroupBox7.Controls.Add(Me.Label44)
         Me.GroupBox7.Controls.Add(Me.Cbsms)
         Me.GroupBox7.Controls.Add(Me.Cbemail)
@@ -1445,20 +1462,20 @@ Partial Class Form2
         Me.GroupBox7.TabStop = False
         Me.GroupBox7.Text = "GroupBox7"
         '
-        'Tbsmspasswort
+        'smsPasswordTextBox
         '
-        Me.Tbsmspasswort.Location = New System.Drawing.Point(499, 38)
-        Me.Tbsmspasswort.Name = "Tbsmspasswort"
-        Me.Tbsmspasswort.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.Tbsmspasswort.Size = New System.Drawing.Size(134, 20)
-        Me.Tbsmspasswort.TabIndex = 10
+        Me.smsPasswordTextBox.Location = New System.Drawing.Point(499, 38)
+        Me.smsPasswordTextBox.Name = "Tbsmspasswort"
+        Me.smsPasswordTextBox.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.smsPasswordTextBox.Size = New System.Drawing.Size(134, 20)
+        Me.smsPasswordTextBox.TabIndex = 10
         '
-        'Tbsmsbenutzer
+        'smsUserTextBox
         '
-        Me.Tbsmsbenutzer.Location = New System.Drawing.Point(302, 38)
-        Me.Tbsmsbenutzer.Name = "Tbsmsbenutzer"
-        Me.Tbsmsbenutzer.Size = New System.Drawing.Size(134, 20)
-        Me.Tbsmsbenutzer.TabIndex = 9
+        Me.smsUserTextBox.Location = New System.Drawing.Point(302, 38)
+        Me.smsUserTextBox.Name = "Tbsmsbenutzer"
+        Me.smsUserTextBox.Size = New System.Drawing.Size(134, 20)
+        Me.smsUserTextBox.TabIndex = 9
         '
         'Label49
         '
@@ -1478,24 +1495,24 @@ Partial Class Form2
         Me.Label48.TabIndex = 7
         Me.Label48.Text = "Label48"
         '
-        'Label45
+        'Label47
         '
-        Me.Label45.AutoSize = True
-        Me.Label45.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.Label45.ForeColor = System.Drawing.Color.DarkBlue
-        Me.Label45.Location = New System.Drawing.Point(12, 60)
-        Me.Label45.Name = "Label45"
-        Me.Label45.Size = New System.Drawing.Size(550, 26)
-        Me.Label45.TabIndex = 6
-        Me.Label45.Text = resources.GetString("Label45.Text")
+        Me.Label47.AutoSize = True
+        Me.Label47.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.Label47.ForeColor = System.Drawing.Color.DarkBlue
+        Me.Label47.Location = New System.Drawing.Point(12, 60)
+        Me.Label47.Name = "Label45"
+        Me.Label47.Size = New System.Drawing.Size(550, 26)
+        Me.Label47.TabIndex = 6
+        Me.Label47.Text = resources.GetString("Label45.Text")
         '
-        'TextBoxControl12
+        'smsNumberTextBox
         '
-        Me.TextBoxControl12.Location = New System.Drawing.Point(105, 38)
-        Me.TextBoxControl12.Name = "TextBoxControl12"
-        Me.TextBoxControl12.Size = New System.Drawing.Size(100, 20)
-        Me.TextBoxControl12.TabIndex = 5
-        Me.TextBoxControl12.Text = "TextBoxControl12"
+        Me.smsNumberTextBox.Location = New System.Drawing.Point(105, 38)
+        Me.smsNumberTextBox.Name = "TextBoxControl12"
+        Me.smsNumberTextBox.Size = New System.Drawing.Size(100, 20)
+        Me.smsNumberTextBox.TabIndex = 5
+        Me.smsNumberTextBox.Text = "TextBoxControl12"
         '
         'Label46
         '
@@ -1506,12 +1523,12 @@ Partial Class Form2
         Me.Label46.TabIndex = 4
         Me.Label46.Text = "Label46"
         '
-        'Tbemail
+        'emailTextBox
         '
-        Me.Tbemail.Location = New System.Drawing.Point(157, 16)
-        Me.Tbemail.Name = "txt_ver_file_version"
-        Me.Tbemail.Size = New System.Drawing.Size(233, 20)
-        Me.Tbemail.TabIndex = 3
+        Me.emailTextBox.Location = New System.Drawing.Point(157, 16)
+        Me.emailTextBox.Name = "txt_ver_file_version"
+        Me.emailTextBox.Size = New System.Drawing.Size(233, 20)
+        Me.emailTextBox.TabIndex = 3
         '
         'Label44
         '
@@ -1549,33 +1566,33 @@ Partial Class Form2
         Me.BackColor = System.Drawing.SystemColors.ControlLight
         Me.ClientSize = New System.Drawing.Size(717, 807)
         Me.Controls.Add(Me.GroupBox7)
-        Me.Controls.Add(Me.GroupBoxControl05)
-        Me.Controls.Add(Me.GroupBoxControl04)
-        Me.Controls.Add(Me.GroupBoxControl03)
-        Me.Controls.Add(Me.GroupBoxControl02)
-        Me.Controls.Add(Me.LabelControl24)
-        Me.Controls.Add(Me.TabControlControl01)
-        Me.Controls.Add(Me.GroupBoxControl01)
-        Me.Controls.Add(Me.ButtonControl01)
-        Me.Controls.Add(Me.LabelControl01)
+        Me.Controls.Add(Me._groupBox5)
+        Me.Controls.Add(Me._groupBox3)
+        Me.Controls.Add(Me._groupBox2)
+        Me.Controls.Add(Me._groupBox1)
+        Me.Controls.Add(Me._label22)
+        Me.Controls.Add(Me._tabControl1)
+        Me.Controls.Add(Me._groupBox4)
+        Me.Controls.Add(Me._button1)
+        Me.Controls.Add(Me._label1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "Form2"
         Me.Text = "MySQLb Options"
-        Me.GroupBoxControl01.ResumeLayout(False)
-        Me.GroupBoxControl01.PerformLayout()
-        Me.TabControlControl01.ResumeLayout(False)
-        Me.TabPageControl01.ResumeLayout(False)
-        Me.TabPageControl01.PerformLayout()
-        Me.TabPageControl02.ResumeLayout(False)
-        Me.TabPageControl02.PerformLayout()
-        Me.TabPageControl03.ResumeLayout(False)
-        Me.TabPageControl03.PerformLayout()
-        Me.TabPageControl04.ResumeLayout(False)
-        Me.TabPageControl04.PerformLayout()
-        Me.TabPageControl05.ResumeLayout(False)
-        Me.TabPageControl05.PerformLayout()
-        Me.TabPageControl06.ResumeLayout(False)
-        Me.TabPageControl06.PerformLayout()
+        Me._groupBox4.ResumeLayout(False)
+        Me._groupBox4.PerformLayout()
+        Me._tabControl1.ResumeLayout(False)
+        Me._tabPage1.ResumeLayout(False)
+        Me._tabPage1.PerformLayout()
+        Me._tabPage2.ResumeLayout(False)
+        Me._tabPage2.PerformLayout()
+        Me._tabPage3.ResumeLayout(False)
+        Me._tabPage3.PerformLayout()
+        Me._tabPage4.ResumeLayout(False)
+        Me._tabPage4.PerformLayout()
+        Me._tabPage5.ResumeLayout(False)
+        Me._tabPage5.PerformLayout()
+        Me.TabPage6.ResumeLayout(False)
+        Me.TabPage6.PerformLayout()
         Me.TabPage7.ResumeLayout(False)
         Me.TabPage7.PerformLayout()
         Me.TabPage8.ResumeLayout(False)
@@ -1584,15 +1601,15 @@ Partial Class Form2
         Me.TabPage9.PerformLayout()
         Me.TabPage10.ResumeLayout(False)
         Me.TabPage10.PerformLayout()
-        Me.GroupBoxControl02.ResumeLayout(False)
-        Me.GroupBoxControl02.PerformLayout()
-        Me.GroupBoxControl03.ResumeLayout(False)
-        Me.GroupBoxControl03.PerformLayout()
-        Me.GroupBoxControl04.ResumeLayout(False)
-        Me.GroupBoxControl04.PerformLayout()
-        CType(Me.NumericInputControl01, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.GroupBoxControl05.ResumeLayout(False)
-        Me.GroupBoxControl05.PerformLayout()
+        Me._groupBox1.ResumeLayout(False)
+        Me._groupBox1.PerformLayout()
+        Me._groupBox2.ResumeLayout(False)
+        Me._groupBox2.PerformLayout()
+        Me._groupBox3.ResumeLayout(False)
+        Me._groupBox3.PerformLayout()
+        CType(Me._numericUpDown1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me._groupBox5.ResumeLayout(False)
+        Me._groupBox5.PerformLayout()
         Me.GroupBox7.ResumeLayout(False)
         Me.GroupBox7.PerformLayout()
         Me.ResumeLayout(False)
