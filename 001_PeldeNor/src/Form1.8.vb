@@ -101,7 +101,7 @@ Partial Public Class Form1
                             Form2.Show()
                             ' The tab is selected before Focus because a control on a tab page
                             ' that is not shown is not visible and cannot take focus.
-                            Form2.main_tab_control.SelectTab(2)
+                            Form2._tabControl1.SelectTab(2)
                             Form2.mysql_dbname_textbox.Focus()
                             Exit Sub
                         End If
@@ -127,7 +127,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Sicherungspfad für Mysql Datenbanken angegeben.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(3)
+                            Form2._tabControl1.SelectTab(3)
                             Form2.firebird_backupfolder_textbox.Focus()
                             Exit Sub
                         End If
@@ -138,7 +138,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Loginnamen für Mysql eigegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(3)
+                            Form2._tabControl1.SelectTab(3)
                             Form2.firebird_loginname_textbox.Focus()
                             Exit Sub
                         End If
@@ -164,7 +164,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Sicherungspfad für Mysql Datenbanken angegeben.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(4)
+                            Form2._tabControl1.SelectTab(4)
                             Form2.pgsql_backup_textbox.Focus()
                             Exit Sub
                         End If
@@ -175,7 +175,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Loginnamen für Mysql eigegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(4)
+                            Form2._tabControl1.SelectTab(4)
                             Form2.pgsql_loginname_textbox.Focus()
                             Exit Sub
                         End If
@@ -201,7 +201,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Sicherungspfad für das Active Directory angegeben.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(5)
+                            Form2._tabControl1.SelectTab(5)
                             Form2.adsicherung_textbox.Focus()
                             Exit Sub
                         End If
@@ -212,7 +212,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Loginnamen für Mysql eigegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(5)
+                            Form2._tabControl1.SelectTab(5)
                             Form2.ad_loginname_textbox.Focus()
                             Exit Sub
                         End If
@@ -237,7 +237,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Sicherungspfad für Mysql Datenbanken angegeben.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(6)
+                            Form2._tabControl1.SelectTab(6)
                             Form2.exchangepfad_backup_textbox.Focus()
                             Exit Sub
                         End If
@@ -248,7 +248,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Loginnamen für Mysql eigegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(6)
+                            Form2._tabControl1.SelectTab(6)
                             Form2.exchange_loginname_textbox.Focus()
                             Exit Sub
                         End If
@@ -274,7 +274,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Pfad für die PST-Datei angegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(7)
+                            Form2._tabControl1.SelectTab(7)
                             Form2.ms_outlook_pfad_textbox.Focus()
                             Exit Sub
                         End If
@@ -285,7 +285,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Sicherungspfad für Mysql Datenbanken angegeben.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(7)
+                            Form2._tabControl1.SelectTab(7)
                             Form2.ms_outlook_backupfolder_textbox.Focus()
                             Exit Sub
                         End If
@@ -296,7 +296,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Loginnamen für Mysql eigegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(7)
+                            Form2._tabControl1.SelectTab(7)
                             Form2.ms_outlook_loginname_textbox.Focus()
                             Exit Sub
                         End If
@@ -323,7 +323,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Pfad für die NSFs angegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(8)
+                            Form2._tabControl1.SelectTab(8)
                             Form2.notes_data_pfad.Focus()
                             Exit Sub
                         End If
@@ -334,7 +334,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Sicherungspfad für Mysql Datenbanken angegeben.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(8)
+                            Form2._tabControl1.SelectTab(8)
                             Form2.notes_backupfolder_textbox.Focus()
                             Exit Sub
                         End If
@@ -345,7 +345,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Loginnamen für Mysql eigegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(8)
+                            Form2._tabControl1.SelectTab(8)
                             Form2.notes_loginname_textbox.Focus()
                             Exit Sub
                         End If
@@ -373,7 +373,7 @@ Partial Public Class Form1
                             MsgBox("Sie haben keinen Pfad für ben Speicherort angegeben. Bitte überprüfen Sie Ihre Konfiguration.")
                             connection.Close()
                             Form2.Show()
-                            Form2.main_tab_control.SelectTab(9)
+                            Form2._tabControl1.SelectTab(9)
                             Form2.ora_backupfolder_textbox.Focus()
                             Exit Sub
                         End If

@@ -338,7 +338,7 @@ Partial Public Class Form2
 
         Dim fbd As New FolderBrowserDialog()
 
-        If Form1.DE.Checked Then
+        If Form1.GermanToolStripMenuItem.Checked Then
             fbd.Description = "Bitte wählen Sie aus, von welchem Ordner etwas zu kopieren und dann wohin etwas kopiert werden soll aus."
         Else
             fbd.Description = "Please choose a folder."
@@ -351,7 +351,7 @@ Partial Public Class Form2
             velig = fbd.SelectedPath
 
             Dim fbd1 As New FolderBrowserDialog()
-            If Form1.DE.Checked Then
+            If Form1.GermanToolStripMenuItem.Checked Then
                 fbd1.Description = "Bitte wählen Sie den Ziel-Pfad aus."
             Else
                 fbd1.Description = "Please choose the target path."
