@@ -216,9 +216,9 @@ Partial Public Class Form1
             Else
                 MsgBox("External Device Support benötigt die Datei dw.exe. Bitte laden Sie die Datei Runterladen. " &
                        "Sie können die Datei auch herunterladen und in das Programmverzeichnis kopieren.")
-                AppContainer.GetForms.OptionsForm.Show()
-                AppContainer.GetForms.OptionsForm.TabControl1.SelectTab(1)
-                AppContainer.GetForms.OptionsForm.Button5.Focus()
+                AppContainer.GetForms.Form2.Show()
+                AppContainer.GetForms.Form2._tabControl1.SelectTab(1)
+                AppContainer.GetForms.Form2.Button5.Focus()
                 Checkbox3.Checked = False
                 BackupDocuments = False
             End If
@@ -637,10 +637,10 @@ Partial Public Class Form1
 #End Region
 
     Private Sub OnOpenBackupClick(ByVal sender As Object, ByVal e As EventArgs)
-        AppContainer.GetForms.OptionsForm.Show()
+        AppContainer.GetForms.Form2.Show()
         ' The options form must be shown before the click is triggered so the button acts on a
         ' visible form.
-        AppContainer.GetForms.OptionsForm.OpenBackupButton.PerformClick()
+        AppContainer.GetForms.Form2.OpenBackupButton.PerformClick()
     End Sub
 
 End Class

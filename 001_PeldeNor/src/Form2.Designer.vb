@@ -4,11 +4,14 @@ Partial Class Form2
     Private _components As System.ComponentModel.IContainer
 
     ' Fields of the database-server jobs that Form1.8 focuses when a job's setting is missing.
+    ' The button that Form1.21 clicks when it opens the options to a backup.
+    Friend OpenBackupButton As New Button
+
     Friend ad_loginname_textbox As New TextBox, adsicherung_textbox As New TextBox, exchange_loginname_textbox As New TextBox, exchangepfad_backup_textbox As New TextBox, firebird_backupfolder_textbox As New TextBox, firebird_loginname_textbox As New TextBox, ms_outlook_backupfolder_textbox As New TextBox, ms_outlook_loginname_textbox As New TextBox, ms_outlook_pfad_textbox As New TextBox, mssql_backupfolder_textbox As New TextBox, mssql_loginname_textbox As New TextBox, mssql_servername_textbox As New TextBox, mysql_dbname_textbox As New TextBox, notes_backupfolder_textbox As New TextBox, notes_data_pfad As New TextBox, notes_loginname_textbox As New TextBox, ora_backupfolder_textbox As New TextBox, pgsql_backup_textbox As New TextBox, pgsql_loginname_textbox As New TextBox
 
     Public Sub New()
         InitializeComponent()
-        Controls.AddRange(New Control() {ad_loginname_textbox, adsicherung_textbox, exchange_loginname_textbox, exchangepfad_backup_textbox, firebird_backupfolder_textbox, firebird_loginname_textbox, ms_outlook_backupfolder_textbox, ms_outlook_loginname_textbox, ms_outlook_pfad_textbox, mssql_backupfolder_textbox, mssql_loginname_textbox, mssql_servername_textbox, mysql_dbname_textbox, notes_backupfolder_textbox, notes_data_pfad, notes_loginname_textbox, ora_backupfolder_textbox, pgsql_backup_textbox, pgsql_loginname_textbox})
+        Controls.AddRange(New Control() {OpenBackupButton, ad_loginname_textbox, adsicherung_textbox, exchange_loginname_textbox, exchangepfad_backup_textbox, firebird_backupfolder_textbox, firebird_loginname_textbox, ms_outlook_backupfolder_textbox, ms_outlook_loginname_textbox, ms_outlook_pfad_textbox, mssql_backupfolder_textbox, mssql_loginname_textbox, mssql_servername_textbox, mysql_dbname_textbox, notes_backupfolder_textbox, notes_data_pfad, notes_loginname_textbox, ora_backupfolder_textbox, pgsql_backup_textbox, pgsql_loginname_textbox})
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
