@@ -22,8 +22,8 @@ Public Class BackupTargetsPanel
         If FirstTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage1
-            ' Checking any target enables saving on the main form.
-            Mainform.SaveControl.Enabled = True
+            ' Checking any target enables the Next button of the wizard (Form7).
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 
@@ -31,7 +31,7 @@ Public Class BackupTargetsPanel
         If SecondTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage2
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 
@@ -39,11 +39,11 @@ Public Class BackupTargetsPanel
         If ThirdTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage3
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
     Private Sub BrowseLocalButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BrowseLocalButton.Click
-        displayControl.Show()
+        Form3.Show()
     End Sub
     Private Sub OpenWebsiteButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenWebsiteButton.Click
         Process.Start(StringResolver.ResolveString(-896992257))
@@ -311,7 +311,7 @@ Public Class BackupTargetsPanel
         If FourthTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage4
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 
@@ -319,7 +319,7 @@ Public Class BackupTargetsPanel
         If FifthTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage5
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 
@@ -327,7 +327,7 @@ Public Class BackupTargetsPanel
         If SixthTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage6
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 
@@ -335,7 +335,7 @@ Public Class BackupTargetsPanel
         If SeventhTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage7
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 
@@ -343,7 +343,7 @@ Public Class BackupTargetsPanel
         If EighthTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage8
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 
@@ -351,7 +351,7 @@ Public Class BackupTargetsPanel
         If NinthTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage9
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 
@@ -359,7 +359,7 @@ Public Class BackupTargetsPanel
         If TenthTargetCheckBox.Checked = True Then
             TargetTabControl.Enabled = True
             TargetTabControl.SelectedTab = TargetTabPage10
-            Mainform.SaveControl.Enabled = True
+            Form7.NextButton.Enabled = True
         End If
     End Sub
 End Class

@@ -29,7 +29,7 @@ Public Class FolderSettingsControl
 
 
             If FolderList.Items.Count > 0 Then
-                UserControl_Backup_Step_2.Button2.Enabled = True
+                Form6.NextButton.Enabled = True
             End If
         End If
     End Sub
@@ -62,9 +62,9 @@ Public Class FolderSettingsControl
         Try
             ' Disables the next step's button again when the last folder is removed.
             If FolderList.Items.Count > 0 Then
-                UserControl_Backup_Step_2.Button2.Enabled = True
+                Form6.NextButton.Enabled = True
             Else
-                UserControl_Backup_Step_2.Button2.Enabled = False
+                Form6.NextButton.Enabled = False
             End If
         Catch ex As Exception
         End Try

@@ -26,7 +26,7 @@ Public Class FolderSettingsControl2
             End If
 
             If (FolderList.Items.Count > 0) Then
-                mdiParent1.Be_ToolStripButton4.Enabled = True
+                Form7.NextButton.Enabled = True
             End If
 
         End If
@@ -55,11 +55,11 @@ Public Class FolderSettingsControl2
         End Try
 
         Try
-            ' The toolbar button is disabled once the last folder is removed.
+            ' Form7's Next button is disabled once the last folder is removed.
             If (Me.FolderList.Items.Count > 0) Then
-                mdiParent1.Be_ToolStripButton4.Enabled = True
+                Form7.NextButton.Enabled = True
             Else
-                mdiParent1.Be_ToolStripButton4.Enabled = False
+                Form7.NextButton.Enabled = False
             End If
         Catch ex As Exception
 

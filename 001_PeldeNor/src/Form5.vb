@@ -110,7 +110,7 @@ Public Class Form5
     Private Sub ConfirmButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfirmButton.Click
         ' The Click handlers keep at most one box checked, so only one branch runs.
         If Me.RestoreCheckBox.Checked Then
-            Form3Neu.Show()
+            Form3.Show()
             Me.Close()
         ElseIf Me.AutomaticBackupCheckBox.Checked Then
             Form7.Show()

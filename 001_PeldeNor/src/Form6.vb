@@ -374,7 +374,7 @@ Public Class Form6
                 cmd = New SqlCeCommand(sqlcmd, SDRConnection)
                 cmd.ExecuteNonQuery()
 
-                sqlcmd = StringResolver.ResolveString(-896991069) & SqlQuote(SecondEntryPanel.ComboBox3.Text) & StringResolver.ResolveString(-896991211)
+                sqlcmd = StringResolver.ResolveString(-896991069) & SqlQuote(SecondEntryPanel.TextBox21.Text) & StringResolver.ResolveString(-896991211)
                 cmd = New SqlCeCommand(sqlcmd, SDRConnection)
                 cmd.ExecuteNonQuery()
 
@@ -651,8 +651,8 @@ Public Class Form6
 
             SecondListPanel.HeaderLabel.Text = StringResolver.ResolveString(-896984227)
             SecondListPanel.FoldersGroup.Text = StringResolver.ResolveString(-896984958)
-            SecondListPanel.InfoLabel.Text = StringResolver.ResolveString(-896984841)
-            SecondListPanel.HintLabel.Text = StringResolver.ResolveString(-896985052)
+            SecondListPanel.Label3.Text = StringResolver.ResolveString(-896984841)
+            SecondListPanel.Label4.Text = StringResolver.ResolveString(-896985052)
             SecondListPanel.NoteLabel.Text = StringResolver.ResolveString(-896985017)
             SecondListPanel.LimitGroup.Text = StringResolver.ResolveString(-896984619)
             SecondListPanel.LimitLabel.Text = StringResolver.ResolveString(-896964181)
@@ -717,8 +717,8 @@ Public Class Form6
 
             SecondListPanel.HeaderLabel.Text = StringResolver.ResolveString(-896978705)
             SecondListPanel.FoldersGroup.Text = StringResolver.ResolveString(-896978904)
-            SecondListPanel.InfoLabel.Text = StringResolver.ResolveString(-896978833)
-            SecondListPanel.HintLabel.Text = StringResolver.ResolveString(-896978498)
+            SecondListPanel.Label3.Text = StringResolver.ResolveString(-896978833)
+            SecondListPanel.Label4.Text = StringResolver.ResolveString(-896978498)
             SecondListPanel.NoteLabel.Text = StringResolver.ResolveString(-896978478)
             SecondListPanel.LimitGroup.Text = StringResolver.ResolveString(-896978637)
             SecondListPanel.LimitLabel.Text = StringResolver.ResolveString(-896979304)

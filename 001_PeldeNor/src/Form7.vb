@@ -467,7 +467,7 @@ Public Class Form7
                 saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('RadioButton30','" & Me.ViewPanel.FilterOption7.Checked & "')"
                 cb = New SqlCeCommand(saveSQL, connection)
                 cb.ExecuteNonQuery()
-                saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('RadioButton31','" & Me.SettingsPanel.ZipOptionCheckBox.Checked & "')"
+                saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('RadioButton31','" & Me.SettingsPanel.IncrementalCheckBox.Checked & "')"
                 cb = New SqlCeCommand(saveSQL, connection)
                 cb.ExecuteNonQuery()
 
@@ -610,7 +610,7 @@ Public Class Form7
             Me.ViewPanel.FilterOption5.Text = ""
             Me.ViewPanel.FilterOption6.Text = ""
             Me.ViewPanel.FilterOption7.Text = ""
-            Me.ViewPanel.IntervalLabel.Text = ""
+            Me.ViewPanel.TimesLabel.Text = ""
             Me.ViewPanel.HourLabel.Text = ""
             Me.ViewPanel.MinuteLabel.Text = ""
             Me.ViewPanel.DeleteMenuItem.Text = "Löschen"
@@ -656,9 +656,9 @@ Public Class Form7
             Me.SettingsPanel.OwnServerCheckBox.Text = ""
             Me.SettingsPanel.PasswordNoteLabel.Text = ""
             Me.SettingsPanel.ZipNoteLabel.Text = ""
-            Me.SettingsPanel.GroupBox.Text = ""
+            Me.SettingsPanel.ZipGroupBox.Text = ""
             Me.SettingsPanel.ZipCheckBox.Text = ""
-            Me.SettingsPanel.ZipOptionCheckBox.Text = ""
+            Me.SettingsPanel.IncrementalCheckBox.Text = ""
             Me.SummaryPanel.TitleLabel.Text = ""
             Me.SummaryPanel.OptionsGroup.Text = "Bitte wählen Sie Ihre Verbindung in das IxB aus!"
             Me.SummaryPanel.MachineStartupCheck.Text = ""
@@ -683,7 +683,7 @@ Public Class Form7
             Me.ViewPanel.FilterOption5.Text = ""
             Me.ViewPanel.FilterOption6.Text = ""
             Me.ViewPanel.FilterOption7.Text = ""
-            Me.ViewPanel.IntervalLabel.Text = ""
+            Me.ViewPanel.TimesLabel.Text = ""
             Me.ViewPanel.HourLabel.Text = ""
             Me.ViewPanel.MinuteLabel.Text = ""
             Me.ViewPanel.DeleteMenuItem.Text = ""
@@ -729,9 +729,9 @@ Public Class Form7
             Me.SettingsPanel.OwnServerCheckBox.Text = ""
             Me.SettingsPanel.PasswordNoteLabel.Text = ""
             Me.SettingsPanel.ZipNoteLabel.Text = ""
-            Me.SettingsPanel.GroupBox.Text = ""
+            Me.SettingsPanel.ZipGroupBox.Text = ""
             Me.SettingsPanel.ZipCheckBox.Text = ""
-            Me.SettingsPanel.ZipOptionCheckBox.Text = ""
+            Me.SettingsPanel.IncrementalCheckBox.Text = ""
             Me.SummaryPanel.TitleLabel.Text = ""
             Me.SummaryPanel.OptionsGroup.Text = "Bitte wählen Sie Ihr Verzeichnis aus, in das die Sicherung stattfinden soll!"
             Me.SummaryPanel.MachineStartupCheck.Text = ""

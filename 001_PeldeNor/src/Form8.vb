@@ -47,7 +47,7 @@ Public Class Form8
     End Sub
 #Region "Verbindung"
     Private Sub BackupButton_Click(sender As System.Object, e As System.EventArgs) Handles BackupButton.Click
-        Form7.StatusLabel.Text = "Vorbereiten"
+        Form1.StatusLabel.Text = "Vorbereiten"
         Dim cmd As New SqlCeCommand
         Dim datum As String = Now.ToString
         Dim Path As String
@@ -75,7 +75,7 @@ Public Class Form8
         End Try
         'Datei speichern.
         key = "CHANGEME"
-        Path = Form7.tbpfad.Text & "PELDENOR.DAT"
+        Path = Form1._pathTextBox.Text & "PELDENOR.DAT"
         Dim ver As DESCryptoServiceProvider = New DESCryptoServiceProvider()
         ver.Key = System.Text.ASCIIEncoding.ASCII.GetBytes(key)
         ver.IV = System.Text.ASCIIEncoding.ASCII.GetBytes("mgmmvne=")
@@ -94,7 +94,7 @@ Public Class Form8
     End Sub
 
     Private Sub Form8_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Form7.StatusLabel.Text = "Vorbereiten"
+        Form1.StatusLabel.Text = "Vorbereiten"
         EnableBackupCheckBox.Visible = False
     End Sub
 

@@ -247,7 +247,7 @@ Public Class SettingsPanel
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Show is modeless, and My.Forms hands back the default instance, so repeated clicks reuse
         ' the same form.
-        My.Forms.FolderSelection.Show()
+        My.Forms.Form3.Show()
     End Sub
 
     ''' <summary>
@@ -338,14 +338,14 @@ Public Class SettingsPanel
 
     ''' <summary>
     ''' Each CheckBoxN selects TabPageN by number, not by caption. Checking a box enables the tab
-    ''' control and the main form's save button. Unchecking does neither disable them nor change the
+    ''' control and the Next button of the wizard (Form6). Unchecking does neither disable them nor change the
     ''' tab.
     ''' </summary>
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage1
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -353,7 +353,7 @@ Public Class SettingsPanel
         If CheckBox2.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage2
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -361,7 +361,7 @@ Public Class SettingsPanel
         If CheckBox3.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage3
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -369,7 +369,7 @@ Public Class SettingsPanel
         If CheckBox4.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage4
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -377,7 +377,7 @@ Public Class SettingsPanel
         If CheckBox5.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage5
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -385,7 +385,7 @@ Public Class SettingsPanel
         If CheckBox6.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage6
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -393,7 +393,7 @@ Public Class SettingsPanel
         If CheckBox7.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage7
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -401,7 +401,7 @@ Public Class SettingsPanel
         If CheckBox8.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage8
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -409,7 +409,7 @@ Public Class SettingsPanel
         If CheckBox9.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage9
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
@@ -417,7 +417,7 @@ Public Class SettingsPanel
         If CheckBox10.Checked Then
             TabControl1.Enabled = True
             TabControl1.SelectedTab = TabPage10
-            My.Forms.Main.SaveButton.Enabled = True
+            My.Forms.Form6.NextButton.Enabled = True
         End If
     End Sub
 
