@@ -5,7 +5,15 @@ Public Module Datenbank
     ' The same path as Form1.datenbankpfad.
     Public ReadOnly Property Datei As String = AppDomain.CurrentDomain.BaseDirectory & "Correction.sdf"
 
+    Private gemacht As Boolean
+
+    ' Made once per test run: the programs the tests start share it.
     Public Sub Neu()
+        If gemacht Then Return
+        gemacht = True
+        For Each teil As String In {"-wal", "-shm"}
+            File.Delete(Datei & teil)
+        Next
         File.WriteAllBytes(Datei, New Byte() {})
         Using verbindung As New SqlCeConnection("Data Source=" & Datei)
             verbindung.Open()

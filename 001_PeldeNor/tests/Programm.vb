@@ -1,0 +1,69 @@
+' The tests share one window thread and one database file, so they run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' PeldeNor as its start runs it: its Main (the My application, Form1 as main window, the message loop)
+' on a thread of its own, with Correction.sdf made from the shipped schema. The tests of the
+' program's jobs share one running program and reach its window through Invoke.
+Public Class Programm
+
+    Public ReadOnly Property Fenster As Form1
+
+    Public Sub New()
+        Datenbank.Neu()
+        Dim vorher As List(Of Form1) = Application.OpenForms.OfType(Of Form1)().ToList()
+        Dim start As New Threading.Thread(Sub() GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+        start.IsBackground = True
+        start.SetApartmentState(Threading.ApartmentState.STA)
+        start.Start()
+        _Fenster = Gestartet(vorher)
+    End Sub
+
+    ' Waits for the main window of a program just started: its Load stops at its first line (a file
+    ' whose name is a hidden text), the exception dialog shows and is closed as a user would, and the
+    ' window comes up. Nothing may touch the window before its Load is over.
+    Public Shared Function Gestartet(vorher As List(Of Form1)) As Form1
+        Dim fenster As Form1 = Nothing
+        Dim geladen As Boolean = False
+        Warte(Function()
+                  geladen = geladen OrElse Dialoge().OfType(Of ThreadExceptionDialog)().Any()
+                  SchliesseDialoge()
+                  fenster = Application.OpenForms.OfType(Of Form1)().Except(vorher).FirstOrDefault()
+                  Return geladen AndAlso fenster IsNot Nothing AndAlso fenster.Visible AndAlso Dialoge().Count = 0
+              End Function, 30)
+        Return fenster
+    End Function
+
+    ' Runs code on the window's thread, as the window's own events do.
+    Public Function Auf(Of T)(code As Func(Of Form1, T)) As T
+        Return CType(Fenster.Invoke(Function() code(Fenster)), T)
+    End Function
+
+    Public Sub Auf(code As Action(Of Form1))
+        Fenster.Invoke(Sub() code(Fenster))
+    End Sub
+
+    ' The windows the program has open besides its main window (dialogs, message boxes).
+    Public Shared Function Dialoge() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) Not TypeOf f Is Form1).ToList()
+    End Function
+
+    Public Shared Sub SchliesseDialoge()
+        For Each dialog As Form In Dialoge()
+            dialog.BeginInvoke(Sub() dialog.Close())
+        Next
+    End Sub
+
+    Public Shared Function Warte(bedingung As Func(Of Boolean), sekunden As Integer) As Boolean
+        Dim ende As Date = Now.AddSeconds(sekunden)
+        While Now < ende
+            If bedingung() Then Return True
+            Threading.Thread.Sleep(100)
+        End While
+        Return bedingung()
+    End Function
+End Class
+
+<CollectionDefinition("Programm")>
+Public Class ProgrammSammlung
+    Implements ICollectionFixture(Of Programm)
+End Class
