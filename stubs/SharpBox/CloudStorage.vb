@@ -10,8 +10,9 @@ Imports AppLimit.CloudComputing.SharpBox.StorageProvider.DropBox
 
 Namespace AppLimit.CloudComputing.SharpBox
 
-    ' The numbers count: PeldeNor also picks providers with CType(4), CType(5) and CType(6),
-    ' and 4 comes with a server address, so it is WebDav.
+    ' The numbers count: PeldeNor also picks providers with CType(4), CType(5) and CType(6): 4 comes
+    ' with a server address (WebDav), 5 in the CloudMe routine (Form1.27), 6 in the HiDrive routines
+    ' (Form1.33, Form1.35).
     Public Enum nSupportedCloudConfigurations
         DropBox = 0
         SmartDrive = 3
