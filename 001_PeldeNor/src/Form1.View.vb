@@ -123,12 +123,12 @@ Partial Public Class Form1
     Friend WithEvents LB_Prozessanzeige As System.Windows.Forms.Label
     Friend WithEvents LblStatus As System.Windows.Forms.Label
     Friend WithEvents lblstatusGroesse As System.Windows.Forms.Label
-    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents ListView1 As System.Windows.Forms.ListBox
     Friend WithEvents LoadingIndicator As ProgressControls.Controls.CircularProgress
     Friend WithEvents LogAusgabe As System.Windows.Forms.TextBox
     Friend WithEvents LoginWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents lsv_exclude As System.Windows.Forms.ListBox
-    Friend WithEvents lvdirnames As System.Windows.Forms.ListView
+    Friend WithEvents lvdirnames As System.Windows.Forms.ListBox
     Friend WithEvents lvwJobs As System.Windows.Forms.ListView
     Friend WithEvents MaschieneNotyIcon As System.Windows.Forms.Label
     Friend WithEvents mastertimerlabel As System.Windows.Forms.Label
@@ -574,12 +574,12 @@ Partial Public Class Form1
         Me.LB_Prozessanzeige = New System.Windows.Forms.Label()
         Me.LblStatus = New System.Windows.Forms.Label()
         Me.lblstatusGroesse = New System.Windows.Forms.Label()
-        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.ListView1 = New System.Windows.Forms.ListBox()
         Me.LoadingIndicator = New ProgressControls.Controls.CircularProgress()
         Me.LogAusgabe = New System.Windows.Forms.TextBox()
         Me.LoginWorker = New System.ComponentModel.BackgroundWorker()
         Me.lsv_exclude = New System.Windows.Forms.ListBox()
-        Me.lvdirnames = New System.Windows.Forms.ListView()
+        Me.lvdirnames = New System.Windows.Forms.ListBox()
         Me.lvwJobs = New System.Windows.Forms.ListView()
         Me.MaschieneNotyIcon = New System.Windows.Forms.Label()
         Me.mastertimerlabel = New System.Windows.Forms.Label()
