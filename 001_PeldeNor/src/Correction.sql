@@ -8,5 +8,8 @@ CREATE TABLE Log (Zeit datetime, Eintrag nvarchar(4000));
 -- Local and USB backups
 
 -- FTP backups
+CREATE TABLE ftpuploadsettings (ftphost nvarchar(4000), ftpuser nvarchar(4000), ftppass nvarchar(4000), ftpport int, onlineuser nvarchar(4000), ftpverzeichnis nvarchar(4000));
+CREATE TABLE onlinebackup (ftphost nvarchar(4000), ftpusername nvarchar(4000), ftppw nvarchar(4000), ftpport int, targetdir nvarchar(4000));
+CREATE TABLE storagepath (path nvarchar(4000));
 
 -- Cloud backups

@@ -7,12 +7,12 @@ Partial Public Class Form1
     Inherits Form
 
 
-    Private Sub RunBackup2(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup2(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwFTPBackup.DoWork
         Application.DoEvents()
 
         If Not (CheckBox7.Checked = True And ComboBox5.Text = "Selection") Then
 
-            If (BackgroundWorker1.CancellationPending = True) Then
+            If (bwFTPBackup.CancellationPending = True) Then
                 Me.Invoke(New UiCallback(AddressOf SetSelectionState), New Object() {"Selection"})
                 Application.DoEvents()
 
@@ -53,7 +53,7 @@ Partial Public Class Form1
             zielstr = String.Empty
 
 
-            Dim sqlcon As New SqlCeConnection("Data Source=" & datenbankpfad & "\Einstellungen_db.sdf;Persist Security Info=False;")
+            Dim sqlcon As New SqlCeConnection("Data Source=" & Path.GetDirectoryName(datenbankpfad) & "\Einstellungen_db.sdf;Persist Security Info=False;")
             Dim sqlcmd As SqlCeCommand
             Dim sql As String
             Dim sqlr As SqlCeDataReader
@@ -344,7 +344,7 @@ Partial Public Class Form1
 
                     For Each foundfile As String In My.Computer.FileSystem.GetFiles(quelle, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
 
-                        Me.Invoke(New UiCallback(AddressOf AddFileToList), New Object() {foundfile})
+                        Me.Invoke(New UiCallback(AddressOf AddFtpFile), New Object() {foundfile})
 
                     Next
 
@@ -368,7 +368,7 @@ Partial Public Class Form1
 
                     Me.Invoke(New UiCallback(AddressOf SetCurrentFile), New Object() {ListView1.Items(listvieitemcount).ToString()})
 
-                    If (BackgroundWorker1.CancellationPending = True) Then
+                    If (bwFTPBackup.CancellationPending = True) Then
                         BackupCounter = BackupCounter + 1
                         ftpClient.Close()
                         Me.Invoke(New UiCallback(AddressOf SetSelectionState), New Object() {"Selection"})
@@ -463,6 +463,7 @@ Partial Public Class Form1
                                 If zip_kennwort = True Then
                                     Try
                                         Rename(datei, datei & ".Backup.zip")
+                                        zielstr = datei & ".Backup.zip"
                                     Catch exx As Exception
 
                                     End Try
@@ -687,7 +688,7 @@ Partial Public Class Form1
                                 Me.Invoke(New UiCallback(AddressOf AddLogEntry), New Object() {"Datei: " & ListView1.Items(listvieitemcount).ToString & " Kill-Error: " & exc.Message & " "})
                             End Try
                             Application.DoEvents()
-                            If (BackgroundWorker1.CancellationPending = True) Then
+                            If (bwFTPBackup.CancellationPending = True) Then
                                 BackupCounter = BackupCounter + 1
                                 ftpClient.Close()
                                 Me.Invoke(New UiCallback(AddressOf ResetFileCount), New Object() {"Selection"})
@@ -879,4 +880,8 @@ Partial Public Class Form1
 
 
 
+    ' RunBackup2's file list: the files found in the source folders, which its upload loop walks through.
+    Private Sub AddFtpFile(ByVal text As String)
+        ListView1.Items.Add(text)
+    End Sub
 End Class

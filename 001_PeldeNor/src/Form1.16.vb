@@ -14,11 +14,11 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' DoWork handler of backupWorker. It runs on a worker thread, so all window updates go
+    ''' DoWork handler of _ftpWorker. It runs on a worker thread, so all window updates go
     ''' through Invoke. It reads the settings from three tables, then walks the ordner2backup
     ''' rows. The lastupdate value of each row chooses the action: upload, delete or rename.
     ''' </summary>
-    Private Sub RunBackupWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackupWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _ftpWorker.DoWork
 
         Thread.Sleep(257)
 
@@ -27,8 +27,8 @@ Partial Public Class Form1
         ' window.
         If cbxInitialisiere.Checked = True And backu.Text = backupstart Then
         Else
-            backupWorker.CancelAsync()
-            If backupWorker.CancellationPending() Then
+            _ftpWorker.CancelAsync()
+            If _ftpWorker.CancellationPending() Then
                 Exit Sub
             End If
             GoTo ganz_ende
@@ -39,9 +39,9 @@ Partial Public Class Form1
 
         ' There are three connections to the same file. con keeps reader r3 open for the whole
         ' loop, so the count query needs its own connection and the per-row updates need con2.
-        Dim con As New SqlCeConnection("Data Source=" & datenbankpfad & "backupconfig.un1")
-        Dim con2 As New SqlCeConnection("Data Source=" & datenbankpfad & "backupconfig.un1")
-        Dim connection As New SqlCeConnection("Data Source=" & datenbankpfad & "backupconfig.un1")
+        Dim con As New SqlCeConnection("Data Source=" & Path.GetDirectoryName(datenbankpfad) & "\backupconfig.un1")
+        Dim con2 As New SqlCeConnection("Data Source=" & Path.GetDirectoryName(datenbankpfad) & "\backupconfig.un1")
+        Dim connection As New SqlCeConnection("Data Source=" & Path.GetDirectoryName(datenbankpfad) & "\backupconfig.un1")
 
         Dim lokaleinstalldir As String
 
@@ -727,7 +727,7 @@ existiert:
 
                 ' Cancellation is checked only between rows, so the current row always
                 ' finishes first.
-                If backupWorker.CancellationPending() Then
+                If _ftpWorker.CancellationPending() Then
                     r3.Close()
                     con.Close()
                     If useencryption = True Then

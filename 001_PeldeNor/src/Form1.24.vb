@@ -14,7 +14,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub RunBackup7(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup7(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _backup2FtpWorker.DoWork
         Application.DoEvents()
         Me.Invoke(New UiCallback(AddressOf SetWorkerState), New Object() {"BackupBGWorkerBusy"})
         Me.backupAbbrechBtn.Enabled = True
@@ -263,7 +263,7 @@ Partial Public Class Form1
 
                 Me.Invoke(New UiCallback(AddressOf SetListState), _backup2FtpListBox.Items.Item(t).ToString)
 
-                If Me.backupBGWorker.CancellationPending = True Then
+                If Me._backup2FtpWorker.CancellationPending = True Then
                     BackupCounter += 1
                     FTPAccess.Close()
                     Me.Invoke(New UiCallback(AddressOf SetWorkerState), "BackupBGWorkerAvailable")
@@ -582,7 +582,7 @@ Partial Public Class Form1
                     End Try
 
                     Application.DoEvents()
-                    If Me.backupBGWorker.CancellationPending = True Then
+                    If Me._backup2FtpWorker.CancellationPending = True Then
 
                         FTPAccess.Close()
                         Me.backupAbbrechBtn.Enabled = False

@@ -185,7 +185,7 @@ Partial Public Class Form1
         End If
         If _ownProgress.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                BackgroundWorker3.RunWorkerAsync()
+                _ftpWorker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try

@@ -53,7 +53,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub AddDirectoryEntry(ByVal text As String)
-        _ftpListBox.Items.Add(text)
+        lvdirnames.Items.Add(text)
     End Sub
 
     Private Sub AddFileEntry(ByVal text As String)
