@@ -31,7 +31,7 @@ Partial Public Class Form1
 
         Dim addatabasepath As String = appPath + "WindowsSettings.sdf"
 
-        Dim verbindung As New SqlCeConnection("Data Source=" + datenbankpfad + "\WindowsSettings.sdf;") 'Verbindung zur Datenbank
+        Dim verbindung As New SqlCeConnection("Data Source=" + addatabasepath + ";") 'Verbindung zur Datenbank
 
         Dim sql As String 'eigentliche SQL-Abfrage
         Dim reader As SqlCeDataReader
@@ -118,7 +118,7 @@ Partial Public Class Form1
             ' This exits only the current call. A caller higher in the folder recursion goes on to
             ' its next subfolder, and that call stops again at its first file, raising
             ' BackupCounter once more.
-            If backgroundworker1.CancellationPending = True Then
+            If _worker1.CancellationPending = True Then
 
                 BackupCounter = BackupCounter + 1
                 Me.Invoke(New UiCallback(AddressOf alleicons), "false")
@@ -133,7 +133,7 @@ Partial Public Class Form1
                 Application.DoEvents()
                 ' FileN is the bare file name, used for the destination path and the existence
                 ' checks.
-                Dim FileN As String = FileList(i).Substring(FileList(i).LastIndexOf("\") + 1)
+                Dim FileN As String = IO.Path.GetFileName(FileList(i))
                 Me.Invoke(New UiCallback(AddressOf statusprüfungupload), FileList(i))
                 dateiinsb = FileList(i)
 
@@ -365,7 +365,7 @@ Partial Public Class Form1
                     Try
                         ' The progress counter rises once per file that reached the copy step,
                         ' whether or not the copy succeeded.
-                        Me.Invoke(New UiCallback(AddressOf erhoeheanzahl), (travelcounter.Value + 1).ToString())
+                        Me.Invoke(New UiCallback(AddressOf erhoeheanzahl), (_progressBar2.Value + 1).ToString())
                     Catch eee As Exception
                         MsgBox(eee.Message)
                     End Try
@@ -415,7 +415,7 @@ Partial Public Class Form1
                 ' not recurse into its own output.
                 If DirList(i) <> sDestPath Then
                     Application.DoEvents()
-                    Dim SubFix As String = DirList(i).Substring(DirList(i).LastIndexOf("\") + 1)
+                    Dim SubFix As String = IO.Path.GetFileName(DirList(i))
 
                     ' bSubFolder is left at its default True, so nested levels always recurse.
                     CopyFolder(DirList(i), sDestPath + "\" + SubFix, , bOverWrite)

@@ -23,7 +23,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Führt die Backup Funktion aus
     ''' </summary>
-    Private Sub RunBackup(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs) Handles _worker1.DoWork
         Invoke(New UiCallback(AddressOf SetCurta), String.Empty)
         Invoke(New UiCallback(AddressOf Vis_lbl_progress_status_wsb), ChrW(9658) & " Datei-Backupdurchlauf erkennen...")
         Invoke(New UiCallback(AddressOf Vis_Progress_Status), ChrW(9658) & " Datei-Backup wird gestartet...")
@@ -121,7 +121,7 @@ Partial Public Class Form1
                         End Try
                         Application.DoEvents()
 
-                        If Me.bildausschluss_worker.CancellationPending Then
+                        If Me._worker1.CancellationPending Then
                             BackupCounter += 1
                             Invoke(New UiCallback(AddressOf Vis_Progress_Bar), ChrW(9658) & " Datei-Backup wird gestartet...")
                             Invoke(New UiCallback(AddressOf Status_desc), ChrW(9998) & " Vorgang erfolgreich abgeschlossen.")
@@ -143,6 +143,7 @@ Partial Public Class Form1
                     sdrReader.Close()
                 Catch ex As Exception
                     Invoke(New UiCallback(AddressOf Vis_lblfiledescriperschl), ChrW(9940) & " Datenbankfehler: " & ex.Message)
+                    xlsCon.Close()
                 End Try
             End While
             copyReadern.Close()

@@ -11,7 +11,7 @@ Partial Public Class Form1
     Private Sub StartBackupClick(ByVal e As System.Object, ByVal as1 As System.EventArgs)
 
         ' throws InvalidOperationException if the worker is still busy from an earlier run
-        BackupWorker2.RunWorkerAsync()
+        _backup3Worker.RunWorkerAsync()
 
     End Sub
 

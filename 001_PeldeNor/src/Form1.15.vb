@@ -12,7 +12,7 @@ Partial Public Class Form1
     ''' checked and the start button shows "Backup beenden"; otherwise it requests cancellation.
     ''' Form updates go through Invoke because this runs on a worker thread.
     ''' </summary>
-    Private Sub RunBackup3(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup3(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _localWorker.DoWork
         Dim moveAll As Boolean
         If Me.CheckBox_Full_Backup_at_Sync_End.Checked = True And Me.Button_Start_Backup.Text = "Backup beenden" Then
             Invoke(New UiCallback(AddressOf SetStartButtonState), {"//"})
@@ -55,7 +55,7 @@ Partial Public Class Form1
             Dim updateCommand As SqlCeCommand
 
             ' Cancellation is checked before any database or file work.
-            If BackgroundWorker1.CancellationPending Then
+            If _localWorker.CancellationPending Then
                 Thread.Sleep(1000)
                 Invoke(New UiCallback(AddressOf SetStartButtonState), {">>"})
                 Exit Sub
@@ -209,7 +209,7 @@ Partial Public Class Form1
                     ' On a cancel partway through the list, the current staging file is removed
                     ' when encryption is on and the form is reset. Rows not yet reached stay in
                     ' the list.
-                    If BackgroundWorker1.CancellationPending Then
+                    If _localWorker.CancellationPending Then
                         Thread.Sleep(1000)
                         reader.Close()
                         readConnection.Close()
@@ -576,7 +576,7 @@ Partial Public Class Form1
 
                             oldRelativePath = oldPath.Remove(0, 3)
                             relativePath = currentFile.Remove(0, 3)
-                            relativePath = relativePath.Remove(0, relativePath.LastIndexOf("\") + 1)
+                            relativePath = Path.GetFileName(relativePath)
                             Application.DoEvents()
 
                             If My.Computer.FileSystem.FileExists(destinationDirectory & oldRelativePath) Then
@@ -683,7 +683,7 @@ Partial Public Class Form1
 
                 ' A cancel seen after the last row gets the same cleanup as a cancel inside the
                 ' loop.
-                If BackgroundWorker1.CancellationPending Then
+                If _localWorker.CancellationPending Then
                     Thread.Sleep(1000)
                     reader.Close()
                     readConnection.Close()
@@ -730,8 +730,8 @@ Partial Public Class Form1
             End Try
             Invoke(New UiCallback(AddressOf ClearStatusText), {String.Empty})
         Else
-            Me.BackgroundWorker1.CancelAsync()
-            If BackgroundWorker1.CancellationPending Then
+            Me._localWorker.CancelAsync()
+            If _localWorker.CancellationPending Then
                 Exit Sub
 
             End If

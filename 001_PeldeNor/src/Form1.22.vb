@@ -272,7 +272,7 @@ Partial Public Class Form1
                         ' RunWorkerAsync returns at once and the work runs in the background, so
                         ' the enabled jobs run concurrently. The order of these calls is only
                         ' their start order.
-                        backuponlineworker.RunWorkerAsync()
+                        _backup2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -348,7 +348,7 @@ Partial Public Class Form1
 
                 If backupworker = True Then
                     Try
-                        backuponlineworker.RunWorkerAsync()
+                        _backup2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -424,7 +424,7 @@ Partial Public Class Form1
 
                 If backupworker = True Then
                     Try
-                        backuponlineworker.RunWorkerAsync()
+                        _backup2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -500,7 +500,7 @@ Partial Public Class Form1
 
                 If backupworker = True Then
                     Try
-                        backuponlineworker.RunWorkerAsync()
+                        _backup2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -576,7 +576,7 @@ Partial Public Class Form1
 
                 If backupworker = True Then
                     Try
-                        backuponlineworker.RunWorkerAsync()
+                        _backup2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -652,7 +652,7 @@ Partial Public Class Form1
 
                 If backupworker = True Then
                     Try
-                        backuponlineworker.RunWorkerAsync()
+                        _backup2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -729,7 +729,7 @@ Partial Public Class Form1
 
                 If backupworker = True Then
                     Try
-                        backuponlineworker.RunWorkerAsync()
+                        _backup2Worker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try

@@ -22,7 +22,7 @@ Partial Public Class Form1
     ''' starts the online uploads. It runs off the UI thread, so all screen updates go through
     ''' Invoke.
     ''' </summary>
-    Private Sub RunBackup6(ByVal e As Object, ByVal [as] As DoWorkEventArgs)
+    Private Sub RunBackup6(ByVal e As Object, ByVal [as] As DoWorkEventArgs) Handles _backup2Worker.DoWork
 
 
 
@@ -133,7 +133,7 @@ Partial Public Class Form1
                         Invoke(New UiCallback(AddressOf UpdateProgressView), New Object() {""})
                         ' Cancellation is checked once per target row. Inside CopyFolder2 it is
                         ' checked again for every file.
-                        If BackgroundWorker1.CancellationPending Then
+                        If _backup2Worker.CancellationPending Then
                             Invoke(New UiCallback(AddressOf FinishBackup), New Object() {""})
                             Return
                         End If
@@ -348,7 +348,7 @@ Partial Public Class Form1
 
         Dim Index As Integer
         For Index = 0 To aFileName.Length - 1
-            If BackgroundWorker1.CancellationPending Then
+            If _backup2Worker.CancellationPending Then
 
                 Return
 

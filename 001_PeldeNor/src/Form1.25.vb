@@ -436,7 +436,7 @@ Partial Public Class Form1
 
                 With code
                     .Key = System.Text.Encoding.ASCII.GetBytes(Key)
-                    .IV = System.Text.Encoding.ASCII.GetBytes("345a")
+                    .IV = System.Text.Encoding.ASCII.GetBytes("mgmmvne=")
                 End With
 
                 Dim FS As New FileStream(dataPath, FileMode.Open)
@@ -459,7 +459,7 @@ Partial Public Class Form1
                 r.Close()
 
                 Try
-                    LoginWorker.RunWorkerAsync()
+                    _backup3Worker.RunWorkerAsync()
                 Catch ex As Exception
 
                 End Try

@@ -195,7 +195,7 @@ Partial Public Class Form1
 
             ' Cancellation is checked once per file before any work starts, so a file that has
             ' already started is finished.
-            If BackupWorker.CancellationPending Then
+            If _backup3Worker.CancellationPending Then
                 Me.Invoke(New UiCallback(AddressOf SetBackupState), StringResolver.ResolveString(-896964309))
                 Me.Invoke(New UiCallback(AddressOf SetButtonState), StringResolver.ResolveString(-896964309))
                 Exit Sub
@@ -449,7 +449,7 @@ Partial Public Class Form1
                     Dim newpatha As String = destinationFolders(y).Substring(destinationFolders(y).LastIndexOf(StringResolver.ResolveString(-896954364)) + 1)
 
                     ' Cancellation is also checked before each subfolder.
-                    If BackupWorker.CancellationPending Then
+                    If _backup3Worker.CancellationPending Then
                         Me.Invoke(New UiCallback(AddressOf SetBackupState), StringResolver.ResolveString(-896964309))
                         Me.Invoke(New UiCallback(AddressOf SetButtonState), StringResolver.ResolveString(-896964309))
                         Exit Sub
@@ -478,7 +478,7 @@ Partial Public Class Form1
     ''' This has the DoWork signature, so UI changes go through Me.Invoke. It counts all files first
     ''' for the progress maximum, then backs up each listed folder.
     ''' </summary>
-    Private Sub BackupSelectedFolders(ByVal e As Object, ByVal s As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackupSelectedFolders(ByVal e As Object, ByVal s As System.ComponentModel.DoWorkEventArgs) Handles _backup3Worker.DoWork
         Me.Invoke(New UiCallback(AddressOf SetBackupState), StringResolver.ResolveString(-896964350))
         Dim BackupFolder As String = String.Empty
         Dim DestinationFolder As String = String.Empty
@@ -527,7 +527,7 @@ Partial Public Class Form1
                         (tempstring, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327)).Count & StringResolver.ResolveString(-896965025) & _usbLabel.Text & StringResolver.ResolveString(-896957886))
 
                     System.Windows.Forms.Application.DoEvents()
-                    If BackupWorker.CancellationPending Then
+                    If _backup3Worker.CancellationPending Then
                         Me.Invoke(New UiCallback(AddressOf SetBackupState), StringResolver.ResolveString(-896964309))
                         Me.Invoke(New UiCallback(AddressOf SetButtonState), StringResolver.ResolveString(-896964309))
                         Exit Sub

@@ -178,7 +178,7 @@ Partial Public Class Form1
             ' RunWorkerAsync throws if the worker is still busy. The exception is swallowed, so a
             ' running job is not started twice.
             Try
-                BackgroundWorker2.RunWorkerAsync()
+                _localWorker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try

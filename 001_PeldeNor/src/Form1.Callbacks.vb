@@ -229,7 +229,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub erhoeheanzahl(ByVal text As String)
-        _totalLabel.Text = text
+        _progressBar2.Value = Math.Max(_progressBar2.Minimum, Math.Min(_progressBar2.Maximum, CInt(Val(text))))
     End Sub
 
     Private Sub file_anhaengen(ByVal text As String)
