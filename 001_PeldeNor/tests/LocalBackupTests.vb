@@ -1,0 +1,309 @@
+' PeldeNor's local backup jobs on the running window: the immediate backup (Form1.12 RunBackup with
+' Form1.11 CopyFolder on _worker1), the sync of the change list (Form1.15 RunBackup3 on _localWorker)
+' and the scheduled backup (Form1.23 RunBackup6 on _backup2Worker).
+<Collection("Programm")>
+Public Class LocalBackupTests
+    Implements IDisposable
+
+    Private ReadOnly programm As Programm
+    Private ReadOnly ordner As String = Path.Combine(Path.GetTempPath(), "peldenor-local-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly ziel As String = Path.Combine(ordner, "ziel")
+
+    Public Sub New(programm As Programm)
+        Me.programm = programm
+        Lokal.Posts(programm)
+        Directory.CreateDirectory(ordner)
+        For Each tabelle As String In {"tb_ftp", "Options", "Onlinebackup", "SourceListBackup"}
+            Lokal.Sql("DELETE FROM " & tabelle)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(ordner, True)
+    End Sub
+
+    ' A source folder with the given files (relative names, subfolders allowed) under the temp folder.
+    Private Function Quelle(name As String, ParamArray dateien As String()) As String
+        Dim pfad As String = Path.Combine(ordner, name)
+        Directory.CreateDirectory(pfad)
+        For Each datei As String In dateien
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(pfad, datei)))
+            File.WriteAllText(Path.Combine(pfad, datei), "Inhalt von " & datei)
+        Next
+        Return pfad
+    End Function
+
+    ' The immediate backup as the backup button's worker runs it: the sources of tb_standardpath into
+    ' the target of tb_directory; cancelled at once when abbrechen is set. Gives the BackupCounter rise.
+    Private Function Sichere(ziel As String, abbrechen As Boolean, ParamArray quellen As String()) As Integer
+        For Each tabelle As String In {"tb_standardpath", "tb_directory", "tb_optionen"}
+            Lokal.Sql("DELETE FROM " & tabelle)
+        Next
+        For i As Integer = 0 To quellen.Length - 1
+            Lokal.Sql("INSERT INTO tb_standardpath (id, standardpath) VALUES (@p0, @p1)", i + 1, quellen(i))
+        Next
+        Lokal.Sql("INSERT INTO tb_directory (id, zielpfad) VALUES (1, @p0)", ziel)
+        Lokal.Sql("INSERT INTO tb_optionen (id, zeitstempel) VALUES (1, 0)")
+        Dim zaehler As Integer = programm.Auf(Function(f) f.BackupCounter)
+        programm.Auf(Sub(f)
+                         f._worker1.RunWorkerAsync()
+                         If abbrechen Then f._worker1.CancelAsync()
+                     End Sub)
+        Assert.Equal(0, Lokal.Fertig(programm, Function(f) f._worker1))
+        Return programm.Auf(Function(f) f.BackupCounter) - zaehler
+    End Function
+
+    ' Where the immediate backup puts a file of a source folder: the target, then the source path.
+    Private Function Gesichert(quelle As String, datei As String) As String
+        Return ziel & quelle & "/" & datei
+    End Function
+
+    <Fact>
+    Public Sub ImmediateBackupCopiesBothSourceFoldersIntoTheTarget()
+        Dim eins As String = Quelle("eins", "a.txt", "unter/b.txt")
+        Dim zwei As String = Quelle("zwei", "c.txt")
+        Dim protokoll As Integer = programm.Auf(Function(f) f._localListBox.Items.Count)
+        Assert.Equal(1, Sichere(ziel, False, eins, zwei))
+        Assert.Equal("Inhalt von a.txt", File.ReadAllText(Gesichert(eins, "a.txt")))
+        Assert.Equal("Inhalt von unter/b.txt", File.ReadAllText(Gesichert(eins, "unter/b.txt")))
+        Assert.Equal("Inhalt von c.txt", File.ReadAllText(Gesichert(zwei, "c.txt")))
+        Assert.Equal(3, programm.Auf(Function(f) f._localListBox.Items.Cast(Of String)().Skip(protokoll).Count(Function(z) z.Contains(" was uploaded to: "))))
+        Assert.Equal(3, programm.Auf(Function(f) f._progressBar2.Value))
+    End Sub
+
+    ' The options of WindowsSettings.sdf beside the program: zipped (".7z") and then encrypted with the password.
+    <Fact>
+    Public Sub ImmediateBackupZipsAndEncryptsAsTheOptionsSay()
+        Dim optionen As String = Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), "WindowsSettings.sdf")
+        Lokal.Neu(optionen, "WindowsSettings.sql")
+        Try
+            Lokal.SqlIn(optionen, "INSERT INTO ALLEEINSTELLUNGEN (mitpasswort, passwort, verschluesseln, bitverschluesselung, odsverzeichnis, odsold, disableDAT) VALUES (1, 'geheim', 1, 0, 0, 0, 1)")
+            Dim eins As String = Quelle("eins", "a.txt")
+            Sichere(ziel, False, eins)
+            Assert.False(File.Exists(Gesichert(eins, "a.txt")))
+            Dim zip As String = Path.Combine(ordner, "a.zip")
+            GetType(FileEncryptor).GetMethod("Transform", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, New Object() {Gesichert(eins, "a.txt.7z"), zip, "geheim", FileEncryptor.EncryptionMode.starkverschluesseln, 4096, False})
+            Using archiv As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zip), inhalt As New MemoryStream()
+                archiv.Entries.Single().Extract(inhalt)
+                Assert.Equal("Inhalt von a.txt", Text.Encoding.UTF8.GetString(inhalt.ToArray()))
+            End Using
+        Finally
+            Lokal.Weg(optionen)
+        End Try
+    End Sub
+
+    ' A missing source folder is skipped, the other sources are saved, the run is counted as done
+    ' (the backup button waits for that count) and no message stops it.
+    <Fact>
+    Public Sub ImmediateBackupGoesOnPastAMissingSourceFolder()
+        Dim zwei As String = Quelle("zwei", "c.txt")
+        Assert.Equal(1, Sichere(ziel, False, Path.Combine(ordner, "fehlt"), zwei))
+        Assert.Equal("Inhalt von c.txt", File.ReadAllText(Gesichert(zwei, "c.txt")))
+    End Sub
+
+    ' A target that cannot be made (below a file) and a cancel: nothing is saved, the run is counted as done.
+    <Fact>
+    Public Sub ImmediateBackupToAnUnreachableTargetOrCancelledSavesNothingAndIsCounted()
+        Dim eins As String = Quelle("eins", "a.txt")
+        File.WriteAllText(Path.Combine(ordner, "datei"), "")
+        Assert.Equal(1, Sichere(Path.Combine(ordner, "datei", "ziel"), False, eins))
+        Assert.Equal(1, Sichere(ziel, True, eins))
+        Assert.False(Directory.Exists(ziel))
+    End Sub
+
+    ' A locked source file (opened by another program) goes through the hand-over files in
+    ' CommonApplicationData: the request names it and where its copy goes, the backup waits for the
+    ' helper's "backup_beendet" and saves that copy.
+    <Fact>
+    Public Sub ImmediateBackupHandsALockedFileToTheHelperAndSavesItsCopy()
+        ' ReadCounter (Form1.21) reads the main window's SETTINGS table first.
+        Lokal.Sql("CREATE TABLE IF NOT EXISTS SETTINGS (KEY_VAR nvarchar(4000), STRING_VAR nvarchar(4000), BOOL_VAR bit, LONG_VAR bigint, TEXT_VAR ntext)")
+        Dim eins As String = Quelle("eins", "a.txt", "b.txt")
+        Using gesperrt As New FileStream(Path.Combine(eins, "a.txt"), FileMode.Open, FileAccess.Read, FileShare.None)
+            Using helfer As New Übergabe(gesperrt, "permanentes_backuptelegram.dat", "permanentes_backuptelegramstatus.dat", "backup_beendet")
+                Sichere(ziel, False, eins)
+                Assert.Equal(Path.Combine(eins, "a.txt"), helfer.Anfrage(0))
+                Assert.Equal("nicht frei", helfer.Status())
+            End Using
+        End Using
+        Assert.Equal("Inhalt von a.txt", File.ReadAllText(Gesichert(eins, "a.txt")))
+        Assert.Equal("Inhalt von b.txt", File.ReadAllText(Gesichert(eins, "b.txt")))
+    End Sub
+
+    ' The sync of the change list as the pending-jobs timer's worker runs it, armed by the sync-end
+    ' check box and the start button's "Backup beenden" or not.
+    Private Sub Synchronisiere(scharf As Boolean)
+        programm.Auf(Sub(f)
+                         f.CheckBox_Full_Backup_at_Sync_End.Checked = scharf
+                         f.Button_Start_Backup.Text = "Backup beenden"
+                         f._localWorker.RunWorkerAsync()
+                     End Sub)
+        Assert.Equal(0, Lokal.Fertig(programm, Function(f) f._localWorker))
+    End Sub
+
+    ' "Datei" rows are copied below the target (the path without its first three characters, a Windows
+    ' drive root such as "C:\"; here "/tm"), "Deleted" rows removed there and dropped from the list,
+    ' "Directory" rows renamed there and marked done.
+    <Fact>
+    Public Sub SyncCopiesDeletesAndRenamesTheChangeListInTheTarget()
+        Dim herkunft As String = Quelle("quelle", "a.txt")
+        Dim gespiegelt As String = Path.Combine(ziel, herkunft.Substring(3))
+        Directory.CreateDirectory(gespiegelt)
+        File.WriteAllText(Path.Combine(gespiegelt, "alt.txt"), "")
+        File.WriteAllText(Path.Combine(gespiegelt, "vorher.txt"), "umbenannt")
+        Lokal.Sql("INSERT INTO Onlinebackup (moveall, destinationdir) VALUES (0, @p0)", ziel)
+        Lokal.Sql("INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (1, @p0, 'Datei')", Path.Combine(herkunft, "a.txt"))
+        Lokal.Sql("INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (2, @p0, 'Deleted')", Path.Combine(herkunft, "alt.txt"))
+        Lokal.Sql("INSERT INTO SourceListBackup (ID, Filestobackup, Watcher, SourceMode) VALUES (3, @p0, @p1, 'Directory')", Path.Combine(herkunft, "neu.txt"), Path.Combine(herkunft, "vorher.txt"))
+        Synchronisiere(True)
+        Assert.Equal("Inhalt von a.txt", File.ReadAllText(Path.Combine(gespiegelt, "a.txt")))
+        Assert.False(File.Exists(Path.Combine(gespiegelt, "alt.txt")))
+        Assert.Equal("umbenannt", File.ReadAllText(Path.Combine(gespiegelt, "neu.txt")))
+        Assert.Equal("1 Datei|3 ", String.Join("|", Lokal.Zeilen("SELECT ID, SourceMode FROM SourceListBackup ORDER BY ID", 2)))
+    End Sub
+
+    ' Unarmed (the check box off), the timer's sync stops itself and leaves the list as it is.
+    <Fact>
+    Public Sub SyncDoesNothingUnlessArmed()
+        Dim herkunft As String = Quelle("quelle", "a.txt")
+        Lokal.Sql("INSERT INTO Onlinebackup (moveall, destinationdir) VALUES (0, @p0)", ziel)
+        Lokal.Sql("INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (1, @p0, 'Datei')", Path.Combine(herkunft, "a.txt"))
+        Synchronisiere(False)
+        Assert.False(Directory.Exists(ziel))
+        Assert.Equal("1 Datei", String.Join("|", Lokal.Zeilen("SELECT ID, SourceMode FROM SourceListBackup", 2)))
+    End Sub
+
+    ' The scheduled backup (started by the backup2 timer at the set time) stops at its first
+    ' connection, whose connection string is a hidden text.
+    <Fact>
+    Public Sub ScheduledBackupStopsAtItsHiddenConnectionString()
+        Dim fehler As Exception = Nothing, fertig As Boolean = False
+        Dim ende As System.ComponentModel.RunWorkerCompletedEventHandler = Sub(sender, e)
+                                                                                  fehler = e.Error
+                                                                                  fertig = True
+                                                                              End Sub
+        programm.Auf(Sub(f)
+                         AddHandler f._backup2Worker.RunWorkerCompleted, ende
+                         f._backup2Worker.RunWorkerAsync()
+                     End Sub)
+        Assert.True(Programm.Warte(Function() fertig, 60))
+        programm.Auf(Sub(f) RemoveHandler f._backup2Worker.RunWorkerCompleted, ende)
+        Assert.IsType(Of ArgumentException)(fehler)
+    End Sub
+End Class
+
+' Rows of the program's databases, written as the tests need them, and the files of their schemas.
+Public Module Lokal
+    Public Sub Sql(text As String, ParamArray werte As Object())
+        SqlIn(Datenbank.Datei, text, werte)
+    End Sub
+
+    Public Sub SqlIn(datei As String, text As String, ParamArray werte As Object())
+        Using verbindung As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & datei)
+            verbindung.Open()
+            Dim befehl As New System.Data.SqlServerCe.SqlCeCommand(text, verbindung)
+            For i As Integer = 0 To werte.Length - 1
+                befehl.Parameters.AddWithValue("@p" & i, werte(i))
+            Next
+            befehl.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' A database file made from a schema shipped beside the program, as the README says.
+    Public Sub Neu(datei As String, schema As String)
+        File.WriteAllBytes(datei, New Byte() {})
+        SqlIn(datei, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, schema)))
+    End Sub
+
+    ' Mono's WindowsFormsSynchronizationContext posts (e.g. a worker's RunWorkerCompleted, which ends
+    ' IsBusy) to one control made on the first window thread of the test process. When a test before
+    ' has run the program on a thread of its own and closed it, that thread is gone and no worker ever
+    ' ends; the control is then made again on the window's thread.
+    Public Sub Posts(programm As Programm)
+        Dim feld As Reflection.FieldInfo = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        programm.Auf(Sub(f)
+                         If CType(feld.GetValue(Nothing), Control).InvokeRequired Then
+                             Dim neu As New Control()
+                             neu.CreateControl()
+                             feld.SetValue(Nothing, neu)
+                         End If
+                     End Sub)
+    End Sub
+
+    ' Waits until the job that code started on the window's thread is handled and its worker is done;
+    ' the message boxes shown meanwhile are closed as a user would. Gives their number.
+    Public Function Fertig(programm As Programm, worker As Func(Of Form1, System.ComponentModel.BackgroundWorker), Optional gestartet As IAsyncResult = Nothing) As Integer
+        Dim gesehen As New HashSet(Of Form)
+        Assert.True(Programm.Warte(Function()
+                                       gesehen.UnionWith(Programm.Dialoge())
+                                       Programm.SchliesseDialoge()
+                                       Return (gestartet Is Nothing OrElse gestartet.IsCompleted) AndAlso Not programm.Auf(Function(f) worker(f).IsBusy)
+                                   End Function, 60))
+        Return gesehen.Count
+    End Function
+
+    ' The rows of a query, each as its values joined by blanks.
+    Public Function Zeilen(text As String, spalten As Integer) As List(Of String)
+        Dim ergebnis As New List(Of String)
+        Using verbindung As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & Datenbank.Datei)
+            verbindung.Open()
+            Dim leser As System.Data.SqlServerCe.SqlCeDataReader = New System.Data.SqlServerCe.SqlCeCommand(text, verbindung).ExecuteReader()
+            While leser.Read()
+                ergebnis.Add(String.Join(" ", Enumerable.Range(0, spalten).Select(Function(i) CStr(If(IsDBNull(leser(i)), "", leser(i))))))
+            End While
+            leser.Close()
+        End Using
+        Return ergebnis
+    End Function
+
+    Public Sub Weg(datei As String)
+        For Each teil As String In {"", "-wal", "-shm"}
+            File.Delete(datei & teil)
+        Next
+    End Sub
+End Module
+
+' The helper that copies a file another program holds locked, as the backup routines expect it: the
+' request file in CommonApplicationData names the locked file (line one) and where its copy goes
+' (line two); the helper copies it (here through the test's own handle) and writes its done marker
+' into the status file. The files are removed again at the end.
+Public Class Übergabe
+    Implements IDisposable
+
+    Private ReadOnly anfrageDatei As String, statusDatei As String
+    Private ReadOnly helfer As Threading.Thread
+    Public Anfrage As String()
+
+    Public Sub New(gesperrt As FileStream, anfrage As String, status As String, fertig As String)
+        Dim daten As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
+        anfrageDatei = Path.Combine(daten, anfrage)
+        statusDatei = Path.Combine(daten, status)
+        File.Delete(anfrageDatei)
+        File.WriteAllText(statusDatei, "")
+        helfer = New Threading.Thread(Sub()
+                                          If Not Programm.Warte(Function()
+                                                                    Try
+                                                                        Me.Anfrage = File.ReadAllLines(anfrageDatei)
+                                                                        Return Me.Anfrage.Length = 2
+                                                                    Catch ex As IOException
+                                                                        Return False
+                                                                    End Try
+                                                                End Function, 60) Then Return
+                                          Using kopie As New FileStream(Me.Anfrage(1).Replace("\", "/"), FileMode.Create)
+                                              gesperrt.CopyTo(kopie)
+                                          End Using
+                                          File.WriteAllText(statusDatei, fertig)
+                                      End Sub)
+        helfer.Start()
+    End Sub
+
+    Public Function Status() As String
+        Return File.ReadAllText(statusDatei).TrimEnd()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        helfer.Join()
+        File.Delete(anfrageDatei)
+        File.Delete(statusDatei)
+    End Sub
+End Class
