@@ -12,12 +12,12 @@ CREATE TABLE tb_directory (id int, feld1 nvarchar(4000), feld2 nvarchar(4000), f
 CREATE TABLE tb_optionen (id int, feld1 bit, feld2 bit, zeitstempel bit);
 CREATE TABLE tb_ftp (id int, ftpaktiv bit, feld2 nvarchar(4000), ftpadresse nvarchar(4000), ftpbenutzer nvarchar(4000), ftppasswort nvarchar(4000), ftpsicherung bit, ftpziel nvarchar(4000));
 CREATE TABLE Options (FullBackupAtEnd bit, FullBackupDestination nvarchar(4000), RepairBackupAtEnd bit, KeepAFullCopy bit, ComputeChecksum bit, ComputeChecksumOnFullCopyOnly bit, ChecksumMethod bit, KeepOldChecksumFiles bit);
-CREATE TABLE Onlinebackup (moveall bit, destinationdir nvarchar(4000));
 CREATE TABLE SourceListBackup (ID int, Filestobackup nvarchar(4000), Watcher nvarchar(4000), SourceMode nvarchar(100), LastChangeDate datetime);
 
 -- FTP backups
 CREATE TABLE ftpuploadsettings (ftphost nvarchar(4000), ftpuser nvarchar(4000), ftppass nvarchar(4000), ftpport int, onlineuser nvarchar(4000), ftpverzeichnis nvarchar(4000));
-CREATE TABLE onlinebackup (ftphost nvarchar(4000), ftpusername nvarchar(4000), ftppw nvarchar(4000), ftpport int, targetdir nvarchar(4000));
+-- Onlinebackup serves the local sync (moveall, destinationdir) and the scheduled FTP backup.
+CREATE TABLE Onlinebackup (moveall bit, destinationdir nvarchar(4000), ftphost nvarchar(4000), ftpusername nvarchar(4000), ftppw nvarchar(4000), ftpport int, targetdir nvarchar(4000));
 CREATE TABLE storagepath (path nvarchar(4000));
 
 -- Cloud backups

@@ -24,7 +24,7 @@ Public Class FtpQueueTests
     Public Sub Dispose() Implements IDisposable.Dispose
         programm.Auf(Sub(f) f.cbxInitialisiere.Checked = False)
         For Each tabelle As String In {"ftpuploadsettings", "onlinebackup", "storagepath"}
-            Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
+            FtpHilfe.Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
         Next
         For Each teil As String In {"", "-wal", "-shm"}
             File.Delete(konfiguration & teil)
@@ -39,10 +39,10 @@ Public Class FtpQueueTests
     <Fact>
     Public Sub ChangeQueueRunsWhenTickedAndStopsAtItsHiddenSettingsColumn()
         Schema(konfiguration, "backupconfig.sql")
-        Sql(konfiguration, "INSERT INTO programmsettings (bigid, encryption) VALUES (0, 0)")
-        Sql(konfiguration, "INSERT INTO onlineconnection (bigid, onlinekonto, onlinename, port) VALUES (0, @p0, @p1, @p2)", "127.0.0.1", FtpServer.Benutzer, server.Port)
-        Sql(konfiguration, "INSERT INTO einzelneinstellungen (bigid, smartbackcheck) VALUES (0, 0)")
-        Sql(konfiguration, "INSERT INTO ordner2backup (bigid, quellpfad) VALUES (0, @p0)", Path.Combine(quelle, "a.txt"))
+        FtpHilfe.Sql(konfiguration, "INSERT INTO programmsettings (bigid, encryption) VALUES (0, 0)")
+        FtpHilfe.Sql(konfiguration, "INSERT INTO onlineconnection (bigid, onlinekonto, onlinename, port) VALUES (0, @p0, @p1, @p2)", "127.0.0.1", FtpServer.Benutzer, server.Port)
+        FtpHilfe.Sql(konfiguration, "INSERT INTO einzelneinstellungen (bigid, smartbackcheck) VALUES (0, 0)")
+        FtpHilfe.Sql(konfiguration, "INSERT INTO ordner2backup (bigid, quellpfad) VALUES (0, @p0)", Path.Combine(quelle, "a.txt"))
         Dim fehler As Exception = Nothing
         Assert.Empty(Lauf(programm, Function(f) f._ftpWorker, fehler))
         Assert.Null(fehler)
@@ -87,8 +87,8 @@ Public Class FtpQueueTests
     ' next query ends the job before the login.
     <Fact>
     Public Sub ScheduledBackupStopsAtItsHiddenSettingsColumnBeforeTheLogin()
-        Sql(Datenbank.Datei, "INSERT INTO onlinebackup (ftphost, ftpusername, ftppw, ftpport, targetdir) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, FtpServer.Kennwort, server.Port, "/backup")
-        Sql(Datenbank.Datei, "INSERT INTO storagepath (path) VALUES (@p0)", quelle)
+        FtpHilfe.Sql(Datenbank.Datei, "INSERT INTO onlinebackup (ftphost, ftpusername, ftppw, ftpport, targetdir) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, FtpServer.Kennwort, server.Port, "/backup")
+        FtpHilfe.Sql(Datenbank.Datei, "INSERT INTO storagepath (path) VALUES (@p0)", quelle)
         Dim fehler As Exception = Nothing
         Dim meldungen As List(Of String) = Lauf(programm, Function(f) f._backup2FtpWorker, fehler)
         Assert.Equal(2, meldungen.Count)
@@ -100,7 +100,7 @@ Public Class FtpQueueTests
     End Sub
 
     Private Sub Login(kennwort As String)
-        Sql(Datenbank.Datei, "INSERT INTO ftpuploadsettings (ftphost, ftpuser, ftppass, ftpport) VALUES (@p0, @p1, @p2, @p3)", "127.0.0.1", FtpServer.Benutzer, kennwort, server.Port)
+        FtpHilfe.Sql(Datenbank.Datei, "INSERT INTO ftpuploadsettings (ftphost, ftpuser, ftppass, ftpport) VALUES (@p0, @p1, @p2, @p3)", "127.0.0.1", FtpServer.Benutzer, kennwort, server.Port)
     End Sub
 
     ' Runs PerformFtpBackup off the window's thread, as RunBackupWork calls it on _ftpWorker; gives

@@ -78,7 +78,7 @@ Public Class FtpUploadTests
     <Fact>
     Public Sub UploadsAnEncryptedOrAZippedCopyAsTheOptionsSay()
         Quellen("zwei")
-        Sql(einstellungen, "INSERT INTO datensicherung (aktion_mit_ftp_datei, zip_ja, kennwort) VALUES (1, 1, @p0)", "schluessel")
+        FtpHilfe.Sql(einstellungen, "INSERT INTO datensicherung (aktion_mit_ftp_datei, zip_ja, kennwort) VALUES (1, 1, @p0)", "schluessel")
         Dim fehler As Exception = Nothing
         Assert.Empty(Lauf(programm, Function(f) f.bwFTPBackup, fehler))
         Dim entschluesselt As String = Path.Combine(quelle, "entschluesselt.txt")
@@ -86,7 +86,7 @@ Public Class FtpUploadTests
         Assert.NotEqual("dritte Datei", File.ReadAllText(Entfernt("zwei/c.txt")))
         Assert.Equal("dritte Datei", File.ReadAllText(entschluesselt))
 
-        Sql(einstellungen, "UPDATE datensicherung SET aktion_mit_ftp_datei = 0, zip_ja = 0, zip_mit_pw = 1")
+        FtpHilfe.Sql(einstellungen, "UPDATE datensicherung SET aktion_mit_ftp_datei = 0, zip_ja = 0, zip_mit_pw = 1")
         programm.Auf(Sub(f) f.ListView1.Items.Clear())
         Assert.Empty(Lauf(programm, Function(f) f.bwFTPBackup, fehler))
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Entfernt("zwei/c.txt.zip.Backup.zip"))
@@ -113,7 +113,7 @@ Public Class FtpUploadTests
     <Fact>
     Public Sub WrongPasswordEndsTheJobAtTheLoginAndSendsNothing()
         Quellen("eins")
-        Sql(einstellungen, "DELETE FROM zielpfade")
+        FtpHilfe.Sql(einstellungen, "DELETE FROM zielpfade")
         Ziel("falsch")
         Dim fehler As Exception = Nothing
         Lauf(programm, Function(f) f.bwFTPBackup, fehler)
@@ -123,12 +123,12 @@ Public Class FtpUploadTests
     End Sub
 
     Private Sub Ziel(kennwort As String)
-        Sql(einstellungen, "INSERT INTO zielpfade (server, benutzer, kennwort, port, zielpfad) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, kennwort, server.Port, "/backup")
+        FtpHilfe.Sql(einstellungen, "INSERT INTO zielpfade (server, benutzer, kennwort, port, zielpfad) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, kennwort, server.Port, "/backup")
     End Sub
 
     Private Sub Quellen(ParamArray ordner() As String)
         For Each name As String In ordner
-            Sql(einstellungen, "INSERT INTO quellpfad_zippfad (quellpfad) VALUES (@p0)", Path.Combine(quelle, name))
+            FtpHilfe.Sql(einstellungen, "INSERT INTO quellpfad_zippfad (quellpfad) VALUES (@p0)", Path.Combine(quelle, name))
         Next
     End Sub
 

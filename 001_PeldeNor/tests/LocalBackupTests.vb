@@ -11,7 +11,6 @@ Public Class LocalBackupTests
 
     Public Sub New(programm As Programm)
         Me.programm = programm
-        Lokal.Posts(programm)
         Directory.CreateDirectory(ordner)
         For Each tabelle As String In {"tb_ftp", "Options", "Onlinebackup", "SourceListBackup"}
             Lokal.Sql("DELETE FROM " & tabelle)
@@ -213,21 +212,6 @@ Public Module Lokal
     Public Sub Neu(datei As String, schema As String)
         File.WriteAllBytes(datei, New Byte() {})
         SqlIn(datei, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, schema)))
-    End Sub
-
-    ' Mono's WindowsFormsSynchronizationContext posts (e.g. a worker's RunWorkerCompleted, which ends
-    ' IsBusy) to one control made on the first window thread of the test process. When a test before
-    ' has run the program on a thread of its own and closed it, that thread is gone and no worker ever
-    ' ends; the control is then made again on the window's thread.
-    Public Sub Posts(programm As Programm)
-        Dim feld As Reflection.FieldInfo = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-        programm.Auf(Sub(f)
-                         If CType(feld.GetValue(Nothing), Control).InvokeRequired Then
-                             Dim neu As New Control()
-                             neu.CreateControl()
-                             feld.SetValue(Nothing, neu)
-                         End If
-                     End Sub)
     End Sub
 
     ' Waits until the job that code started on the window's thread is handled and its worker is done;

@@ -14,7 +14,7 @@ Public Class UsbBackupTests
 
     Public Sub New(programm As Programm)
         Me.programm = programm
-        Lokal.Posts(programm)
+
         Directory.CreateDirectory(laufwerk)
     End Sub
 
