@@ -10,3 +10,34 @@ CREATE TABLE Log (Zeit datetime, Eintrag nvarchar(4000));
 -- FTP backups
 
 -- Cloud backups
+-- Dropbox change queue (Form1.18 RunBackup4)
+CREATE TABLE program_settings (program_useencr bit, program_encpw nvarchar(4000), program_encall bit, program_encrkontext bit, program_shutdown bit, program_origloeschen bit, program_zipintegre bit, program_jobzeit bit);
+CREATE TABLE uebersicht (ID int, Verzeichnis nvarchar(4000), Original_Verzeichnis nvarchar(4000), Backuptyp nvarchar(100), On_Server nvarchar(4000), Last_Write nvarchar(4000), LW_Path nvarchar(4000), Verzeichnis_Kompare nvarchar(4000));
+-- Dropbox backup2 (Form1.25 RunBackup8; its Settings table is the main window's SETTINGS, names ignore case)
+CREATE TABLE einstell_login (ID int, login_show bit);
+CREATE TABLE list_dirz (pfade nvarchar(4000));
+CREATE TABLE check_int (ID int, update_homepage bit, update_ftp bit, id_homepage nvarchar(4000), update_ftp_user nvarchar(4000), update_ftp_pass nvarchar(4000), update_ftp_server nvarchar(4000));
+-- CloudMe immediate (Form1.27 RunBackup9)
+CREATE TABLE Backupplan (Verschluesseln bit, Eunderpwd nvarchar(4000), Komprimation bit, Benachrichtigung bit, PW bit, Simulation bit, UP bit);
+CREATE TABLE account (Eunderpwd nvarchar(4000), Boxmail nvarchar(4000));
+CREATE TABLE zzz_31_backup_binc (boolean_Binc bit);
+CREATE TABLE Letzterziel (Pfad nvarchar(4000), Verbindung int);
+CREATE TABLE zzz_37_BRIC (boolean_BRIC_bericht bit, boolean_BRIC_bericht_wert bit, string_BRIC_bericht_api nvarchar(4000), string_BRIC_bericht_UID nvarchar(4000), string_BRIC_bericht_uid_wert nvarchar(4000), string_BRIC_bericht_projekt nvarchar(4000));
+-- HiDrive immediate (Form1.33 DoBackupWork2)
+CREATE TABLE tablebackupwhatstuff (cbspackedzip bit, directoreis nvarchar(4000), nustrans bit, onlinev bit, cbsohneger bit, cbspfad bit, systempackedzip bit, virfirst nvarchar(4000));
+CREATE TABLE tablebackuponlinelizenz (directoreis nvarchar(4000), passwort nvarchar(4000));
+CREATE TABLE tablebackuponlinecontract (cdate bit);
+-- HiDrive change queue (Form1.34 RunBackup12)
+CREATE TABLE deftable (aes_encryption bit, max_io_requests nvarchar(4000), aes_mode1 bit, aes_mode2 bit, aes_mode3 bit, aes_mode4 bit, sql_compression_status bit, ftp_user nvarchar(4000));
+CREATE TABLE exkludierenordner (singleasfull bit);
+CREATE TABLE start (id int, starter nvarchar(4000), spalte3 nvarchar(4000), spalte4 nvarchar(4000), spalte5 nvarchar(4000));
+-- 1&1 immediate (Form1.36 RunBackup14)
+CREATE TABLE tbpause (status bit);
+CREATE TABLE onlinedateien (Ordner nvarchar(4000));
+-- various2 immediate, WebDAV (Form1.38 RunBackup16)
+CREATE TABLE Optionen (verschluesselung bit, passwort nvarchar(4000), AES128 bit, AES256 bit, WinZIP bit, WinZIPAES bit, zip bit);
+CREATE TABLE Netzwerk (passwort nvarchar(4000), benutzer nvarchar(4000), ssl nvarchar(4000));
+CREATE TABLE Laufwerk (server nvarchar(4000), laufwerk nvarchar(4000));
+CREATE TABLE Backupslot (archivieren bit);
+CREATE TABLE pfad (pfad nvarchar(4000));
+CREATE TABLE Feedback (sms bit, mail bit, nummer nvarchar(4000), nummer1 nvarchar(4000), mailadresse nvarchar(4000), mailadresse1 nvarchar(4000));

@@ -11,15 +11,15 @@ Partial Public Class Form1
     ''' uebersicht. By Backuptyp it uploads a file or folder ("Datei", "COMP"), deletes a remote
     ''' entry ("Farbe") or renames one ("Namensänderung").
     ''' </summary>
-    Private Sub RunBackup4(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup4(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _dropboxWorker.DoWork
 
         Thread.Sleep(135)
         ' Runs only while CheckBox5 is checked and label5 reads "processing"; otherwise
         ' cancellation is requested and nothing else happens.
-        If CheckBox5.Checked = True And label5.Text = "processing" Then
+        If _dropboxCheckBox.Checked = True And _dropboxWorkerLabel.Text = "processing" Then
         Else
-            BackgroundWorker1.CancelAsync()
-            If BackgroundWorker1.CancellationPending = True Then
+            _dropboxWorker.CancelAsync()
+            If _dropboxWorker.CancellationPending = True Then
                 Exit Sub
             End If
             Exit Sub
@@ -97,7 +97,7 @@ Partial Public Class Form1
         Dim checker As String
         Dim renamechecker As String
 
-        If BackgroundWorker1.CancellationPending = True Then
+        If _dropboxWorker.CancellationPending = True Then
             Thread.Sleep(1000)
             Exit Sub
         End If
@@ -208,7 +208,7 @@ Partial Public Class Form1
 
                 ' Checked once per row. A cancellation deletes the encrypted temp file of the
                 ' previous row before returning.
-                If BackgroundWorker1.CancellationPending = True Then
+                If _dropboxWorker.CancellationPending = True Then
                     Thread.Sleep(1000)
                     reader.Close()
                     verb1.Close()

@@ -8,13 +8,13 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' DoWork handler of BackupWorker. It runs off the UI thread, so progress and list updates are
+    ''' DoWork handler of _worker3. It runs off the UI thread, so progress and list updates are
     ''' marshalled through Me.Invoke. It proceeds only when both conditions in the first test hold.
     ''' Otherwise it returns, and on a pending cancel it first resets the UI.
     ''' </summary>
-    Private Sub RunBackup5(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+    Private Sub RunBackup5(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles _worker3.DoWork
         If Not (NextFileCheckBox.Checked And _backup2EundeListBox.Text = StringResolver.ResolveString(-896950122)) Then
-            If BackupWorker.CancellationPending Then
+            If _worker3.CancellationPending Then
                 Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringResolver.ResolveString(-896950122))
                 Me.Invoke(New UiCallback(AddressOf SetCurrentFileText), StringResolver.ResolveString(-896949438))
                 Me.Invoke(New UiCallback(AddressOf ResetTotalProgress), StringResolver.ResolveString(-896950122))
@@ -27,7 +27,7 @@ Partial Public Class Form1
         End If
         Me.Invoke(New UiCallback(AddressOf PrepareBackupUi), String.Empty)
         Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringResolver.ResolveString(-896950122))
-        Me.Invoke(New UiCallback(AddressOf ClearFileList), StringResolver.ResolveString(-896950122))
+        Me.Invoke(New UiCallback(AddressOf ClearDropboxFiles), StringResolver.ResolveString(-896950122))
         Me.Invoke(New UiCallback(AddressOf SetStartButtonText), StringResolver.ResolveString(-896957597))
         Dim conn As New SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956456))
         Dim connstring As New SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956456))
@@ -133,7 +133,7 @@ Partial Public Class Form1
         ' One row per source folder. A NULL folder leaves quellordner at the previous row's value.
         While (rd7.Read())
             If Not IsDBNull(rd7(StringResolver.ResolveString(-896933764))) Then quellordner = rd7(StringResolver.ResolveString(-896933764))
-            Me.Invoke(New UiCallback(AddressOf ClearFileList), StringResolver.ResolveString(-896950122))
+            Me.Invoke(New UiCallback(AddressOf ClearDropboxFiles), StringResolver.ResolveString(-896950122))
             anzahl = 0
             Try
                 ' A failed enumeration leaves the displayed count at 0.
@@ -143,11 +143,11 @@ Partial Public Class Form1
             End Try
             Me.Invoke(New UiCallback(AddressOf SetFileCount), anzahl.ToString)
             For Each foldername In My.Computer.FileSystem.GetFiles(quellordner, FileIO.SearchOption.SearchAllSubDirectories, {StringResolver.ResolveString(-896958327)})
-                Me.Invoke(New UiCallback(AddressOf AddFileToList), foldername)
+                Me.Invoke(New UiCallback(AddressOf AddDropboxFile), foldername)
             Next
-            For o = 0 To FileListBox.Items.Count - 1
-                Me.Invoke(New UiCallback(AddressOf SetCurrentFileText), FileListBox.Items.Item(o))
-                quellpfad = FileListBox.Items.Item(o).ToString
+            For o = 0 To _dropboxListBox.Items.Count - 1
+                Me.Invoke(New UiCallback(AddressOf SetCurrentFileText), _dropboxListBox.Items.Item(o))
+                quellpfad = _dropboxListBox.Items.Item(o).ToString
                 ' Temporary paths use only the file name. Two sources with the same name in
                 ' different subfolders share these paths, which holds up only because each file's
                 ' temporaries are deleted before the next file starts.
@@ -267,7 +267,7 @@ Partial Public Class Form1
                         Using zip As ZipFile = New ZipFile
                             ' The entry is named after the original list path rather than the
                             ' temporary copy, so the archive records where the file came from.
-                            zip.AddFile(ergebnis).FileName = FileListBox.Items.Item(o).ToString
+                            zip.AddFile(ergebnis).FileName = _dropboxListBox.Items.Item(o).ToString
                             zip.Save(ergebnis + StringResolver.ResolveString(-896957476))
 
                         End Using
@@ -295,7 +295,7 @@ Partial Public Class Form1
                     End If
 
                 End If
-                quellebackup = FileListBox.Items.Item(o).ToString
+                quellebackup = _dropboxListBox.Items.Item(o).ToString
                 Try
 
                     Me.Invoke(New UiCallback(AddressOf SetProgressValue), o.ToString)
@@ -304,7 +304,7 @@ Partial Public Class Form1
                 ' Cancellation is checked once per file, after the file is prepared and before it
                 ' is uploaded. The file's temporaries are removed and the storage connection is
                 ' closed before leaving.
-                If BackupWorker.CancellationPending Then
+                If _worker3.CancellationPending Then
                     Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringResolver.ResolveString(-896950122))
                     Me.Invoke(New UiCallback(AddressOf SetCurrentFileText), StringResolver.ResolveString(-896949438))
                     Me.Invoke(New UiCallback(AddressOf ResetTotalProgress), StringResolver.ResolveString(-896950122))
@@ -333,7 +333,7 @@ Partial Public Class Form1
                 Application.DoEvents()
                 Try
                     Application.DoEvents()
-                    If My.Computer.FileSystem.FileExists(CStr(FileListBox.Items.Item(o))) Then
+                    If My.Computer.FileSystem.FileExists(CStr(_dropboxListBox.Items.Item(o))) Then
                         Try
                             ' The directory part is cut at the last separator, slashes are
                             ' flipped, and Remove(0, 2) drops the drive letter and colon. datumstr
@@ -358,7 +358,7 @@ Partial Public Class Form1
 
 
                     End If
-                    If My.Computer.FileSystem.DirectoryExists(CStr(FileListBox.Items.Item(o))) Then
+                    If My.Computer.FileSystem.DirectoryExists(CStr(_dropboxListBox.Items.Item(o))) Then
 
                         Try
                             zielpfad = zielpfad.Replace("\", "/")

@@ -286,7 +286,7 @@ Partial Public Class Form1
                 End If
                 If gsworker = True Then
                     Try
-                        gswork1.RunWorkerAsync()
+                        _backup2DropboxWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -362,7 +362,7 @@ Partial Public Class Form1
                 End If
                 If gsworker = True Then
                     Try
-                        gswork1.RunWorkerAsync()
+                        _backup2DropboxWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -438,7 +438,7 @@ Partial Public Class Form1
                 End If
                 If gsworker = True Then
                     Try
-                        gswork1.RunWorkerAsync()
+                        _backup2DropboxWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -514,7 +514,7 @@ Partial Public Class Form1
                 End If
                 If gsworker = True Then
                     Try
-                        gswork1.RunWorkerAsync()
+                        _backup2DropboxWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -590,7 +590,7 @@ Partial Public Class Form1
                 End If
                 If gsworker = True Then
                     Try
-                        gswork1.RunWorkerAsync()
+                        _backup2DropboxWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -666,7 +666,7 @@ Partial Public Class Form1
                 End If
                 If gsworker = True Then
                     Try
-                        gswork1.RunWorkerAsync()
+                        _backup2DropboxWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try
@@ -743,7 +743,7 @@ Partial Public Class Form1
                 End If
                 If gsworker = True Then
                     Try
-                        gswork1.RunWorkerAsync()
+                        _backup2DropboxWorker.RunWorkerAsync()
                     Catch ex As Exception
 
                     End Try

@@ -9,7 +9,7 @@ Partial Public Class Form1
     Inherits Form
 
 
-    Private Sub RunBackup8(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup8(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _backup2DropboxWorker.DoWork
         Invoke(New UiCallback(AddressOf ShowStatus), "Backup")
         'sql
         Dim conn As New SqlCeConnection("Data Source=" & datenbankpfad & ";")
@@ -114,7 +114,7 @@ Partial Public Class Form1
             If IsDBNull(reader3.Item("pfade")) = False Then sql_directory = reader3.Item("pfade")
 
             'insgesamt anzahl auslesen
-            Invoke(New UiCallback(AddressOf ResetFileList), "Start")
+            Invoke(New UiCallback(AddressOf ClearBackup2DropboxFiles), "Start")
             counter_dateien2 = 0
             Try
                 counter_dateien2 += My.Computer.FileSystem.GetFiles(sql_directory, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
@@ -123,7 +123,7 @@ Partial Public Class Form1
             End Try
 
             For Each founde2 As String In My.Computer.FileSystem.GetFiles(sql_directory, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-                Invoke(New UiCallback(AddressOf AddFileToList), New Object() {founde2})
+                Invoke(New UiCallback(AddressOf AddBackup2DropboxFile), New Object() {founde2})
             Next
 
             'backup durchführung 
@@ -270,7 +270,7 @@ Partial Public Class Form1
 
                 sql_uploadpfad = _backup2DropboxListBox.Items(index).ToString
 
-                If BackupWorker.CancellationPending Then
+                If _backup2DropboxWorker.CancellationPending Then
                     Try
                         IO.File.Delete(dateiname_cloud_fuencw)
                     Catch ex As Exception
@@ -295,7 +295,7 @@ Partial Public Class Form1
                     If My.Computer.FileSystem.FileExists(_backup2DropboxListBox.Items(index)) Then
 
                         Try
-                            ordnernamen_ziel_cloud = sql_uploadpfad.Remove(sql_uploadpfad.LastIndexOf("\"))
+                            ordnernamen_ziel_cloud = sql_uploadpfad.Remove(sql_uploadpfad.LastIndexOf(IO.Path.DirectorySeparatorChar))
                             ordnernamen_ziel_cloud = ordnernamen_ziel_cloud.Replace("\"c, "/"c)
                             ordnernamen_ziel_cloud = ordnernamen_ziel_cloud.Remove(0, 2)
 

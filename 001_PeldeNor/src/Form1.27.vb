@@ -10,7 +10,7 @@ Imports System.Threading
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub RunBackup9(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup9(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _worker4.DoWork
 
         If Me._cloudmeCheckBox.Checked = True Then
         Else
@@ -180,7 +180,7 @@ Partial Public Class Form1
             Me.Invoke(New UiCallback(AddressOf Me.SetProgressMaximum), New Object() {size.ToString})
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles((letzterziel), FileIO.SearchOption.SearchAllSubDirectories, "*")
-                Me.Invoke(New UiCallback(AddressOf Me.AddFileEntry), New Object() {foundFile})
+                Me.Invoke(New UiCallback(AddressOf Me.AddCloudmeFile), New Object() {foundFile})
             Next
 
             For check2 As Integer = 0 To Me._cloudmeListBox.Items.Count - 1
@@ -358,7 +358,7 @@ Partial Public Class Form1
 
                     If My.Computer.FileSystem.FileExists(Me._cloudmeListBox.Items.Item(check2)) Then
                         Try
-                            boxpfad = pfad.Remove(pfad.LastIndexOf("\"))
+                            boxpfad = pfad.Remove(pfad.LastIndexOf(IO.Path.DirectorySeparatorChar))
                             boxpfad = boxpfad.Replace("\"c, "/"c)
                             boxpfad = boxpfad.Remove(0, 2)
                             Try

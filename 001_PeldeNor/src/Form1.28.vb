@@ -8,7 +8,7 @@ Imports Ionic.Zip
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub BackupWorkerDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackupWorkerDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles _cloudmeWorker.DoWork
         Thread.Sleep(135)
         If _cloudmeCheckBox.Checked And _cloudmeWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
             Invoke(CType(AddressOf Blockcontrols, UiCallback), New Object() {StringResolver.ResolveString(-896936294)})
@@ -474,7 +474,7 @@ Partial Public Class Form1
 
                     End If
 
-                    If bgWorker_Translation.CancellationPending = True Then
+                    If _cloudmeWorker.CancellationPending = True Then
                         Thread.Sleep(1000)
                         Reader_Translation.Close()
 

@@ -16,7 +16,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RunBackupWork2(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackupWork2(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _backup2CloudmeWorker.DoWork
         Invoke(New UiCallback(AddressOf SetStatus), "Sichern")
 
         Dim sqlce1 As SqlCeConnection = New SqlCeConnection("Data Source=" & datenbankpfad & "\Backupdatenbank.sdf")

@@ -12,7 +12,7 @@ Partial Public Class Form1
 
 #Region "Backup ausführen"
 
-    Private Sub RunBackup10(sender As Object, e As DoWorkEventArgs)
+    Private Sub RunBackup10(sender As Object, e As DoWorkEventArgs) Handles _worker6.DoWork
         If _tonlineCheckBox.Checked = False Then
             If _worker6.CancellationPending Then
                 Invoke(New UiCallback(AddressOf SelectListEntry), StringResolver.ResolveString(-896950122))

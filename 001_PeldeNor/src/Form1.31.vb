@@ -11,13 +11,13 @@ Imports AppLimit.CloudComputing.SharpBox.StorageProvider
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub DoBackupWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub DoBackupWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _tonlineWorker.DoWork
 
         Threading.Thread.Sleep(235)
 
         ' The job runs only when the checkbox is checked and the label matches. Otherwise it
         ' requests cancellation and returns before any database or storage access.
-        If _tonlineCheckBox.Checked = True And Label6.Text = StringResolver.ResolveString(-896950122) Then
+        If _tonlineCheckBox.Checked = True And _tonlineWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
         Else
             _tonlineWorker.CancelAsync()
             If _tonlineWorker.CancellationPending = True Then
@@ -246,8 +246,7 @@ Partial Public Class Form1
                 End If
 
                 ' At this point dest_stageTwoDir still holds the staged path left by the previous
-                ' row, or is empty on the first row. This check reads _tonlineWorker, while the
-                ' check after the row reads UploadWorker.
+                ' row, or is empty on the first row.
                 If _tonlineWorker.CancellationPending = True Then
                     Threading.Thread.Sleep(1000) : reader.Close() : con.Close()
                     If Uploader_offline = True Then
@@ -719,7 +718,7 @@ Partial Public Class Form1
                 End If
 
 
-                If UploadWorker.CancellationPending = True Then
+                If _tonlineWorker.CancellationPending = True Then
                     Threading.Thread.Sleep(1000) : reader.Close() : con.Close()
                     If Uploader_offline = True Then
                         Try

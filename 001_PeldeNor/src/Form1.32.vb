@@ -30,7 +30,7 @@ Partial Public Class Form1
     ''' Runs on a BackgroundWorker thread; status texts reach the form through Me.Invoke with
     ''' UiCallback.
     ''' </summary>
-    Private Sub RunBackup11(e As Object, [as] As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup11(e As Object, [as] As System.ComponentModel.DoWorkEventArgs) Handles _backup2TonlineWorker.DoWork
         Me.Invoke(New UiCallback(AddressOf ccc), New Object() {StringTable.ResolveString(-896936294)})
         ' Two connections to the same database file: c2 for short settings reads, c1 held open
         ' while source folder rows are read.

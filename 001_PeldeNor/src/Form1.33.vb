@@ -10,7 +10,7 @@ Partial Public Class Form1
 
 #Region "BackgroundWorker1_DoWork"
 
-    Private Sub DoBackupWork2(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub DoBackupWork2(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _worker7.DoWork
         If _stratoCheckBox.Checked Then
         Else
             If _worker7.CancellationPending Then
@@ -25,7 +25,7 @@ Partial Public Class Form1
         End If
         Me.Invoke(New UiCallback(AddressOf ToggleButtons), "?")
         Me.Invoke(New UiCallback(AddressOf UpdateProgress), "?")
-        Me.Invoke(New UiCallback(AddressOf ClearFileList), "?")
+        Me.Invoke(New UiCallback(AddressOf ClearStratoFiles), "?")
         Me.Invoke(New UiCallback(AddressOf UpdateStatusText), "?")
         Dim database As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;Password="";")
         Dim database2 As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;Password="";")
@@ -180,7 +180,7 @@ Partial Public Class Form1
             If Not IsDBNull(reader.Item("virfirst")) Then
                 currentBackupFolder = reader.Item("virfirst")
             End If
-            Me.Invoke(New UiCallback(AddressOf ClearFileList), "?")
+            Me.Invoke(New UiCallback(AddressOf ClearStratoFiles), "?")
             fileCount = 0
             Try
                 fileCount = fileCount + My.Computer.FileSystem.GetFiles(currentBackupFolder, FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
@@ -190,7 +190,7 @@ Partial Public Class Form1
             Me.Invoke(New UiCallback(AddressOf SetProgressMaximum), fileCount.ToString)
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(currentBackupFolder, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-                Me.Invoke(New UiCallback(AddressOf AddFileToList), foundFile)
+                Me.Invoke(New UiCallback(AddressOf AddStratoFile), foundFile)
             Next
 
             For index = 0 To _stratoListBox.Items.Count - 1
@@ -365,7 +365,7 @@ Partial Public Class Form1
                     Application.DoEvents()
                     If My.Computer.FileSystem.FileExists(_stratoListBox.Items.Item(index)) Then
                         Try
-                            remoteFolder = FolderName.Remove(FolderName.LastIndexOf("\"))
+                            remoteFolder = FolderName.Remove(FolderName.LastIndexOf(IO.Path.DirectorySeparatorChar))
                             remoteFolder = remoteFolder.Replace("\"c, "/"c)
                             remoteFolder = remoteFolder.Remove(0, 2)
                             Try

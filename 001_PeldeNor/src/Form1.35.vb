@@ -25,7 +25,7 @@ Partial Public Class Form1
     ''' Runs on a BackgroundWorker thread. Every status, progress and log update goes through
     ''' Me.Invoke so the controls are changed on the UI thread.
     ''' </summary>
-    Private Sub RunBackup13(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup13(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs) Handles _backup2StratoWorker.DoWork
         Me.Invoke(New UiCallback(AddressOf SetStatusText), New Object() {StringResolver.ResolveString(-896936294)})
         ' verbinung stays open under the source-folder reader for the whole main loop. The
         ' separate verbindung connection serves the settings reads before the loop and the
@@ -175,7 +175,7 @@ Partial Public Class Form1
             Catch ex As Exception
             End Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(pfadergebniss8, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327))
-                Me.Invoke(New UiCallback(AddressOf AddFileToList), New Object() {foundFile})
+                Me.Invoke(New UiCallback(AddressOf AddBackup2StratoFile), New Object() {foundFile})
             Next
             Dim lvi As Integer
             For lvi = 0 To _backup2StratoListBox.Items.Count - 1

@@ -9,7 +9,7 @@ Imports System.Environment
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub RunBackup14(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup14(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles _worker8.DoWork
 
         If _eundeCheckBox.Checked = False Then
             If Me._worker8.CancellationPending = True Then
@@ -199,7 +199,7 @@ Partial Public Class Form1
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(
                    verzeichnis,
                    FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-                Me.Invoke(New UiCallback(AddressOf AddFoundFile), {foundFile})
+                Me.Invoke(New UiCallback(AddressOf AddEundeFile), {foundFile})
 
             Next
 

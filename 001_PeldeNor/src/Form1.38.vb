@@ -10,7 +10,7 @@ Partial Public Class Form1
 
     'das Backup starten
     'hier startet das Backup im Thread
-    Private Sub RunBackup16(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup16(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _worker10.DoWork
         Dim datenbank As SqlCeConnection
         Dim datenbankgebucht As SqlCeConnection
         Dim datbankbefehl As SqlCeCommand
@@ -532,7 +532,7 @@ Partial Public Class Form1
                             ' forward slashes. "C:\Daten\a.txt" gives "C:\Daten", then "C:/Daten",
                             ' then "/Daten". A file at a drive root gives "", so it lands directly
                             ' in the dated folder.
-                            ordner7 = backuplabel.Remove(backuplabel.LastIndexOf(("\")))
+                            ordner7 = backuplabel.Remove(backuplabel.LastIndexOf((IO.Path.DirectorySeparatorChar)))
                             ordner7 = ordner7.Replace("\"c, "/"c)
                             ordner7 = ordner7.Remove(0, 2)
                             Try

@@ -14,7 +14,7 @@ Partial Public Class Form1
     ''' This runs as the worker's DoWork handler, off the UI thread. All form updates go through
     ''' Me.Invoke. It only continues when _ownCheckBox is checked.
     ''' </summary>
-    Private Sub RunBackup17(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+    Private Sub RunBackup17(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles _worker11.DoWork
         'Threadsicherer Zugriff
         If _ownCheckBox.Checked Then
         ElseIf _worker11.CancellationPending = True Then
@@ -32,7 +32,7 @@ Partial Public Class Form1
 
         Me.Invoke(New UiCallback(AddressOf SetBackupRunning), "])/,P/aP[.aP,.aP;\8+P;\8-]9?M))&")
         Me.Invoke(New UiCallback(AddressOf SetProgressValue), "")
-        Me.Invoke(New UiCallback(AddressOf ClearFileList), "")
+        Me.Invoke(New UiCallback(AddressOf ClearOwnFiles), "")
         Me.Invoke(New UiCallback(AddressOf SetStatusText), "Online-Backup läuft")
 
         '########################
@@ -198,7 +198,7 @@ Partial Public Class Form1
 
             End If
 
-            Me.Invoke(New UiCallback(AddressOf ClearFileList), "")
+            Me.Invoke(New UiCallback(AddressOf ClearOwnFiles), "")
             X_Groesse = 0
             ' The file count only sets the progress maximum. If it fails, the maximum is 0.
             Try
@@ -218,7 +218,7 @@ Partial Public Class Form1
                 laufwerksbuchstabe, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories,
                 "*.*")
 
-                Me.Invoke(New UiCallback(AddressOf AddFileEntry), datei)
+                Me.Invoke(New UiCallback(AddressOf AddOwnFile), datei)
 
             Next
 

@@ -9,7 +9,7 @@ Imports System.Threading
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub RunBackup18(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup18(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles _backup2EundeWorker.DoWork
 
         Me.Invoke(New UiCallback(AddressOf Label13SetText), "Backup wird gestartet")
 

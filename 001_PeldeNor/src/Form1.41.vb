@@ -8,7 +8,7 @@ Imports AppLimit.CloudComputing.SharpBox
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub RunBackup19(ByVal e As Object, ByVal [as] As DoWorkEventArgs)
+    Private Sub RunBackup19(ByVal e As Object, ByVal [as] As DoWorkEventArgs) Handles _eundeWorker.DoWork
         Sleep(135)
         If _eundeCheckBox.Checked And _eundeWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
 
@@ -495,7 +495,7 @@ Partial Public Class Form1
 
                     Exit Sub
                 End If
-                If uploadworker.CancellationPending Then
+                If _eundeWorker.CancellationPending Then
                     System.Threading.Thread.Sleep(1000)
                     reader.Close()
                     local.Close()

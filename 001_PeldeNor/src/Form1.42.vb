@@ -6,7 +6,7 @@ Imports AppLimit.CloudComputing.SharpBox.StorageProvider
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub RunBackup20(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup20(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _various1Worker.DoWork
         'Schedule prüfen
 
         System.Threading.Thread.Sleep(145)
@@ -556,7 +556,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
 
-                If ParallelWorker.CancellationPending = True Then
+                If _various1Worker.CancellationPending = True Then
 
                     System.Threading.Thread.Sleep(1000)
                     reader.Close()

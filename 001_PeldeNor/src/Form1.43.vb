@@ -4,7 +4,7 @@ Imports Ionic.Zip
 
 Partial Public Class Form1
 
-    Private Sub BackupInBackground(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackupInBackground(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _various2Worker.DoWork
         Threading.Thread.Sleep(215)
 
         If _various2CheckBox.Checked And _various2WorkerLabel.Text = StringTable.ResolveString(-896950122) Then

@@ -10,7 +10,7 @@ Imports AppLimit.CloudComputing.SharpBox.StorageProvider
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub RunBackupWork3(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackupWork3(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles _ownWorker.DoWork
         System.Threading.Thread.Sleep(283)
 
         If _ownCheckBox.Checked = True And _ownWorkerLabel.Text = StringTable.ResolveString(-896950122) Then
@@ -658,7 +658,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
 
-                If CloudBackupWorker.CancellationPending Then
+                If _ownWorker.CancellationPending Then
                     System.Threading.Thread.Sleep(1000)
                     reader2.Close()
                     tanne.Close()

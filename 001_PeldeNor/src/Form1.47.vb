@@ -15,7 +15,7 @@ Partial Public Class Form1
 
 #End Region
 
-    Private Sub RunBackup23(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackup23(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles _backup2OwnWorker.DoWork
         Dim serverAddress As String
         Dim command, fileCommand As SqlCeCommand
         Dim settingsConnection, connection As SqlCeConnection
@@ -174,14 +174,14 @@ Partial Public Class Form1
             If Not IsDBNull(reader(StringResolver.ResolveString(-896933764))) Then
                 backupSource = CStr(reader(StringResolver.ResolveString(-896933764)))
             End If
-            Me.Invoke(New UiCallback(AddressOf ResetFileList), StringResolver.ResolveString(-896950122))
+            Me.Invoke(New UiCallback(AddressOf ClearBackup2OwnFiles), StringResolver.ResolveString(-896950122))
             fileCount = 0
             Try
                 fileCount += My.Computer.FileSystem.GetFiles(backupSource, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327)).Count
             Catch ex As Exception
             End Try
             For Each fileName In My.Computer.FileSystem.GetFiles(backupSource, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327))
-                Me.Invoke(New UiCallback(AddressOf AddFileToList), fileName)
+                Me.Invoke(New UiCallback(AddressOf AddBackup2OwnFile), fileName)
             Next
             For i = 0 To _backup2OwnListBox.Items.Count - 1
                 sourcePath = _backup2OwnListBox.Items(i).ToString()

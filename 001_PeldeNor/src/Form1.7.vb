@@ -195,7 +195,7 @@ Partial Public Class Form1
         End If
         If TabPage19.Text = StringResolver.ResolveString(-896950122) Then
             Try
-                BackgroundWorker4.RunWorkerAsync()
+                _dropboxWorker.RunWorkerAsync()
             Catch ex As Exception
 
             End Try

@@ -61,7 +61,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub AddFileLine(ByVal text As String)
-        _cloudmeListBox.Items.Add(text)
+        _backup2CloudmeListBox.Items.Add(text)
     End Sub
 
     Private Sub AddFileToList(ByVal text As String)
@@ -165,11 +165,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub cba(ByVal text As String)
-        _tonlineListBox.Items.Add(text)
+        _backup2TonlineListBox.Items.Add(text)
     End Sub
 
     Private Sub cbg(ByVal text As String)
-        _various1ListBox.Items.Add(text)
+        _backup2Various1ListBox.Items.Add(text)
     End Sub
 
     Private Sub ccc(ByVal text As String)
@@ -237,7 +237,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub file_anhaengen_bearbeitung(ByVal text As String)
-        _various2ListBox.Items.Add(text)
+        _backup2Various2ListBox.Items.Add(text)
     End Sub
 
     Private Sub FileProgressLabelSetText(ByVal text As String)

@@ -1,0 +1,110 @@
+Imports System.ComponentModel
+Imports System.Data.SqlServerCe
+Imports AppLimit.CloudComputing.SharpBox
+Imports AppLimit.CloudComputing.SharpBox.StorageProvider.DropBox
+
+' What the cloud backup tests share: the SharpBox stand-in's cloud in a temp folder, a source folder
+' with files of our own, rows in Correction.sdf, and a job started on its worker as the program
+' starts it, waited for while the message boxes it shows are closed as a user would.
+Public Module Wolke
+
+    ' A new empty cloud for one test: the stand-in reads SHARPBOX_CLOUD_ROOT at each Open.
+    Public Function NeueWolke() As String
+        Dim wurzel As String = Path.Combine(Path.GetTempPath(), "pn-cloud-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(wurzel)
+        Environment.SetEnvironmentVariable("SHARPBOX_CLOUD_ROOT", wurzel)
+        Return wurzel
+    End Function
+
+    ' A source folder with a.txt and sub/b.txt.
+    Public Function NeueQuelle() As String
+        Dim quelle As String = Path.Combine(Path.GetTempPath(), "pn-src-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(quelle, "sub"))
+        File.WriteAllText(Path.Combine(quelle, "a.txt"), "alpha")
+        File.WriteAllText(Path.Combine(quelle, "sub", "b.txt"), "beta")
+        Return quelle
+    End Function
+
+    ' Where the full backups put a local folder: they cut the path at its last separator and drop
+    ' its first two characters (a drive letter and colon on Windows, "/t" of "/tmp" here).
+    Public Function Ordner(wolke As String, konfiguration As String, oben As String, lokal As String) As String
+        Return Path.Combine(wolke, konfiguration, oben, lokal.Substring(2))
+    End Function
+
+    Public Sub Weg(ParamArray ordner() As String)
+        For Each o As String In ordner
+            If Directory.Exists(o) Then Directory.Delete(o, True)
+        Next
+    End Sub
+
+    ' Runs SQL on the program's Correction.sdf with the values as @p0, @p1, ...
+    Public Sub Sql(text As String, ParamArray werte() As Object)
+        Using verbindung As New SqlCeConnection("Data Source=" & Datenbank.Datei)
+            verbindung.Open()
+            Dim befehl As New SqlCeCommand(text, verbindung)
+            For i As Integer = 0 To werte.Length - 1
+                befehl.Parameters.AddWithValue("@p" & i, werte(i))
+            Next
+            befehl.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Function Zahl(text As String) As Long
+        Using verbindung As New SqlCeConnection("Data Source=" & Datenbank.Datei)
+            verbindung.Open()
+            Return CLng(New SqlCeCommand(text, verbindung).ExecuteScalar())
+        End Using
+    End Function
+
+    ' A Dropbox access token from the stand-in's sign-in, written where a job reads it.
+    Public Sub DropboxToken(datei As String)
+        Dim config = DirectCast(CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.DropBox), DropBoxConfiguration)
+        Dim anfrage = DropBoxStorageProviderTools.GetDropBoxRequestToken(config, "key", "secret")
+        Dim token = DropBoxStorageProviderTools.ExchangeDropBoxRequestTokenIntoAccessToken(config, "key", "secret", anfrage)
+        Using ziel As FileStream = File.Create(datei)
+            Call New CloudStorage().SerializeSecurityToken(token).CopyTo(ziel)
+        End Using
+    End Sub
+
+    ' The file beside the program (PeldeNor.exe lies beside the test assembly).
+    Public Function BeimProgramm(name As String) As String
+        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+    End Function
+
+    Public Class Ende
+        Public Fehler As Exception
+        Public Meldungen As Integer
+    End Class
+
+    ' Starts the worker on the window's thread and waits until its DoWork has ended, closing the
+    ' message boxes the job shows on the way; gives the job's exception and the number of boxes.
+    Public Function Lauf(programm As Programm, worker As Func(Of Form1, BackgroundWorker), Optional sekunden As Integer = 60) As Ende
+        Dim w As BackgroundWorker = programm.Auf(Function(f) worker(f))
+        Dim ergebnis As New Ende()
+        Dim fertig As Boolean = False
+        Dim beendet As RunWorkerCompletedEventHandler = Sub(s, e)
+                                                            ergebnis.Fehler = e.Error
+                                                            fertig = True
+                                                        End Sub
+        AddHandler w.RunWorkerCompleted, beendet
+        Try
+            programm.Auf(Sub(f) w.RunWorkerAsync())
+            Dim gesehen As New HashSet(Of Form)()
+            Assert.True(Programm.Warte(Function()
+                                           For Each dialog As Form In Programm.Dialoge()
+                                               If gesehen.Add(dialog) Then ergebnis.Meldungen += 1
+                                           Next
+                                           Programm.SchliesseDialoge()
+                                           Return fertig
+                                       End Function, sekunden), "The job did not end.")
+        Finally
+            RemoveHandler w.RunWorkerCompleted, beendet
+        End Try
+        Return ergebnis
+    End Function
+
+    ' The main window's log (AddLogEntry, AddLogMessage, AppendLog, ... write there).
+    Public Function Protokoll(programm As Programm) As String
+        Return programm.Auf(Function(f) f.RichTextBox1.Text)
+    End Function
+End Module
