@@ -27,8 +27,8 @@ Partial Public Class Form1
         Me.Invoke(New UiCallback(AddressOf UpdateProgress), "?")
         Me.Invoke(New UiCallback(AddressOf ClearStratoFiles), "?")
         Me.Invoke(New UiCallback(AddressOf UpdateStatusText), "?")
-        Dim database As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;Password="";")
-        Dim database2 As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;Password="";")
+        Dim database As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;Password="""";")
+        Dim database2 As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;Password="""";")
         Dim sql As String
         Dim Folderroot As String = String.Empty
         Dim backuppodateipfad As String = String.Empty

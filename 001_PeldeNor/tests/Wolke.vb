@@ -66,9 +66,9 @@ Public Module Wolke
         End Using
     End Sub
 
-    ' The file beside the program (PeldeNor.exe lies beside the test assembly).
+    ' The file beside the program as the program sees it (the test runner may run a shadow copy).
     Public Function BeimProgramm(name As String) As String
-        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+        Return Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), name)
     End Function
 
     Public Class Ende

@@ -1,0 +1,345 @@
+Imports System.ComponentModel
+
+' PeldeNor's cloud backup jobs, each started on the worker the program joins it to, storing through
+' the SharpBox stand-in into a temp folder that stands for the cloud.
+<Collection("Programm")>
+Public Class CloudBackupTests
+    Private ReadOnly programm As Programm
+
+    Public Sub New(programm As Programm)
+        Me.programm = programm
+        programm.Auf(Sub(f) f.RichTextBox1.Clear())
+    End Sub
+
+    ' Dropbox change queue (Form1.18 RunBackup4 on _dropboxWorker): a new file is uploaded, a
+    ' removed one deleted and a renamed one renamed in the Dropbox folder; the deleted row leaves
+    ' the queue. The queue holds Windows-shaped paths ("\." in the place of "C:").
+    <Fact>
+    Public Sub DropboxQueueUploadsDeletesAndRenames()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Dim token As String = BeimProgramm("Settings.ini")
+        Try
+            DropboxToken(token)
+            Dim dort As String = Path.Combine(wolke, "DropBox", quelle.TrimStart("/"c))
+            Directory.CreateDirectory(dort)
+            File.WriteAllText(Path.Combine(dort, "alt.txt"), "old")
+            File.WriteAllText(Path.Combine(dort, "b.txt"), "before")
+            Dim windows As String = "\." & quelle.Replace("/", "\") & "\"
+            Sql("DELETE FROM uebersicht")
+            Sql("INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (1, @p0, 'Datei')", windows & "a.txt")
+            Sql("INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (2, @p0, 'Farbe')", windows & "alt.txt")
+            Sql("INSERT INTO uebersicht (ID, Verzeichnis, Original_Verzeichnis, Backuptyp) VALUES (3, @p0, @p1, 'Namensänderung')", windows & "neu.txt", windows & "b.txt")
+            programm.Auf(Sub(f)
+                             f._dropboxCheckBox.Checked = True
+                             f._dropboxWorkerLabel.Text = "processing"
+                             f.tbx0.Text = "0"
+                         End Sub)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._dropboxWorker)
+
+            Assert.Null(ende.Fehler)
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(dort, "a.txt")))
+            Assert.False(File.Exists(Path.Combine(dort, "alt.txt")))
+            Assert.Equal("before", File.ReadAllText(Path.Combine(dort, "neu.txt")))
+            Assert.False(File.Exists(Path.Combine(dort, "b.txt")))
+            Assert.Equal(0, Zahl("SELECT COUNT(*) FROM uebersicht WHERE ID = 2"))
+        Finally
+            File.Delete(token)
+            Weg(wolke, quelle)
+        End Try
+    End Sub
+
+    ' Without a Dropbox token the queue says so, Dropbox refuses the login and nothing is stored.
+    <Fact>
+    Public Sub DropboxQueueWithoutTokenIsRefused()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            File.Delete(BeimProgramm("Settings.ini"))
+            Sql("DELETE FROM uebersicht")
+            Sql("INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (1, @p0, 'Datei')", "\." & quelle.Replace("/", "\") & "\a.txt")
+            programm.Auf(Sub(f)
+                             f._dropboxCheckBox.Checked = True
+                             f._dropboxWorkerLabel.Text = "processing"
+                             f.tbx0.Text = "0"
+                         End Sub)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._dropboxWorker)
+
+            Assert.IsType(Of UnauthorizedAccessException)(ende.Fehler)
+            Assert.Equal(1, ende.Meldungen)
+            Assert.False(Directory.Exists(Path.Combine(wolke, "DropBox")))
+        Finally
+            Weg(wolke, quelle)
+        End Try
+    End Sub
+
+    ' Dropbox backup2 (Form1.25 RunBackup8 on _backup2DropboxWorker): every file of the listed
+    ' source folders goes up, in a folder per local folder. The job then sleeps a minute, so the
+    ' test waits for its "fertig" only.
+    <Fact>
+    Public Sub DropboxBackup2UploadsTheSourceFolders()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Dim token As String = BeimProgramm("info.osb")
+        Try
+            DropboxToken(token)
+            Sql("DELETE FROM list_dirz")
+            Sql("DELETE FROM einstell_login")
+            Sql("INSERT INTO list_dirz (pfade) VALUES (@p0)", quelle)
+            Sql("INSERT INTO einstell_login (ID, login_show) VALUES (1, 0)")
+            Dim fehler As Exception = Nothing
+            programm.Auf(Sub(f)
+                             f._mainStatusLabel.Text = String.Empty
+                             AddHandler f._backup2DropboxWorker.RunWorkerCompleted, Sub(s, e) fehler = e.Error
+                             f._backup2DropboxWorker.RunWorkerAsync()
+                         End Sub)
+
+            Assert.True(Programm.Warte(Function()
+                                           Programm.SchliesseDialoge()
+                                           Return fehler IsNot Nothing OrElse programm.Auf(Function(f) f._mainStatusLabel.Text) = "fertig"
+                                       End Function, 60), "no fertig")
+            Assert.Null(fehler)
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, "DropBox", "", quelle), "a.txt")))
+            Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, "DropBox", "", Path.Combine(quelle, "sub")), "b.txt")))
+        Finally
+            File.Delete(token)
+            Weg(wolke, quelle)
+        End Try
+    End Sub
+
+    ' CloudMe immediate (Form1.27 RunBackup9 on _worker4): logs in with the stored account and
+    ' uploads the files of the last target's source folder.
+    <Fact>
+    Public Sub CloudMeImmediateUploadsTheSourceFolder()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            Sql("DELETE FROM account")
+            Sql("DELETE FROM Letzterziel")
+            Sql("INSERT INTO account (Boxmail, Eunderpwd) VALUES ('user', 'secret')")
+            Sql("INSERT INTO Letzterziel (Pfad, Verbindung) VALUES (@p0, 0)", quelle)
+            programm.Auf(Sub(f) f._cloudmeCheckBox.Checked = True)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._worker4)
+
+            Assert.Null(ende.Fehler)
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, "CloudMe", "", quelle), "a.txt")))
+            Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, "CloudMe", "", Path.Combine(quelle, "sub")), "b.txt")))
+            Assert.Contains("Backup Dateipfad angelegt " & Path.Combine(quelle, "a.txt"), Protokoll(programm))
+        Finally
+            Weg(wolke, quelle)
+        End Try
+    End Sub
+
+    ' Without a stored account CloudMe refuses the login, which the job logs before it stops.
+    <Fact>
+    Public Sub CloudMeImmediateWithoutAccountIsRefused()
+        Dim wolke As String = NeueWolke()
+        Try
+            Sql("DELETE FROM account")
+            programm.Auf(Sub(f) f._cloudmeCheckBox.Checked = True)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._worker4)
+
+            Assert.Null(ende.Fehler)
+            Assert.Contains("Anmeldung gescheitert", Protokoll(programm))
+            Assert.Empty(Directory.GetFileSystemEntries(wolke))
+        Finally
+            Weg(wolke)
+        End Try
+    End Sub
+
+    ' HiDrive immediate (Form1.33 DoBackupWork2 on _worker7): with the account of the licence
+    ' table it uploads the files of its source folders. Its closing notice is a hidden SQL text,
+    ' whose failure shows one message box.
+    <Fact>
+    Public Sub HiDriveImmediateUploadsTheSourceFolder()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            Sql("DELETE FROM tablebackuponlinelizenz")
+            Sql("DELETE FROM tablebackupwhatstuff")
+            Sql("INSERT INTO tablebackuponlinelizenz (passwort, directoreis) VALUES ('user', 'secret')")
+            Sql("INSERT INTO tablebackupwhatstuff (virfirst) VALUES (@p0)", quelle)
+            programm.Auf(Sub(f) f._stratoCheckBox.Checked = True)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._worker7)
+
+            Assert.Null(ende.Fehler)
+            Assert.Equal(1, ende.Meldungen)
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, "HiDrive", "", quelle), "a.txt")))
+            Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, "HiDrive", "", Path.Combine(quelle, "sub")), "b.txt")))
+        Finally
+            Weg(wolke, quelle)
+        End Try
+    End Sub
+
+    ' Without the licence table's account HiDrive refuses the login and nothing is stored.
+    <Fact>
+    Public Sub HiDriveImmediateWithoutLicenceAccountIsRefused()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            Sql("DELETE FROM tablebackuponlinelizenz")
+            Sql("DELETE FROM tablebackupwhatstuff")
+            Sql("INSERT INTO tablebackupwhatstuff (virfirst) VALUES (@p0)", quelle)
+            programm.Auf(Sub(f) f._stratoCheckBox.Checked = True)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._worker7)
+
+            Assert.Null(ende.Fehler)
+            Assert.Equal(0, ende.Meldungen)
+            Assert.Empty(Directory.GetFileSystemEntries(wolke))
+        Finally
+            Weg(wolke, quelle)
+        End Try
+    End Sub
+
+    ' HiDrive change queue (Form1.34 RunBackup12 on _stratoWorker): it logs in and then stops at
+    ' its count statement, whose text is "index" (no SQL), logging the error; the queue stays.
+    <Fact>
+    Public Sub HiDriveQueueLogsInAndStopsAtItsCountStatement()
+        Dim wolke As String = NeueWolke()
+        Try
+            Sql("DELETE FROM deftable")
+            Sql("DELETE FROM start")
+            Sql("INSERT INTO deftable (ftp_user, max_io_requests) VALUES ('user', 'secret')")
+            Sql("INSERT INTO start (id, starter, spalte3) VALUES (1, 'x', 'Datei')")
+            programm.Auf(Sub(f)
+                             f._stratoCheckBox.Checked = True
+                             f._stratoWorkerLabel.Text = "Idle"
+                         End Sub)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._stratoWorker)
+
+            Assert.Null(ende.Fehler)
+            Assert.True(Directory.Exists(Path.Combine(wolke, "HiDrive")))
+            Assert.Contains("index", Protokoll(programm))
+            Assert.Equal(1, Zahl("SELECT COUNT(*) FROM start"))
+        Finally
+            Weg(wolke)
+        End Try
+    End Sub
+
+    ' Without a stored user HiDrive refuses the queue's login, which is logged.
+    <Fact>
+    Public Sub HiDriveQueueWithoutUserIsRefused()
+        Dim wolke As String = NeueWolke()
+        Try
+            Sql("DELETE FROM deftable")
+            programm.Auf(Sub(f)
+                             f._stratoCheckBox.Checked = True
+                             f._stratoWorkerLabel.Text = "Idle"
+                         End Sub)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._stratoWorker)
+
+            Assert.Null(ende.Fehler)
+            Assert.Contains("Connection error", Protokoll(programm))
+            Assert.Empty(Directory.GetFileSystemEntries(wolke))
+        Finally
+            Weg(wolke)
+        End Try
+    End Sub
+
+    ' 1&1 immediate (Form1.36 RunBackup14 on _worker8): its account is read with hidden SQL, so
+    ' the SmartDrive login has no user and is refused, which the job logs.
+    <Fact>
+    Public Sub EundeImmediateStopsAtTheLoginWithoutItsHiddenAccountQuery()
+        Dim wolke As String = NeueWolke()
+        Try
+            programm.Auf(Sub(f) f._eundeCheckBox.Checked = True)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._worker8)
+
+            Assert.Null(ende.Fehler)
+            Assert.Contains("FTP1 Server nicht verfügbar", Protokoll(programm))
+            Assert.Empty(Directory.GetFileSystemEntries(wolke))
+        Finally
+            Weg(wolke)
+        End Try
+    End Sub
+
+    ' various2 immediate (Form1.38 RunBackup16 on _worker10): WebDAV server and account from the
+    ' settings, files uploaded below "SYLERIX Backup" in the server's folder.
+    <Fact>
+    Public Sub WebDavImmediateUploadsTheSourceFolder()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            WebDavEinstellungen("user", quelle)
+            programm.Auf(Sub(f) f._various2CheckBox.Checked = True)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._worker10)
+
+            Assert.Null(ende.Fehler)
+            Dim oben As String = Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup")
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, oben, "", quelle), "a.txt")))
+            Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, oben, "", Path.Combine(quelle, "sub")), "b.txt")))
+        Finally
+            Weg(wolke, quelle)
+        End Try
+    End Sub
+
+    ' Without a user the WebDAV server refuses; the job ends its run before storing anything.
+    <Fact>
+    Public Sub WebDavImmediateWithoutUserIsRefused()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            WebDavEinstellungen("", quelle)
+            programm.Auf(Sub(f) f._various2CheckBox.Checked = True)
+
+            Dim ende As Ende = Lauf(programm, Function(f) f._worker10)
+
+            Assert.Null(ende.Fehler)
+            Assert.Equal("beendet", programm.Auf(Function(f) f._startButton.Text))
+            Assert.Empty(Directory.GetFileSystemEntries(wolke))
+        Finally
+            Weg(wolke, quelle)
+        End Try
+    End Sub
+
+    Private Shared Sub WebDavEinstellungen(benutzer As String, quelle As String)
+        For Each tabelle As String In {"Netzwerk", "Laufwerk", "pfad", "Backupslot"}
+            Sql("DELETE FROM " & tabelle)
+        Next
+        Sql("INSERT INTO Netzwerk (benutzer, passwort, ssl) VALUES (@p0, 'secret', 'dav')", benutzer)
+        Sql("INSERT INTO Laufwerk (server, laufwerk) VALUES ('dav', 'http://127.0.0.1/dav')")
+        Sql("INSERT INTO pfad (pfad) VALUES (@p0)", quelle)
+    End Sub
+
+    ' The routines whose database connection string is a hidden text (or, in Form1.40, names
+    ' "DataSource" without the space) or whose first statement is one: each is joined to its
+    ' worker and stops there, before any cloud access.
+    <Theory>
+    <InlineData("_worker3")>
+    <InlineData("_cloudmeWorker")>
+    <InlineData("_worker6")>
+    <InlineData("_tonlineWorker")>
+    <InlineData("_backup2TonlineWorker")>
+    <InlineData("_backup2StratoWorker")>
+    <InlineData("_worker9")>
+    <InlineData("_backup2EundeWorker")>
+    <InlineData("_eundeWorker")>
+    <InlineData("_various1Worker")>
+    <InlineData("_various2Worker")>
+    <InlineData("_ownWorker")>
+    <InlineData("_backup2Various1Worker")>
+    <InlineData("_backup2Various2Worker")>
+    <InlineData("_backup2OwnWorker")>
+    Public Sub JobStopsAtItsHiddenDatabaseText(worker As String)
+        Dim wolke As String = NeueWolke()
+        Try
+            programm.Auf(Sub(f)
+                             For Each schalter As CheckBox In {f.NextFileCheckBox, f._cloudmeCheckBox, f._tonlineCheckBox, f._eundeCheckBox, f._various1CheckBox, f._various2CheckBox, f._ownCheckBox}
+                                 schalter.Checked = True
+                             Next
+                             For Each marke As Label In {f._cloudmeWorkerLabel, f._tonlineWorkerLabel, f._eundeWorkerLabel, f._various1WorkerLabel, f._various2WorkerLabel, f._ownWorkerLabel}
+                                 marke.Text = String.Empty
+                             Next
+                         End Sub)
+
+            Dim ende As Ende = Lauf(programm, Function(f) CType(GetType(Form1).GetProperty(worker, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), BackgroundWorker))
+
+            Assert.IsType(Of ArgumentException)(ende.Fehler)
+            Assert.Empty(Directory.GetFileSystemEntries(wolke))
+        Finally
+            Weg(wolke)
+        End Try
+    End Sub
+End Class
