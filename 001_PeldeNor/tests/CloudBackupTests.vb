@@ -25,17 +25,17 @@ Public Class CloudBackupTests
             File.WriteAllText(Path.Combine(dort, "alt.txt"), "old")
             File.WriteAllText(Path.Combine(dort, "b.txt"), "before")
             Dim windows As String = "\." & quelle.Replace("/", "\") & "\"
-            Sql("DELETE FROM uebersicht")
-            Sql("INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (1, @p0, 'Datei')", windows & "a.txt")
-            Sql("INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (2, @p0, 'Farbe')", windows & "alt.txt")
-            Sql("INSERT INTO uebersicht (ID, Verzeichnis, Original_Verzeichnis, Backuptyp) VALUES (3, @p0, @p1, 'Namensänderung')", windows & "neu.txt", windows & "b.txt")
+            Sql(Datenbank.Datei, "DELETE FROM uebersicht")
+            Sql(Datenbank.Datei, "INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (1, @p0, 'Datei')", windows & "a.txt")
+            Sql(Datenbank.Datei, "INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (2, @p0, 'Farbe')", windows & "alt.txt")
+            Sql(Datenbank.Datei, "INSERT INTO uebersicht (ID, Verzeichnis, Original_Verzeichnis, Backuptyp) VALUES (3, @p0, @p1, 'Namensänderung')", windows & "neu.txt", windows & "b.txt")
             programm.Auf(Sub(f)
                              f._dropboxCheckBox.Checked = True
                              f._dropboxWorkerLabel.Text = "processing"
                              f.tbx0.Text = "0"
                          End Sub)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._dropboxWorker)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._dropboxWorker)
 
             Assert.Null(ende.Fehler)
             Assert.Equal("alpha", File.ReadAllText(Path.Combine(dort, "a.txt")))
@@ -45,7 +45,7 @@ Public Class CloudBackupTests
             Assert.Equal(0, Zahl("SELECT COUNT(*) FROM uebersicht WHERE ID = 2"))
         Finally
             File.Delete(token)
-            Weg(wolke, quelle)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
@@ -55,21 +55,21 @@ Public Class CloudBackupTests
         Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
         Try
             File.Delete(BeimProgramm("Settings.ini"))
-            Sql("DELETE FROM uebersicht")
-            Sql("INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (1, @p0, 'Datei')", "\." & quelle.Replace("/", "\") & "\a.txt")
+            Sql(Datenbank.Datei, "DELETE FROM uebersicht")
+            Sql(Datenbank.Datei, "INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (1, @p0, 'Datei')", "\." & quelle.Replace("/", "\") & "\a.txt")
             programm.Auf(Sub(f)
                              f._dropboxCheckBox.Checked = True
                              f._dropboxWorkerLabel.Text = "processing"
                              f.tbx0.Text = "0"
                          End Sub)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._dropboxWorker)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._dropboxWorker)
 
             Assert.IsType(Of UnauthorizedAccessException)(ende.Fehler)
-            Assert.Equal(1, ende.Meldungen)
+            Assert.Equal(1, ende.Meldungen.Count)
             Assert.False(Directory.Exists(Path.Combine(wolke, "DropBox")))
         Finally
-            Weg(wolke, quelle)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
@@ -82,10 +82,10 @@ Public Class CloudBackupTests
         Dim token As String = BeimProgramm("info.osb")
         Try
             DropboxToken(token)
-            Sql("DELETE FROM list_dirz")
-            Sql("DELETE FROM einstell_login")
-            Sql("INSERT INTO list_dirz (pfade) VALUES (@p0)", quelle)
-            Sql("INSERT INTO einstell_login (ID, login_show) VALUES (1, 0)")
+            Sql(Datenbank.Datei, "DELETE FROM list_dirz")
+            Sql(Datenbank.Datei, "DELETE FROM einstell_login")
+            Sql(Datenbank.Datei, "INSERT INTO list_dirz (pfade) VALUES (@p0)", quelle)
+            Sql(Datenbank.Datei, "INSERT INTO einstell_login (ID, login_show) VALUES (1, 0)")
             Dim fehler As Exception = Nothing
             programm.Auf(Sub(f)
                              f._mainStatusLabel.Text = String.Empty
@@ -102,7 +102,7 @@ Public Class CloudBackupTests
             Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, "DropBox", "", Path.Combine(quelle, "sub")), "b.txt")))
         Finally
             File.Delete(token)
-            Weg(wolke, quelle)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
@@ -112,20 +112,20 @@ Public Class CloudBackupTests
     Public Sub CloudMeImmediateUploadsTheSourceFolder()
         Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
         Try
-            Sql("DELETE FROM account")
-            Sql("DELETE FROM Letzterziel")
-            Sql("INSERT INTO account (Boxmail, Eunderpwd) VALUES ('user', 'secret')")
-            Sql("INSERT INTO Letzterziel (Pfad, Verbindung) VALUES (@p0, 0)", quelle)
+            Sql(Datenbank.Datei, "DELETE FROM account")
+            Sql(Datenbank.Datei, "DELETE FROM Letzterziel")
+            Sql(Datenbank.Datei, "INSERT INTO account (Boxmail, Eunderpwd) VALUES ('user', 'secret')")
+            Sql(Datenbank.Datei, "INSERT INTO Letzterziel (Pfad, Verbindung) VALUES (@p0, 0)", quelle)
             programm.Auf(Sub(f) f._cloudmeCheckBox.Checked = True)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._worker4)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker4)
 
             Assert.Null(ende.Fehler)
             Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, "CloudMe", "", quelle), "a.txt")))
             Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, "CloudMe", "", Path.Combine(quelle, "sub")), "b.txt")))
             Assert.Contains("Backup Dateipfad angelegt " & Path.Combine(quelle, "a.txt"), Protokoll(programm))
         Finally
-            Weg(wolke, quelle)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
@@ -134,16 +134,16 @@ Public Class CloudBackupTests
     Public Sub CloudMeImmediateWithoutAccountIsRefused()
         Dim wolke As String = NeueWolke()
         Try
-            Sql("DELETE FROM account")
+            Sql(Datenbank.Datei, "DELETE FROM account")
             programm.Auf(Sub(f) f._cloudmeCheckBox.Checked = True)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._worker4)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker4)
 
             Assert.Null(ende.Fehler)
             Assert.Contains("Anmeldung gescheitert", Protokoll(programm))
             Assert.Empty(Directory.GetFileSystemEntries(wolke))
         Finally
-            Weg(wolke)
+            OrdnerWeg(wolke)
         End Try
     End Sub
 
@@ -154,20 +154,20 @@ Public Class CloudBackupTests
     Public Sub HiDriveImmediateUploadsTheSourceFolder()
         Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
         Try
-            Sql("DELETE FROM tablebackuponlinelizenz")
-            Sql("DELETE FROM tablebackupwhatstuff")
-            Sql("INSERT INTO tablebackuponlinelizenz (passwort, directoreis) VALUES ('user', 'secret')")
-            Sql("INSERT INTO tablebackupwhatstuff (virfirst) VALUES (@p0)", quelle)
+            Sql(Datenbank.Datei, "DELETE FROM tablebackuponlinelizenz")
+            Sql(Datenbank.Datei, "DELETE FROM tablebackupwhatstuff")
+            Sql(Datenbank.Datei, "INSERT INTO tablebackuponlinelizenz (passwort, directoreis) VALUES ('user', 'secret')")
+            Sql(Datenbank.Datei, "INSERT INTO tablebackupwhatstuff (virfirst) VALUES (@p0)", quelle)
             programm.Auf(Sub(f) f._stratoCheckBox.Checked = True)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._worker7)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker7)
 
             Assert.Null(ende.Fehler)
-            Assert.Equal(1, ende.Meldungen)
+            Assert.Equal(1, ende.Meldungen.Count)
             Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, "HiDrive", "", quelle), "a.txt")))
             Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, "HiDrive", "", Path.Combine(quelle, "sub")), "b.txt")))
         Finally
-            Weg(wolke, quelle)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
@@ -176,18 +176,18 @@ Public Class CloudBackupTests
     Public Sub HiDriveImmediateWithoutLicenceAccountIsRefused()
         Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
         Try
-            Sql("DELETE FROM tablebackuponlinelizenz")
-            Sql("DELETE FROM tablebackupwhatstuff")
-            Sql("INSERT INTO tablebackupwhatstuff (virfirst) VALUES (@p0)", quelle)
+            Sql(Datenbank.Datei, "DELETE FROM tablebackuponlinelizenz")
+            Sql(Datenbank.Datei, "DELETE FROM tablebackupwhatstuff")
+            Sql(Datenbank.Datei, "INSERT INTO tablebackupwhatstuff (virfirst) VALUES (@p0)", quelle)
             programm.Auf(Sub(f) f._stratoCheckBox.Checked = True)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._worker7)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker7)
 
             Assert.Null(ende.Fehler)
-            Assert.Equal(0, ende.Meldungen)
+            Assert.Equal(0, ende.Meldungen.Count)
             Assert.Empty(Directory.GetFileSystemEntries(wolke))
         Finally
-            Weg(wolke, quelle)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
@@ -197,23 +197,23 @@ Public Class CloudBackupTests
     Public Sub HiDriveQueueLogsInAndStopsAtItsCountStatement()
         Dim wolke As String = NeueWolke()
         Try
-            Sql("DELETE FROM deftable")
-            Sql("DELETE FROM start")
-            Sql("INSERT INTO deftable (ftp_user, max_io_requests) VALUES ('user', 'secret')")
-            Sql("INSERT INTO start (id, starter, spalte3) VALUES (1, 'x', 'Datei')")
+            Sql(Datenbank.Datei, "DELETE FROM deftable")
+            Sql(Datenbank.Datei, "DELETE FROM start")
+            Sql(Datenbank.Datei, "INSERT INTO deftable (ftp_user, max_io_requests) VALUES ('user', 'secret')")
+            Sql(Datenbank.Datei, "INSERT INTO start (id, starter, spalte3) VALUES (1, 'x', 'Datei')")
             programm.Auf(Sub(f)
                              f._stratoCheckBox.Checked = True
                              f._stratoWorkerLabel.Text = "Idle"
                          End Sub)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._stratoWorker)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._stratoWorker)
 
             Assert.Null(ende.Fehler)
             Assert.True(Directory.Exists(Path.Combine(wolke, "HiDrive")))
             Assert.Contains("index", Protokoll(programm))
             Assert.Equal(1, Zahl("SELECT COUNT(*) FROM start"))
         Finally
-            Weg(wolke)
+            OrdnerWeg(wolke)
         End Try
     End Sub
 
@@ -222,19 +222,19 @@ Public Class CloudBackupTests
     Public Sub HiDriveQueueWithoutUserIsRefused()
         Dim wolke As String = NeueWolke()
         Try
-            Sql("DELETE FROM deftable")
+            Sql(Datenbank.Datei, "DELETE FROM deftable")
             programm.Auf(Sub(f)
                              f._stratoCheckBox.Checked = True
                              f._stratoWorkerLabel.Text = "Idle"
                          End Sub)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._stratoWorker)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._stratoWorker)
 
             Assert.Null(ende.Fehler)
             Assert.Contains("Connection error", Protokoll(programm))
             Assert.Empty(Directory.GetFileSystemEntries(wolke))
         Finally
-            Weg(wolke)
+            OrdnerWeg(wolke)
         End Try
     End Sub
 
@@ -246,13 +246,13 @@ Public Class CloudBackupTests
         Try
             programm.Auf(Sub(f) f._eundeCheckBox.Checked = True)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._worker8)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker8)
 
             Assert.Null(ende.Fehler)
             Assert.Contains("FTP1 Server nicht verfügbar", Protokoll(programm))
             Assert.Empty(Directory.GetFileSystemEntries(wolke))
         Finally
-            Weg(wolke)
+            OrdnerWeg(wolke)
         End Try
     End Sub
 
@@ -265,14 +265,14 @@ Public Class CloudBackupTests
             WebDavEinstellungen("user", quelle)
             programm.Auf(Sub(f) f._various2CheckBox.Checked = True)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._worker10)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker10)
 
             Assert.Null(ende.Fehler)
             Dim oben As String = Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup")
             Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, oben, "", quelle), "a.txt")))
             Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, oben, "", Path.Combine(quelle, "sub")), "b.txt")))
         Finally
-            Weg(wolke, quelle)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
@@ -284,23 +284,23 @@ Public Class CloudBackupTests
             WebDavEinstellungen("", quelle)
             programm.Auf(Sub(f) f._various2CheckBox.Checked = True)
 
-            Dim ende As Ende = Lauf(programm, Function(f) f._worker10)
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker10)
 
             Assert.Null(ende.Fehler)
             Assert.Equal("beendet", programm.Auf(Function(f) f._startButton.Text))
             Assert.Empty(Directory.GetFileSystemEntries(wolke))
         Finally
-            Weg(wolke, quelle)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
     Private Shared Sub WebDavEinstellungen(benutzer As String, quelle As String)
         For Each tabelle As String In {"Netzwerk", "Laufwerk", "pfad", "Backupslot"}
-            Sql("DELETE FROM " & tabelle)
+            Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
         Next
-        Sql("INSERT INTO Netzwerk (benutzer, passwort, ssl) VALUES (@p0, 'secret', 'dav')", benutzer)
-        Sql("INSERT INTO Laufwerk (server, laufwerk) VALUES ('dav', 'http://127.0.0.1/dav')")
-        Sql("INSERT INTO pfad (pfad) VALUES (@p0)", quelle)
+        Sql(Datenbank.Datei, "INSERT INTO Netzwerk (benutzer, passwort, ssl) VALUES (@p0, 'secret', 'dav')", benutzer)
+        Sql(Datenbank.Datei, "INSERT INTO Laufwerk (server, laufwerk) VALUES ('dav', 'http://127.0.0.1/dav')")
+        Sql(Datenbank.Datei, "INSERT INTO pfad (pfad) VALUES (@p0)", quelle)
     End Sub
 
     ' The routines whose database connection string is a hidden text (or, in Form1.40, names
@@ -334,12 +334,12 @@ Public Class CloudBackupTests
                              Next
                          End Sub)
 
-            Dim ende As Ende = Lauf(programm, Function(f) CType(GetType(Form1).GetProperty(worker, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), BackgroundWorker))
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) CType(GetType(Form1).GetProperty(worker, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), BackgroundWorker))
 
             Assert.IsType(Of ArgumentException)(ende.Fehler)
             Assert.Empty(Directory.GetFileSystemEntries(wolke))
         Finally
-            Weg(wolke)
+            OrdnerWeg(wolke)
         End Try
     End Sub
 End Class

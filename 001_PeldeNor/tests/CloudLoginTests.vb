@@ -18,7 +18,7 @@ Public Class CloudLoginTests
             Assert.DoesNotContain("Login refused", log)
             Assert.Contains("http://127.0.0.1/dav", log)
         Finally
-            Weg(wolke)
+            OrdnerWeg(wolke)
         End Try
     End Sub
 
@@ -30,7 +30,7 @@ Public Class CloudLoginTests
             Assert.Contains("Login refused: no user name.", Verbindungstest("http://127.0.0.1/dav", "", Function(l) l.Contains("Login refused")))
             Assert.Empty(Directory.GetFileSystemEntries(wolke))
         Finally
-            Weg(wolke)
+            OrdnerWeg(wolke)
         End Try
     End Sub
 

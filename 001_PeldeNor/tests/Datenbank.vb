@@ -11,13 +11,27 @@ Public Module Datenbank
     Public Sub Neu()
         If gemacht Then Return
         gemacht = True
-        For Each teil As String In {"-wal", "-shm"}
-            File.Delete(Datei & teil)
+        Schema(Datei, "Correction.sql")
+    End Sub
+
+    ' Makes (or makes again) a database file from a schema shipped beside the program, as the README says.
+    Public Sub Schema(datei As String, schemaDatei As String)
+        For Each teil As String In {"", "-wal", "-shm"}
+            File.Delete(datei & teil)
         Next
-        File.WriteAllBytes(Datei, New Byte() {})
-        Using verbindung As New SqlCeConnection("Data Source=" & Datei)
+        File.WriteAllBytes(datei, New Byte() {})
+        Sql(datei, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, schemaDatei)))
+    End Sub
+
+    ' Runs SQL on a database file; the values are its parameters @p0, @p1, ...
+    Public Sub Sql(datei As String, befehl As String, ParamArray werte() As Object)
+        Using verbindung As New SqlCeConnection("Data Source=" & datei)
             verbindung.Open()
-            Call New SqlCeCommand(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Correction.sql")), verbindung).ExecuteNonQuery()
+            Dim kommando As New SqlCeCommand(befehl, verbindung)
+            For i As Integer = 0 To werte.Length - 1
+                kommando.Parameters.AddWithValue("@p" & i, werte(i))
+            Next
+            kommando.ExecuteNonQuery()
         End Using
     End Sub
 End Module

@@ -54,9 +54,8 @@ Public Class FtpLoginTests
         programm.Fenster.BeginInvoke(Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button, New Object() {EventArgs.Empty}))
         Dim text As String = Nothing
         Assert.True(Programm.Warte(Function()
-                                       Dim dialog As Form = Programm.Dialoge().FirstOrDefault()
-                                       If dialog IsNot Nothing AndAlso text Is Nothing Then text = Meldung(dialog)
-                                       Programm.SchliesseDialoge()
+                                       Dim dialog As Form = Programm.SchliesseDialoge().FirstOrDefault()
+                                       If dialog IsNot Nothing AndAlso text Is Nothing Then text = Programm.Meldung(dialog)
                                        Return text IsNot Nothing AndAlso Programm.Dialoge().Count = 0
                                    End Function, 30))
         programm.Auf(Sub(f) button.FindForm().Dispose())

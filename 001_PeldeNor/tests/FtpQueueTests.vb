@@ -24,7 +24,7 @@ Public Class FtpQueueTests
     Public Sub Dispose() Implements IDisposable.Dispose
         programm.Auf(Sub(f) f.cbxInitialisiere.Checked = False)
         For Each tabelle As String In {"ftpuploadsettings", "onlinebackup", "storagepath"}
-            FtpHilfe.Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
+            Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
         Next
         For Each teil As String In {"", "-wal", "-shm"}
             File.Delete(konfiguration & teil)
@@ -39,19 +39,19 @@ Public Class FtpQueueTests
     <Fact>
     Public Sub ChangeQueueRunsWhenTickedAndStopsAtItsHiddenSettingsColumn()
         Schema(konfiguration, "backupconfig.sql")
-        FtpHilfe.Sql(konfiguration, "INSERT INTO programmsettings (bigid, encryption) VALUES (0, 0)")
-        FtpHilfe.Sql(konfiguration, "INSERT INTO onlineconnection (bigid, onlinekonto, onlinename, port) VALUES (0, @p0, @p1, @p2)", "127.0.0.1", FtpServer.Benutzer, server.Port)
-        FtpHilfe.Sql(konfiguration, "INSERT INTO einzelneinstellungen (bigid, smartbackcheck) VALUES (0, 0)")
-        FtpHilfe.Sql(konfiguration, "INSERT INTO ordner2backup (bigid, quellpfad) VALUES (0, @p0)", Path.Combine(quelle, "a.txt"))
-        Dim fehler As Exception = Nothing
-        Assert.Empty(Lauf(programm, Function(f) f._ftpWorker, fehler))
-        Assert.Null(fehler)
+        Sql(konfiguration, "INSERT INTO programmsettings (bigid, encryption) VALUES (0, 0)")
+        Sql(konfiguration, "INSERT INTO onlineconnection (bigid, onlinekonto, onlinename, port) VALUES (0, @p0, @p1, @p2)", "127.0.0.1", FtpServer.Benutzer, server.Port)
+        Sql(konfiguration, "INSERT INTO einzelneinstellungen (bigid, smartbackcheck) VALUES (0, 0)")
+        Sql(konfiguration, "INSERT INTO ordner2backup (bigid, quellpfad) VALUES (0, @p0)", Path.Combine(quelle, "a.txt"))
+        Dim ende As Programm.Ende = programm.Lauf(Function(f) f._ftpWorker)
+        Assert.Empty(ende.Meldungen)
+        Assert.Null(ende.Fehler)
 
         programm.Auf(Sub(f) f.cbxInitialisiere.Checked = True)
-        Dim meldungen As List(Of String) = Lauf(programm, Function(f) f._ftpWorker, fehler)
-        Assert.Equal(2, meldungen.Count)
-        Assert.Equal(fehler.Message, meldungen(1))
-        Assert.IsType(Of InvalidOperationException)(fehler)
+        ende = programm.Lauf(Function(f) f._ftpWorker)
+        Assert.Equal(2, ende.Meldungen.Count)
+        Assert.Equal(ende.Fehler.Message, ende.Meldungen(1))
+        Assert.IsType(Of InvalidOperationException)(ende.Fehler)
         Assert.Equal(0, programm.Auf(Function(f) f._ftpListBox.Items.Count))
         Assert.DoesNotContain("USER", server.Protokoll)
     End Sub
@@ -87,10 +87,11 @@ Public Class FtpQueueTests
     ' next query ends the job before the login.
     <Fact>
     Public Sub ScheduledBackupStopsAtItsHiddenSettingsColumnBeforeTheLogin()
-        FtpHilfe.Sql(Datenbank.Datei, "INSERT INTO onlinebackup (ftphost, ftpusername, ftppw, ftpport, targetdir) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, FtpServer.Kennwort, server.Port, "/backup")
-        FtpHilfe.Sql(Datenbank.Datei, "INSERT INTO storagepath (path) VALUES (@p0)", quelle)
-        Dim fehler As Exception = Nothing
-        Dim meldungen As List(Of String) = Lauf(programm, Function(f) f._backup2FtpWorker, fehler)
+        Sql(Datenbank.Datei, "INSERT INTO onlinebackup (ftphost, ftpusername, ftppw, ftpport, targetdir) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, FtpServer.Kennwort, server.Port, "/backup")
+        Sql(Datenbank.Datei, "INSERT INTO storagepath (path) VALUES (@p0)", quelle)
+        Dim ende As Programm.Ende = programm.Lauf(Function(f) f._backup2FtpWorker)
+        Dim meldungen As List(Of String) = ende.Meldungen
+        Dim fehler As Exception = ende.Fehler
         Assert.Equal(2, meldungen.Count)
         Assert.Equal(fehler.Message, meldungen(1))
         Assert.IsType(Of InvalidOperationException)(fehler)
@@ -100,7 +101,7 @@ Public Class FtpQueueTests
     End Sub
 
     Private Sub Login(kennwort As String)
-        FtpHilfe.Sql(Datenbank.Datei, "INSERT INTO ftpuploadsettings (ftphost, ftpuser, ftppass, ftpport) VALUES (@p0, @p1, @p2, @p3)", "127.0.0.1", FtpServer.Benutzer, kennwort, server.Port)
+        Sql(Datenbank.Datei, "INSERT INTO ftpuploadsettings (ftphost, ftpuser, ftppass, ftpport) VALUES (@p0, @p1, @p2, @p3)", "127.0.0.1", FtpServer.Benutzer, kennwort, server.Port)
     End Sub
 
     ' Runs PerformFtpBackup off the window's thread, as RunBackupWork calls it on _ftpWorker; gives

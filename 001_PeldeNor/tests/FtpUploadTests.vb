@@ -45,9 +45,9 @@ Public Class FtpUploadTests
     <Fact>
     Public Sub UploadsEveryFileOfTheSourceFoldersIntoItsRemoteFolder()
         Quellen("eins", "zwei")
-        Dim fehler As Exception = Nothing
-        Assert.Empty(Lauf(programm, Function(f) f.bwFTPBackup, fehler))
-        Assert.Null(fehler)
+        Dim ende As Programm.Ende = programm.Lauf(Function(f) f.bwFTPBackup)
+        Assert.Empty(ende.Meldungen)
+        Assert.Null(ende.Fehler)
         For Each name As String In {"eins/a.txt", "eins/unter/b.txt", "zwei/c.txt"}
             Assert.Equal(File.ReadAllText(Path.Combine(quelle, name)), File.ReadAllText(Entfernt(name)))
         Next
@@ -59,16 +59,16 @@ Public Class FtpUploadTests
     Public Sub IncrementalRunSendsOnlyFilesWhoseRemoteSizeDiffers()
         Quellen("eins")
         programm.Auf(Sub(f) f.ComboBox1.Text = "Waiting ...")
-        Dim fehler As Exception = Nothing
-        Lauf(programm, Function(f) f.bwFTPBackup, fehler)
+        programm.Lauf(Function(f) f.bwFTPBackup)
         Assert.Contains(" noch nicht vorhanden", Log())
         File.WriteAllText(Path.Combine(quelle, "eins", "a.txt"), "erste Datei, geändert")
         programm.Auf(Sub(f)
                          f.ListView1.Items.Clear()
                          f.RichTextBox1.Clear()
                      End Sub)
-        Assert.Empty(Lauf(programm, Function(f) f.bwFTPBackup, fehler))
-        Assert.Null(fehler)
+        Dim ende As Programm.Ende = programm.Lauf(Function(f) f.bwFTPBackup)
+        Assert.Empty(ende.Meldungen)
+        Assert.Null(ende.Fehler)
         Assert.Equal("erste Datei, geändert", File.ReadAllText(Entfernt("eins/a.txt")))
         Assert.Contains(Path.Combine(quelle, "eins", "a.txt") & " wurde versendet", Log())
         Assert.Contains(Path.Combine(quelle, "eins", "unter", "b.txt") & " war identisch", Log())
@@ -78,17 +78,16 @@ Public Class FtpUploadTests
     <Fact>
     Public Sub UploadsAnEncryptedOrAZippedCopyAsTheOptionsSay()
         Quellen("zwei")
-        FtpHilfe.Sql(einstellungen, "INSERT INTO datensicherung (aktion_mit_ftp_datei, zip_ja, kennwort) VALUES (1, 1, @p0)", "schluessel")
-        Dim fehler As Exception = Nothing
-        Assert.Empty(Lauf(programm, Function(f) f.bwFTPBackup, fehler))
+        Sql(einstellungen, "INSERT INTO datensicherung (aktion_mit_ftp_datei, zip_ja, kennwort) VALUES (1, 1, @p0)", "schluessel")
+        Assert.Empty(programm.Lauf(Function(f) f.bwFTPBackup).Meldungen)
         Dim entschluesselt As String = Path.Combine(quelle, "entschluesselt.txt")
         GetType(FileEncryptor).GetMethod("Transform", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, New Object() {Entfernt("zwei/c.txt"), entschluesselt, "schluessel", FileEncryptor.EncryptionMode.Rijndael, 4096, False})
         Assert.NotEqual("dritte Datei", File.ReadAllText(Entfernt("zwei/c.txt")))
         Assert.Equal("dritte Datei", File.ReadAllText(entschluesselt))
 
-        FtpHilfe.Sql(einstellungen, "UPDATE datensicherung SET aktion_mit_ftp_datei = 0, zip_ja = 0, zip_mit_pw = 1")
+        Sql(einstellungen, "UPDATE datensicherung SET aktion_mit_ftp_datei = 0, zip_ja = 0, zip_mit_pw = 1")
         programm.Auf(Sub(f) f.ListView1.Items.Clear())
-        Assert.Empty(Lauf(programm, Function(f) f.bwFTPBackup, fehler))
+        Assert.Empty(programm.Lauf(Function(f) f.bwFTPBackup).Meldungen)
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Entfernt("zwei/c.txt.zip.Backup.zip"))
             Dim inhalt As New MemoryStream()
             zip.Entries.Single().Extract(inhalt)
@@ -102,9 +101,9 @@ Public Class FtpUploadTests
     <Fact>
     Public Sub MissingSourceFolderIsLoggedAndNothingIsSent()
         Quellen("fehlt", "eins")
-        Dim fehler As Exception = Nothing
-        Assert.Single(Lauf(programm, Function(f) f.bwFTPBackup, fehler))
-        Assert.Null(fehler)
+        Dim ende As Programm.Ende = programm.Lauf(Function(f) f.bwFTPBackup)
+        Assert.Single(ende.Meldungen)
+        Assert.Null(ende.Fehler)
         Assert.Contains(Path.Combine(quelle, "fehlt"), Log())
         Assert.False(File.Exists(Entfernt("eins/a.txt")))
     End Sub
@@ -113,22 +112,21 @@ Public Class FtpUploadTests
     <Fact>
     Public Sub WrongPasswordEndsTheJobAtTheLoginAndSendsNothing()
         Quellen("eins")
-        FtpHilfe.Sql(einstellungen, "DELETE FROM zielpfade")
+        Sql(einstellungen, "DELETE FROM zielpfade")
         Ziel("falsch")
-        Dim fehler As Exception = Nothing
-        Lauf(programm, Function(f) f.bwFTPBackup, fehler)
+        Dim fehler As Exception = programm.Lauf(Function(f) f.bwFTPBackup).Fehler
         Assert.IsType(Of Net.WebException)(fehler)
         Assert.Contains("USER 'backup' failed login.", server.Protokoll)
         Assert.Empty(Directory.GetFileSystemEntries(server.Wurzel))
     End Sub
 
     Private Sub Ziel(kennwort As String)
-        FtpHilfe.Sql(einstellungen, "INSERT INTO zielpfade (server, benutzer, kennwort, port, zielpfad) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, kennwort, server.Port, "/backup")
+        Sql(einstellungen, "INSERT INTO zielpfade (server, benutzer, kennwort, port, zielpfad) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, kennwort, server.Port, "/backup")
     End Sub
 
     Private Sub Quellen(ParamArray ordner() As String)
         For Each name As String In ordner
-            FtpHilfe.Sql(einstellungen, "INSERT INTO quellpfad_zippfad (quellpfad) VALUES (@p0)", Path.Combine(quelle, name))
+            Sql(einstellungen, "INSERT INTO quellpfad_zippfad (quellpfad) VALUES (@p0)", Path.Combine(quelle, name))
         Next
     End Sub
 

@@ -13,7 +13,7 @@ Public Class LocalBackupTests
         Me.programm = programm
         Directory.CreateDirectory(ordner)
         For Each tabelle As String In {"tb_ftp", "Options", "Onlinebackup", "SourceListBackup"}
-            Lokal.Sql("DELETE FROM " & tabelle)
+            Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
         Next
     End Sub
 
@@ -36,13 +36,13 @@ Public Class LocalBackupTests
     ' the target of tb_directory; cancelled at once when abbrechen is set. Gives the BackupCounter rise.
     Private Function Sichere(ziel As String, abbrechen As Boolean, ParamArray quellen As String()) As Integer
         For Each tabelle As String In {"tb_standardpath", "tb_directory", "tb_optionen"}
-            Lokal.Sql("DELETE FROM " & tabelle)
+            Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
         Next
         For i As Integer = 0 To quellen.Length - 1
-            Lokal.Sql("INSERT INTO tb_standardpath (id, standardpath) VALUES (@p0, @p1)", i + 1, quellen(i))
+            Sql(Datenbank.Datei, "INSERT INTO tb_standardpath (id, standardpath) VALUES (@p0, @p1)", i + 1, quellen(i))
         Next
-        Lokal.Sql("INSERT INTO tb_directory (id, zielpfad) VALUES (1, @p0)", ziel)
-        Lokal.Sql("INSERT INTO tb_optionen (id, zeitstempel) VALUES (1, 0)")
+        Sql(Datenbank.Datei, "INSERT INTO tb_directory (id, zielpfad) VALUES (1, @p0)", ziel)
+        Sql(Datenbank.Datei, "INSERT INTO tb_optionen (id, zeitstempel) VALUES (1, 0)")
         Dim zaehler As Integer = programm.Auf(Function(f) f.BackupCounter)
         programm.Auf(Sub(f)
                          f._worker1.RunWorkerAsync()
@@ -74,9 +74,9 @@ Public Class LocalBackupTests
     <Fact>
     Public Sub ImmediateBackupZipsAndEncryptsAsTheOptionsSay()
         Dim optionen As String = Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), "WindowsSettings.sdf")
-        Lokal.Neu(optionen, "WindowsSettings.sql")
+        Schema(optionen, "WindowsSettings.sql")
         Try
-            Lokal.SqlIn(optionen, "INSERT INTO ALLEEINSTELLUNGEN (mitpasswort, passwort, verschluesseln, bitverschluesselung, odsverzeichnis, odsold, disableDAT) VALUES (1, 'geheim', 1, 0, 0, 0, 1)")
+            Sql(optionen, "INSERT INTO ALLEEINSTELLUNGEN (mitpasswort, passwort, verschluesseln, bitverschluesselung, odsverzeichnis, odsold, disableDAT) VALUES (1, 'geheim', 1, 0, 0, 0, 1)")
             Dim eins As String = Quelle("eins", "a.txt")
             Sichere(ziel, False, eins)
             Assert.False(File.Exists(Gesichert(eins, "a.txt")))
@@ -87,7 +87,7 @@ Public Class LocalBackupTests
                 Assert.Equal("Inhalt von a.txt", Text.Encoding.UTF8.GetString(inhalt.ToArray()))
             End Using
         Finally
-            Lokal.Weg(optionen)
+            DateiWeg(optionen)
         End Try
     End Sub
 
@@ -116,7 +116,7 @@ Public Class LocalBackupTests
     <Fact>
     Public Sub ImmediateBackupHandsALockedFileToTheHelperAndSavesItsCopy()
         ' ReadCounter (Form1.21) reads the main window's SETTINGS table first.
-        Lokal.Sql("CREATE TABLE IF NOT EXISTS SETTINGS (KEY_VAR nvarchar(4000), STRING_VAR nvarchar(4000), BOOL_VAR bit, LONG_VAR bigint, TEXT_VAR ntext)")
+        Sql(Datenbank.Datei, "CREATE TABLE IF NOT EXISTS SETTINGS (KEY_VAR nvarchar(4000), STRING_VAR nvarchar(4000), BOOL_VAR bit, LONG_VAR bigint, TEXT_VAR ntext)")
         Dim eins As String = Quelle("eins", "a.txt", "b.txt")
         Using gesperrt As New FileStream(Path.Combine(eins, "a.txt"), FileMode.Open, FileAccess.Read, FileShare.None)
             Using helfer As New Übergabe(gesperrt, "permanentes_backuptelegram.dat", "permanentes_backuptelegramstatus.dat", "backup_beendet")
@@ -150,10 +150,10 @@ Public Class LocalBackupTests
         Directory.CreateDirectory(gespiegelt)
         File.WriteAllText(Path.Combine(gespiegelt, "alt.txt"), "")
         File.WriteAllText(Path.Combine(gespiegelt, "vorher.txt"), "umbenannt")
-        Lokal.Sql("INSERT INTO Onlinebackup (moveall, destinationdir) VALUES (0, @p0)", ziel)
-        Lokal.Sql("INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (1, @p0, 'Datei')", Path.Combine(herkunft, "a.txt"))
-        Lokal.Sql("INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (2, @p0, 'Deleted')", Path.Combine(herkunft, "alt.txt"))
-        Lokal.Sql("INSERT INTO SourceListBackup (ID, Filestobackup, Watcher, SourceMode) VALUES (3, @p0, @p1, 'Directory')", Path.Combine(herkunft, "neu.txt"), Path.Combine(herkunft, "vorher.txt"))
+        Sql(Datenbank.Datei, "INSERT INTO Onlinebackup (moveall, destinationdir) VALUES (0, @p0)", ziel)
+        Sql(Datenbank.Datei, "INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (1, @p0, 'Datei')", Path.Combine(herkunft, "a.txt"))
+        Sql(Datenbank.Datei, "INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (2, @p0, 'Deleted')", Path.Combine(herkunft, "alt.txt"))
+        Sql(Datenbank.Datei, "INSERT INTO SourceListBackup (ID, Filestobackup, Watcher, SourceMode) VALUES (3, @p0, @p1, 'Directory')", Path.Combine(herkunft, "neu.txt"), Path.Combine(herkunft, "vorher.txt"))
         Synchronisiere(True)
         Assert.Equal("Inhalt von a.txt", File.ReadAllText(Path.Combine(gespiegelt, "a.txt")))
         Assert.False(File.Exists(Path.Combine(gespiegelt, "alt.txt")))
@@ -165,8 +165,8 @@ Public Class LocalBackupTests
     <Fact>
     Public Sub SyncDoesNothingUnlessArmed()
         Dim herkunft As String = Quelle("quelle", "a.txt")
-        Lokal.Sql("INSERT INTO Onlinebackup (moveall, destinationdir) VALUES (0, @p0)", ziel)
-        Lokal.Sql("INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (1, @p0, 'Datei')", Path.Combine(herkunft, "a.txt"))
+        Sql(Datenbank.Datei, "INSERT INTO Onlinebackup (moveall, destinationdir) VALUES (0, @p0)", ziel)
+        Sql(Datenbank.Datei, "INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (1, @p0, 'Datei')", Path.Combine(herkunft, "a.txt"))
         Synchronisiere(False)
         Assert.False(Directory.Exists(ziel))
         Assert.Equal("1 Datei", String.Join("|", Lokal.Zeilen("SELECT ID, SourceMode FROM SourceListBackup", 2)))
@@ -193,34 +193,12 @@ End Class
 
 ' Rows of the program's databases, written as the tests need them, and the files of their schemas.
 Public Module Lokal
-    Public Sub Sql(text As String, ParamArray werte As Object())
-        SqlIn(Datenbank.Datei, text, werte)
-    End Sub
-
-    Public Sub SqlIn(datei As String, text As String, ParamArray werte As Object())
-        Using verbindung As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & datei)
-            verbindung.Open()
-            Dim befehl As New System.Data.SqlServerCe.SqlCeCommand(text, verbindung)
-            For i As Integer = 0 To werte.Length - 1
-                befehl.Parameters.AddWithValue("@p" & i, werte(i))
-            Next
-            befehl.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    ' A database file made from a schema shipped beside the program, as the README says.
-    Public Sub Neu(datei As String, schema As String)
-        File.WriteAllBytes(datei, New Byte() {})
-        SqlIn(datei, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, schema)))
-    End Sub
-
     ' Waits until the job that code started on the window's thread is handled and its worker is done;
     ' the message boxes shown meanwhile are closed as a user would. Gives their number.
     Public Function Fertig(programm As Programm, worker As Func(Of Form1, System.ComponentModel.BackgroundWorker), Optional gestartet As IAsyncResult = Nothing) As Integer
         Dim gesehen As New HashSet(Of Form)
         Assert.True(Programm.Warte(Function()
-                                       gesehen.UnionWith(Programm.Dialoge())
-                                       Programm.SchliesseDialoge()
+                                       gesehen.UnionWith(Programm.SchliesseDialoge())
                                        Return (gestartet Is Nothing OrElse gestartet.IsCompleted) AndAlso Not programm.Auf(Function(f) worker(f).IsBusy)
                                    End Function, 60))
         Return gesehen.Count
@@ -240,7 +218,7 @@ Public Module Lokal
         Return ergebnis
     End Function
 
-    Public Sub Weg(datei As String)
+    Public Sub DateiWeg(datei As String)
         For Each teil As String In {"", "-wal", "-shm"}
             File.Delete(datei & teil)
         Next

@@ -25,8 +25,7 @@ Public Class Programm
         Dim fenster As Form1 = Nothing
         Dim geladen As Boolean = False
         Warte(Function()
-                  geladen = geladen OrElse Dialoge().OfType(Of ThreadExceptionDialog)().Any()
-                  SchliesseDialoge()
+                  geladen = SchliesseDialoge().OfType(Of ThreadExceptionDialog)().Any() OrElse geladen
                   fenster = Application.OpenForms.OfType(Of Form1)().Except(vorher).FirstOrDefault()
                   Return geladen AndAlso fenster IsNot Nothing AndAlso fenster.Visible AndAlso Dialoge().Count = 0
               End Function, 30)
@@ -42,16 +41,57 @@ Public Class Programm
         Fenster.Invoke(Sub() code(Fenster))
     End Sub
 
-    ' The windows the program has open besides its main window (dialogs, message boxes).
-    Public Shared Function Dialoge() As List(Of Form)
-        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) Not TypeOf f Is Form1).ToList()
+    ' The end of a job that Lauf ran: the exception it ended with, the texts of the message boxes it showed.
+    Public Class Ende
+        Public Fehler As Exception
+        Public ReadOnly Meldungen As New List(Of String)
+    End Class
+
+    ' Starts the worker as its starter does (RunWorkerAsync on the window's thread) and waits for its end,
+    ' closing the message boxes the job shows on the way as a user would.
+    Public Function Lauf(worker As Func(Of Form1, ComponentModel.BackgroundWorker), Optional sekunden As Integer = 120) As Ende
+        Dim w As ComponentModel.BackgroundWorker = Auf(Function(f) worker(f))
+        Dim ergebnis As New Ende()
+        Dim fertig As Boolean = False
+        Dim beendet As ComponentModel.RunWorkerCompletedEventHandler = Sub(s, e)
+                                                                          ergebnis.Fehler = e.Error
+                                                                          fertig = True
+                                                                      End Sub
+        AddHandler w.RunWorkerCompleted, beendet
+        Try
+            Auf(Sub(f) w.RunWorkerAsync())
+            Dim gesehen As New HashSet(Of Form)
+            Assert.True(Warte(Function()
+                                  For Each dialog As Form In SchliesseDialoge()
+                                      If gesehen.Add(dialog) Then ergebnis.Meldungen.Add(Meldung(dialog))
+                                  Next
+                                  Return fertig
+                              End Function, sekunden), "The job did not end.")
+        Finally
+            RemoveHandler w.RunWorkerCompleted, beendet
+        End Try
+        Return ergebnis
     End Function
 
-    Public Shared Sub SchliesseDialoge()
-        For Each dialog As Form In Dialoge()
+    ' The text of a message box (MsgBox) as Mono's message box window keeps it.
+    Public Shared Function Meldung(dialog As Form) As String
+        Dim feld As Reflection.FieldInfo = dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(feld Is Nothing, dialog.Text, CStr(feld.GetValue(dialog)))
+    End Function
+
+    ' The windows the program has open besides its main window (dialogs, message boxes).
+    Public Shared Function Dialoge() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) Not TypeOf f Is Form1 AndAlso f.IsHandleCreated).ToList()
+    End Function
+
+    ' Closes them as a user would, and gives those it closed.
+    Public Shared Function SchliesseDialoge() As List(Of Form)
+        Dim offen As List(Of Form) = Dialoge()
+        For Each dialog As Form In offen
             dialog.BeginInvoke(Sub() dialog.Close())
         Next
-    End Sub
+        Return offen
+    End Function
 
     Public Shared Function Warte(bedingung As Func(Of Boolean), sekunden As Integer) As Boolean
         Dim ende As Date = Now.AddSeconds(sekunden)

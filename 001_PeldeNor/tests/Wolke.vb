@@ -31,22 +31,10 @@ Public Module Wolke
         Return Path.Combine(wolke, konfiguration, oben, lokal.Substring(2))
     End Function
 
-    Public Sub Weg(ParamArray ordner() As String)
+    Public Sub OrdnerWeg(ParamArray ordner() As String)
         For Each o As String In ordner
             If Directory.Exists(o) Then Directory.Delete(o, True)
         Next
-    End Sub
-
-    ' Runs SQL on the program's Correction.sdf with the values as @p0, @p1, ...
-    Public Sub Sql(text As String, ParamArray werte() As Object)
-        Using verbindung As New SqlCeConnection("Data Source=" & Datenbank.Datei)
-            verbindung.Open()
-            Dim befehl As New SqlCeCommand(text, verbindung)
-            For i As Integer = 0 To werte.Length - 1
-                befehl.Parameters.AddWithValue("@p" & i, werte(i))
-            Next
-            befehl.ExecuteNonQuery()
-        End Using
     End Sub
 
     Public Function Zahl(text As String) As Long
@@ -69,38 +57,6 @@ Public Module Wolke
     ' The file beside the program as the program sees it (the test runner may run a shadow copy).
     Public Function BeimProgramm(name As String) As String
         Return Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), name)
-    End Function
-
-    Public Class Ende
-        Public Fehler As Exception
-        Public Meldungen As Integer
-    End Class
-
-    ' Starts the worker on the window's thread and waits until its DoWork has ended, closing the
-    ' message boxes the job shows on the way; gives the job's exception and the number of boxes.
-    Public Function Lauf(programm As Programm, worker As Func(Of Form1, BackgroundWorker), Optional sekunden As Integer = 60) As Ende
-        Dim w As BackgroundWorker = programm.Auf(Function(f) worker(f))
-        Dim ergebnis As New Ende()
-        Dim fertig As Boolean = False
-        Dim beendet As RunWorkerCompletedEventHandler = Sub(s, e)
-                                                            ergebnis.Fehler = e.Error
-                                                            fertig = True
-                                                        End Sub
-        AddHandler w.RunWorkerCompleted, beendet
-        Try
-            programm.Auf(Sub(f) w.RunWorkerAsync())
-            Dim gesehen As New HashSet(Of Form)()
-            Assert.True(Programm.Warte(Function()
-                                           For Each dialog As Form In Programm.Dialoge()
-                                               If gesehen.Add(dialog) Then ergebnis.Meldungen += 1
-                                           Next
-                                           Programm.SchliesseDialoge()
-                                           Return fertig
-                                       End Function, sekunden), "The job did not end.")
-        Finally
-            RemoveHandler w.RunWorkerCompleted, beendet
-        End Try
-        Return ergebnis
     End Function
 
     ' The main window's log (AddLogEntry, AddLogMessage, AppendLog, ... write there).
