@@ -134,7 +134,7 @@ Partial Public Class Form1
     End Function
 #End Region
 
-    Private Sub CancelBackgroundWorkers(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CancelBackgroundWorkers(ByVal sender As Object, ByVal e As System.EventArgs) Handles _cancelBackupMenuItem.Click
         lblStatus.Text = "Beende..."
         ' CancelAsync only requests a stop and returns at once. Each job ends when it next checks
         ' for cancellation.
@@ -151,12 +151,12 @@ Partial Public Class Form1
         Application.DoEvents()
     End Sub
 
-    Private Sub TrayIconMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TrayIconMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _trayIcon.MouseDown
 
     End Sub
 
 #Region "NotifyDoppelklick"
-    Private Sub RestoreWindowFromTray(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub RestoreWindowFromTray(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _trayIcon.MouseDoubleClick
         If Me.WindowState = FormWindowState.Minimized Then
             Me.WindowState = FormWindowState.Normal
             Me.ShowInTaskbar = True
@@ -169,7 +169,7 @@ Partial Public Class Form1
     End Sub
 #End Region
 
-    Private Sub OpenSettingsForm(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenSettingsForm(ByVal sender As Object, ByVal e As System.EventArgs) Handles _traySettingsMenuItem.Click
         Form2.Show()
     End Sub
 
@@ -179,19 +179,19 @@ Partial Public Class Form1
     End Sub
 #End Region
 
-    Private Sub ExitApplication(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExitApplication(ByVal sender As Object, ByVal e As System.EventArgs) Handles _exitMenuItem.Click
         Application.Exit()
     End Sub
 
-    Private Sub InvokeTrayIconHandler(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub InvokeTrayIconHandler(ByVal sender As Object, ByVal e As System.EventArgs) Handles _watchMenuItem.Click
         Me.StartBackup(Nothing, Nothing)
     End Sub
 
-    Private Sub RunBackupNow(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RunBackupNow(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fullBackupMenuItem.Click
         StartBackup2(Nothing, Nothing)
     End Sub
 
-    Private Sub TriggerBackupCycle(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TriggerBackupCycle(ByVal sender As Object, ByVal e As System.EventArgs) Handles _incrementalBackupMenuItem.Click
         BackupButton_Click(Nothing, Nothing)
     End Sub
 
@@ -199,7 +199,7 @@ Partial Public Class Form1
         lblStatus.Text = "Beende..."
     End Sub
 
-    Private Sub ShowFromTray(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowFromTray(ByVal sender As Object, ByVal e As System.EventArgs) Handles _showMenuItem.Click
         If Me.WindowState = FormWindowState.Minimized Then
             Me.WindowState = FormWindowState.Normal
             Me.ShowInTaskbar = True

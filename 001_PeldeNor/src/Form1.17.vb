@@ -5,7 +5,7 @@ Partial Public Class Form1
 
 
 
-    Private Sub BackupDatabase(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BackupDatabase(ByVal sender As Object, ByVal e As System.EventArgs) Handles _dbBackupTimer.Tick
         Dim con_source As New SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956456))
         con_source.Open()
         Dim cmd_source As SqlCeCommand

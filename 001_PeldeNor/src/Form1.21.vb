@@ -17,7 +17,6 @@ Imports System.Security.Principal
 Partial Public Class Form1
     Inherits Form
 
-    Private WithEvents _driveWatcher As DriveWatcher
 
 
     ''' <summary>
@@ -180,23 +179,23 @@ Partial Public Class Form1
         Return proc
     End Function
 
-    Private Sub OnFullBackupCheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If Checkbox1.Checked Then
+    Private Sub OnFullBackupCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _localCheckBox.CheckedChanged
+        If _localCheckBox.Checked Then
             BackupFiles = True
         Else
             BackupFiles = False
         End If
     End Sub
 
-    Private Sub OnLogCheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If Checkbox2.Checked Then
+    Private Sub OnLogCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _ftpCheckBox.CheckedChanged
+        If _ftpCheckBox.Checked Then
             BackupLogs = True
         Else
             BackupLogs = False
         End If
     End Sub
 
-    Private Sub OnResultCheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnResultCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _dropboxCheckBox.CheckedChanged
 
 
         ' GetDirectoryName has no trailing separator except at a drive root, so one is added
@@ -207,7 +206,7 @@ Partial Public Class Form1
             path = path & "\"
         End If
 
-        If Checkbox3.Checked Then
+        If _dropboxCheckBox.Checked Then
 
             ' The documents option needs dw.exe next to the executable. Without it the box is
             ' unchecked again and the options tab for the download is opened.
@@ -219,7 +218,7 @@ Partial Public Class Form1
                 AppContainer.GetForms.Form2.Show()
                 AppContainer.GetForms.Form2._tabControl1.SelectTab(1)
                 AppContainer.GetForms.Form2.Button5.Focus()
-                Checkbox3.Checked = False
+                _dropboxCheckBox.Checked = False
                 BackupDocuments = False
             End If
 
@@ -320,7 +319,7 @@ Partial Public Class Form1
     ''' Only the first line of the "force" file, up to the first carriage return, is used. An empty
     ''' file still yields one empty element, so werte(0) exists.
     ''' </summary>
-    Private Sub LoadResultFile(ByVal sender As Object, ByVal e As FileSystemEventArgs)
+    Private Sub LoadResultFile(ByVal sender As Object, ByVal e As FileSystemEventArgs) Handles _handoverWatcher.Created
 
 
         Dim path As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
@@ -569,15 +568,15 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs) Handles _extraMenuItem.Click
         Me.Invoke(New UiCallback(AddressOf Me.tllabelle3), New Object() {"Aktualisierung gestartet."})
     End Sub
 
-    Private Sub OnVerifyClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnVerifyClick(ByVal sender As Object, ByVal e As EventArgs) Handles _repairMenuItem.Click
         VerifyDatabase()
     End Sub
 
-    Private Sub OnOpenFolderClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnOpenFolderClick(ByVal sender As Object, ByVal e As EventArgs) Handles _logMenuItem.Click
 
         Dim path As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
 
@@ -596,7 +595,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnShowSettingsClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnShowSettingsClick(ByVal sender As Object, ByVal e As EventArgs) Handles _settings2MenuItem.Click
         AppContainer.GetForms.Form8.Show()
     End Sub
 

@@ -21,7 +21,7 @@ Partial Public Class Form1
     ''' and starts every enabled job at the scheduled hour and minute on a chosen weekday. It sets
     ''' control properties directly, so it has to run on the UI thread.
     ''' </summary>
-    Private Sub CheckScheduledBackups(sender As Object, e As EventArgs)
+    Private Sub CheckScheduledBackups(sender As Object, e As EventArgs) Handles _backup2Timer.Tick
         '**** Verbindung zur Datenbank öffnen
         Dim conn As New SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956376))
         conn.Open()
@@ -94,7 +94,7 @@ Partial Public Class Form1
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927832))) Then
                     machmittwoch = CBool(Reader.Item(StringResolver.ResolveString(-896927832)))
-                    backuponline_mittwoch1.Enabled = machmittwoch
+                    _mitLabel.Enabled = machmittwoch
                 End If
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927789))) Then
@@ -104,7 +104,7 @@ Partial Public Class Form1
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927782))) Then
                     machfreitag = CBool(Reader.Item(StringResolver.ResolveString(-896927782)))
-                    backuponline_freitag1.Enabled = machfreitag
+                    _freLabel.Enabled = machfreitag
                 End If
 
                 If Not IsDBNull(Reader.Item(StringResolver.ResolveString(-896927795))) Then

@@ -556,12 +556,12 @@ Partial Public Class Form1
 
 
 
-    Private Sub ShowSettingsForm(ByVal e As System.Object, ByVal s As System.EventArgs)
+    Private Sub ShowSettingsForm(ByVal e As System.Object, ByVal s As System.EventArgs) Handles _wizardMenuItem.Click
         My.Forms.Form7.Show()
     End Sub
 
 
-    Private Sub ShowHistoryForm(ByVal e As System.Object, ByVal s As System.EventArgs)
+    Private Sub ShowHistoryForm(ByVal e As System.Object, ByVal s As System.EventArgs) Handles _decryptMenuItem.Click
         My.Forms.Form6.Show()
 
     End Sub

@@ -8,7 +8,7 @@ Imports System.Data.SqlServerCe
 Partial Public Class Form1
 
 
-    Private Sub OptionCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OptionCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cloudmeCheckBox.CheckedChanged
         If _cloudmeCheckBox.Checked = True Then
             CloudmeEnabled = True
         Else

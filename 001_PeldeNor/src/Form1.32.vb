@@ -17,7 +17,7 @@ Partial Public Class Form1
     Private Sub ShowFileCount(ByVal text As String)
     End Sub
 
-    Private Sub CompressCheckChanged(e As Object, [as] As EventArgs)
+    Private Sub CompressCheckChanged(e As Object, [as] As EventArgs) Handles _tonlineCheckBox.CheckedChanged
         If _tonlineCheckBox.Checked = True Then
             CheckTimestamps = True
         Else
@@ -598,7 +598,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ShowMainWindow(e As Object, [as] As EventArgs)
+    Private Sub ShowMainWindow(e As Object, [as] As EventArgs) Handles _trayIcon.BalloonTipClicked
         My.Forms.Form1.Show()
     End Sub
 

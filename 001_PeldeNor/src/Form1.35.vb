@@ -13,7 +13,7 @@ Imports AppLimit.CloudComputing.SharpBox.StorageProvider
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub OnCheckBoxCheckedChanged(ByVal e As Object, ByVal [as] As EventArgs)
+    Private Sub OnCheckBoxCheckedChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles _stratoCheckBox.CheckedChanged
         If _stratoCheckBox.Checked = True Then
             IsOptionChecked = True
         Else

@@ -406,23 +406,23 @@ Partial Public Class Form1
         Threading.Thread.Sleep(60000)
     End Sub
 
-    Private Sub OnOptionFourCheckedChanged(sender As Object, e As EventArgs)
-        If _various1CheckBox.Checked Then
+    Private Sub OnOptionFourCheckedChanged(sender As Object, e As EventArgs) Handles _eundeCheckBox.CheckedChanged
+        If _eundeCheckBox.Checked Then
             ceue = True
         Else
             ceue = False
         End If
     End Sub
 
-    Private Sub OnOptionOneCheckedChanged(sender As Object, e As EventArgs)
-        If _stratoCheckBox.Checked Then
+    Private Sub OnOptionOneCheckedChanged(sender As Object, e As EventArgs) Handles _various1CheckBox.CheckedChanged
+        If _various1CheckBox.Checked Then
             OptionEightChecked = True
         Else
             OptionEightChecked = False
         End If
     End Sub
 
-    Private Sub OnOptionTwoCheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OnOptionTwoCheckedChanged(sender As Object, e As EventArgs) Handles _various2CheckBox.CheckedChanged
         If _various2CheckBox.Checked Then
             OptionNineChecked = True
         Else
@@ -430,7 +430,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnOptionThreeCheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OnOptionThreeCheckedChanged(sender As Object, e As EventArgs) Handles _ownCheckBox.CheckedChanged
         If _ownCheckBox.Checked Then
             EnableImportIndex = True
         Else
@@ -438,7 +438,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CheckNetworkAndNotify(sender As Object, e As EventArgs)
+    Private Sub CheckNetworkAndNotify(sender As Object, e As EventArgs) Handles _adButton.Click
         Dim reachable As Boolean
         Try
             reachable = My.Computer.Network.Ping(StringResolver.ResolveString(-896974188), 500)
@@ -455,39 +455,39 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub OnFirstViewClick(sender As Object, e As EventArgs)
+    Private Sub OnFirstViewClick(sender As Object, e As EventArgs) Handles _infoMenuItem.Click
         My.Forms.Form11.Show()
     End Sub
 
-    Private Sub OnSecondViewClick(sender As Object, e As EventArgs)
+    Private Sub OnSecondViewClick(sender As Object, e As EventArgs) Handles _donateMenuItem.Click
         My.Forms.werbung.Show()
     End Sub
 
-    Private Sub OnFirstWebLinkClick(sender As Object, e As EventArgs)
+    Private Sub OnFirstWebLinkClick(sender As Object, e As EventArgs) Handles _adPictureBox1.Click
         Dim proc As New Process()
         proc.StartInfo.FileName = StringResolver.ResolveString(-896974217)
         proc.Start()
     End Sub
 
-    Private Sub OnLinkLabelClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub OnLinkLabelClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles _adLinkLabel.LinkClicked
         Dim proc As New Process()
         proc.StartInfo.FileName = StringResolver.ResolveString(-896953007)
         proc.Start()
     End Sub
 
-    Private Sub OnSecondWebLinkClick(sender As Object, e As EventArgs)
+    Private Sub OnSecondWebLinkClick(sender As Object, e As EventArgs) Handles _adPictureBox2.Click
         Dim proc As New Process()
         proc.StartInfo.FileName = StringResolver.ResolveString(-896973854)
         proc.Start()
     End Sub
 
-    Private Sub OnThirdWebLinkClick(sender As Object, e As EventArgs)
+    Private Sub OnThirdWebLinkClick(sender As Object, e As EventArgs) Handles _adPictureBox3.Click
         Dim proc As New Process()
         proc.StartInfo.FileName = StringResolver.ResolveString(-896974075)
         proc.Start()
     End Sub
 
-    Private Sub OnFourthWebLinkClick(sender As Object, e As EventArgs)
+    Private Sub OnFourthWebLinkClick(sender As Object, e As EventArgs) Handles _adPictureBox4.Click
         Dim proc As New Process()
         proc.StartInfo.FileName = StringResolver.ResolveString(-896973991)
         proc.Start()

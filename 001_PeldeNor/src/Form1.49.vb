@@ -9,7 +9,7 @@ Partial Public Class Form1
     ''' writes the same texts again. The shown captions only match the menu state if this runs after
     ''' every change to EnglischToolStripMenuItem.Checked.
     ''' </summary>
-    Private Sub SetCaptionsOnCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetCaptionsOnCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnglischToolStripMenuItem.CheckedChanged, GermanToolStripMenuItem.CheckedChanged
         ' English is chosen only while EnglischToolStripMenuItem is checked. Every other state,
         ' including both items unchecked, falls through to German. GermanToolStripMenuItem.Checked
         ' is never read, so checking German changes nothing here until English has become
@@ -29,11 +29,11 @@ Partial Public Class Form1
             _monLabel.Text = StringResolver.ResolveString(-896974360)
             _dieLabel.Text = StringResolver.ResolveString(-896974561)
             ' Assigning Text on a TextBox replaces its whole contents. Switching language
-            ' therefore discards anything typed into TextBox2, and the same holds for TextBox19,
+            ' therefore discards anything typed into TextBox19,
             ' TextBox7 and TextBox13 below.
-            TextBox2.Text = StringResolver.ResolveString(-896974579)
+            _mitLabel.Text = StringResolver.ResolveString(-896974579)
             _donLabel.Text = StringResolver.ResolveString(-896974531)
-            Button29.Text = StringResolver.ResolveString(-896974558)
+            _freLabel.Text = StringResolver.ResolveString(-896974558)
             _samLabel.Text = StringResolver.ResolveString(-896974511)
             _sonLabel.Text = StringResolver.ResolveString(-896974522)
             _backup2PathLabel.Text = StringResolver.ResolveString(-896974475)
@@ -43,7 +43,7 @@ Partial Public Class Form1
             Label81.Text = StringResolver.ResolveString(-896974957)
             Button58.Text = StringResolver.ResolveString(-896974924)
             Label88.Text = StringResolver.ResolveString(-896974908)
-            Label93.Text = StringResolver.ResolveString(-896974852)
+            _various1CheckBox.Text = StringResolver.ResolveString(-896974852)
             _various2CheckBox.Text = StringResolver.ResolveString(-896974865)
             _ownCheckBox.Text = StringResolver.ResolveString(-896975074)
             ' These ten labels share one id in each branch, so they always show the same text.
@@ -81,7 +81,7 @@ Partial Public Class Form1
             _settings2MenuItem.Text = StringResolver.ResolveString(-896975584)
             _donateMenuItem.Text = StringResolver.ResolveString(-896975535)
             CheckBox11.Text = StringResolver.ResolveString(-896975551)
-            NumericUpDown1.Text = StringResolver.ResolveString(-896975541)
+            _deleteMenuItem.Text = StringResolver.ResolveString(-896975541)
             ' From here on the other windows are relabelled from Form1; most of them also set
             ' these controls again in their own Load. A control added to any of them needs an
             ' assignment in both branches of this method.
@@ -119,7 +119,7 @@ Partial Public Class Form1
             AppContainer.GetForms().Form2.Label33.Text = StringResolver.ResolveString(-896976218)
             AppContainer.GetForms().Form2.cb1u1version.Text = StringResolver.ResolveString(-896976170)
             ' TabPage8, TabPage9 and TabPage10, like cbverschiedene1, cbverschiedene2 and cbeigener,
-            ' use the same ids as Label93, _various2CheckBox and _ownCheckBox on the main form in
+            ' use the same ids as _various1CheckBox, _various2CheckBox and _ownCheckBox on the main form in
             ' both branches. Changing the text behind those ids changes Form2 and the main form
             ' together.
             AppContainer.GetForms().Form2.TabPage8.Text = StringResolver.ResolveString(-896974852)
@@ -194,7 +194,7 @@ Partial Public Class Form1
             AppContainer.GetForms().Form6.SecondListPanel.LimitGroup.Text = StringResolver.ResolveString(-896978637)
             AppContainer.GetForms().Form6.SecondListPanel.LimitLabel.Text = StringResolver.ResolveString(-896979304)
             AppContainer.GetForms().Form6.SecondListPanel.DescriptionLabel.Text = StringResolver.ResolveString(-896976796)
-            ' Uses the same id as NumericUpDown1 in both branches, as do
+            ' Uses the same id as _deleteMenuItem in both branches, as do
             ' Form7.ViewPanel.DeleteMenuItem and Form8.DeleteMenuItem.
             AppContainer.GetForms().Form6.SecondListPanel.DeleteItem.Text = StringResolver.ResolveString(-896975541)
             ' Form6.SecondEntryPanel and Form7.SettingsPanel are filled from largely the same ids in
@@ -232,7 +232,7 @@ Partial Public Class Form1
             ' Label40 and Label38 share an id in both branches, and so do TenthTargetHintLabel and
             ' ProfileLabel on Form7.SettingsPanel.
             AppContainer.GetForms().Form6.SecondEntryPanel.Label40.Text = StringResolver.ResolveString(-896979042)
-            ' TabPage8 uses the same id as Label93 on the main form, and TabPage9 uses
+            ' TabPage8 uses the same id as _various1CheckBox on the main form, and TabPage9 uses
             ' _various2CheckBox's id, in both branches.
             AppContainer.GetForms().Form6.SecondEntryPanel.TabPage8.Text = StringResolver.ResolveString(-896974852)
             AppContainer.GetForms().Form6.SecondEntryPanel.Label33.Text = StringResolver.ResolveString(-896976202)
@@ -246,7 +246,7 @@ Partial Public Class Form1
             ' the same in either language.
             AppContainer.GetForms().Form6.SecondEntryPanel.GroupBox4.Text = StringResolver.ResolveString(-896979039)
             AppContainer.GetForms().Form6.SecondEntryPanel.LocalCheck.Text = StringResolver.ResolveString(-896978999)
-            ' MiscCheck1, MiscCheck2 and OwnCheck use the ids of Label93, _various2CheckBox and
+            ' MiscCheck1, MiscCheck2 and OwnCheck use the ids of _various1CheckBox, _various2CheckBox and
             ' _ownCheckBox in both branches, so they always match those main-form controls.
             AppContainer.GetForms().Form6.SecondEntryPanel.MiscCheck1.Text = StringResolver.ResolveString(-896974852)
             AppContainer.GetForms().Form6.SecondEntryPanel.MiscCheck2.Text = StringResolver.ResolveString(-896974865)
@@ -271,7 +271,7 @@ Partial Public Class Form1
             AppContainer.GetForms().Form7.ViewPanel.NoteLabel.Text = StringResolver.ResolveString(-896979739)
             AppContainer.GetForms().Form7.ViewPanel.OptionsGroup.Text = StringResolver.ResolveString(-896979897)
             ' In this branch, FilterOption1 to FilterOption7 and TimesLabel take the same ids as
-            ' _monLabel, _dieLabel, TextBox2, _donLabel, Button29, _samLabel, _sonLabel and
+            ' _monLabel, _dieLabel, _mitLabel, _donLabel, _freLabel, _samLabel, _sonLabel and
             ' _backup2TitleLabel on the main form.
             AppContainer.GetForms().Form7.ViewPanel.FilterOption1.Text = StringResolver.ResolveString(-896974360)
             AppContainer.GetForms().Form7.ViewPanel.FilterOption2.Text = StringResolver.ResolveString(-896974561)
@@ -390,9 +390,9 @@ Partial Public Class Form1
             _backup2TitleLabel.Text = StringResolver.ResolveString(-896951583)
             _monLabel.Text = StringResolver.ResolveString(-896950798)
             _dieLabel.Text = StringResolver.ResolveString(-896950818)
-            TextBox2.Text = StringResolver.ResolveString(-896950854)
+            _mitLabel.Text = StringResolver.ResolveString(-896950854)
             _donLabel.Text = StringResolver.ResolveString(-896950908)
-            Button29.Text = StringResolver.ResolveString(-896951197)
+            _freLabel.Text = StringResolver.ResolveString(-896951197)
             _samLabel.Text = StringResolver.ResolveString(-896951218)
             _sonLabel.Text = StringResolver.ResolveString(-896951211)
             _backup2PathLabel.Text = StringResolver.ResolveString(-896951594)
@@ -404,7 +404,7 @@ Partial Public Class Form1
             ' Uses the same id as in the English branch, so Label88 shows one text in either
             ' language.
             Label88.Text = StringResolver.ResolveString(-896974908)
-            Label93.Text = StringResolver.ResolveString(-896981073)
+            _various1CheckBox.Text = StringResolver.ResolveString(-896981073)
             _various2CheckBox.Text = StringResolver.ResolveString(-896981051)
             _ownCheckBox.Text = StringResolver.ResolveString(-896949628)
             Label1.Text = StringResolver.ResolveString(-896949438)
@@ -440,7 +440,7 @@ Partial Public Class Form1
             _settings2MenuItem.Text = StringResolver.ResolveString(-896949135)
             _donateMenuItem.Text = StringResolver.ResolveString(-896981194)
             CheckBox11.Text = StringResolver.ResolveString(-896948695)
-            NumericUpDown1.Text = StringResolver.ResolveString(-896948615)
+            _deleteMenuItem.Text = StringResolver.ResolveString(-896948615)
             ' The dialog lines follow the English branch control for control and in the same
             ' order. Keeping that order lets a missing or extra line show up when the two lists
             ' are compared side by side.

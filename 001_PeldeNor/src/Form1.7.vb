@@ -29,15 +29,15 @@ Partial Public Class Form1
         _trayIcon.Text = StringResolver.ResolveString(-896950051)
         _trayIcon.Visible = True
         ' These fields copy the check boxes as they stand before the saved options are read below.
-        ' Setting Checked later in this handler does not update these fields.
-        If CheckBox1.Checked Then BackupFiles = True Else BackupFiles = False
-        If CheckBox4.Checked Then BackupLogs = True Else BackupLogs = False
-        If CheckBox5.Checked Then BackupDocuments = True Else BackupDocuments = False
+        ' Setting Checked later in this handler sets them again through the boxes' CheckedChanged handlers.
+        If _localCheckBox.Checked Then BackupFiles = True Else BackupFiles = False
+        If _ftpCheckBox.Checked Then BackupLogs = True Else BackupLogs = False
+        If _dropboxCheckBox.Checked Then BackupDocuments = True Else BackupDocuments = False
         If _cloudmeCheckBox.Checked Then CloudmeEnabled = True Else CloudmeEnabled = False
         If _tonlineCheckBox.Checked Then CheckTimestamps = True Else CheckTimestamps = False
         If _stratoCheckBox.Checked Then IsOptionChecked = True Else IsOptionChecked = False
-        If CheckBox10.Checked Then ceue = True Else ceue = False
-        If CheckBox12.Checked Then OptionEightChecked = True Else OptionEightChecked = False
+        If _eundeCheckBox.Checked Then ceue = True Else ceue = False
+        If _various1CheckBox.Checked Then OptionEightChecked = True Else OptionEightChecked = False
         If _various2CheckBox.Checked Then OptionNineChecked = True Else OptionNineChecked = False
         If _ownCheckBox.Checked Then EnableImportIndex = True Else EnableImportIndex = False
         Dim kbve As New SqlCeConnection
@@ -104,14 +104,14 @@ Partial Public Class Form1
                     autorun = rd.Item(StringResolver.ResolveString(-896926663))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926679))) = False Then
-                    CheckBox4.Checked = rd.Item(StringResolver.ResolveString(-896926679))
+                    _ftpCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926679))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926625))) = False Then
-                    CheckBox1.Checked = rd.Item(StringResolver.ResolveString(-896926625))
+                    _localCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926625))
                 End If
 
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926653))) = False Then
-                    CheckBox5.Checked = rd.Item(StringResolver.ResolveString(-896926653))
+                    _dropboxCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926653))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926323))) = False Then
                     _cloudmeCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926323))
@@ -123,10 +123,10 @@ Partial Public Class Form1
                     _stratoCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926291))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926254))) = False Then
-                    CheckBox10.Checked = rd.Item(StringResolver.ResolveString(-896926254))
+                    _eundeCheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926254))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926272))) = False Then
-                    CheckBox12.Checked = rd.Item(StringResolver.ResolveString(-896926272))
+                    _various1CheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926272))
                 End If
                 If IsDBNull(rd.Item(StringResolver.ResolveString(-896926210))) = False Then
                     _various2CheckBox.Checked = rd.Item(StringResolver.ResolveString(-896926210))
@@ -165,7 +165,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ExitClick(ByVal e As Object, ByVal [as] As System.EventArgs)
+    Private Sub ExitClick(ByVal e As Object, ByVal [as] As System.EventArgs) Handles beenden_button2.Click
         Application.Exit()
     End Sub
 
@@ -173,7 +173,7 @@ Partial Public Class Form1
     ''' Each job starts only when its marker text equals the shared resolved value. The checks are
     ''' independent and run in this order.
     ''' </summary>
-    Private Sub StartPendingWorkers(ByVal e As Object, ByVal [as] As System.EventArgs)
+    Private Sub StartPendingWorkers(ByVal e As Object, ByVal [as] As System.EventArgs) Handles _extraCheckTimer.Tick
         If _backup2StratoProgress.Text = StringResolver.ResolveString(-896950122) Then
             ' RunWorkerAsync throws if the worker is still busy. The exception is swallowed, so a
             ' running job is not started twice.

@@ -21,7 +21,7 @@ Partial Public Class Form1
     ''' opening Form2 at that field; otherwise it cancels all workers, starts the selected ones, and
     ''' waits while pumping messages until every started job is counted as done.
     ''' </summary>
-    Private Sub BackupButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BackupButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         ' An empty job list is refused before the settings database is opened.
         If job_liste.Items.Count < 1 Then
             MsgBox("Es ist kein Job zum starten vorhanden! Bitte überprüfen Sie Ihre Konfiguration.")

@@ -14,7 +14,7 @@ Partial Public Class Form1
     ''' stops running workers, starts one worker per selected type and keeps the form responsive
     ''' until all of them are counted as done.
     ''' </summary>
-    Private Sub StartBackup2(ByVal Sender As Object, ByVal e As System.EventArgs)
+    Private Sub StartBackup2(ByVal Sender As Object, ByVal e As System.EventArgs) Handles BackupStarten.Click
 
         ' Without at least one entry in ListView1 nothing is checked or started.
         If ListView1.Items.Count < 1 Then
