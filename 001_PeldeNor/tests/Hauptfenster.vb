@@ -1,0 +1,63 @@
+' Helpers of the main window's job tests: reach the window's role-named parts by name, raise the
+' events of its components as they raise them themselves, and read the message boxes the jobs show.
+Public Module Hauptfenster
+    Private Const Alle As Reflection.BindingFlags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    ' A control, menu item or component of the window by its name (WithEvents fields are properties).
+    Public Function Teil(fenster As Form1, name As String) As Object
+        Return GetType(Form1).GetProperty(name, Alle).GetValue(fenster)
+    End Function
+
+    ' Runs code on the window's thread without waiting, as the message loop runs a click: a message
+    ' box the job shows stays open until the test closes it.
+    Public Sub Klicke(programm As Programm, code As Action(Of Form1))
+        programm.Fenster.BeginInvoke(Sub() code(programm.Fenster))
+    End Sub
+
+    Public Sub KlickeAuf(programm As Programm, name As String)
+        Klicke(programm, Sub(f) CallByName(Teil(f, name), "PerformClick", CallType.Method))
+    End Sub
+
+    ' Raises an event of a component through its own On... method (Timer.OnTick, NotifyIcon.OnMouseDoubleClick, ...).
+    Public Sub Loese(ziel As Object, methode As String, argument As EventArgs)
+        Try
+            ziel.GetType().GetMethod(methode, Alle, Nothing, {argument.GetType()}, Nothing).Invoke(ziel, {argument})
+        Catch ex As Reflection.TargetInvocationException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+        End Try
+    End Sub
+
+    ' The exception a job on the window's thread ends with (Mono's Invoke hands it on wrapped).
+    Public Function Fehler(programm As Programm, code As Action(Of Form1)) As Exception
+        Dim ausnahme As Exception = Record.Exception(Sub() programm.Auf(code))
+        While TypeOf ausnahme Is Reflection.TargetInvocationException
+            ausnahme = ausnahme.InnerException
+        End While
+        Return ausnahme
+    End Function
+
+    ' The text of the open message box (Mono's MessageBoxForm keeps it in msgbox_text), after waiting for one.
+    Public Function Meldung(sekunden As Integer) As String
+        Dim text As String = Nothing
+        Programm.Warte(Function()
+                           For Each dialog As Form In Programm.Dialoge()
+                               Dim feld As Reflection.FieldInfo = dialog.GetType().GetField("msgbox_text", Alle)
+                               If feld IsNot Nothing Then text = CStr(feld.GetValue(dialog))
+                           Next
+                           Return text IsNot Nothing
+                       End Function, sekunden)
+        Return text
+    End Function
+
+    Public Function Offen(Of T As Form)(sekunden As Integer) As Boolean
+        Return Programm.Warte(Function() Programm.Dialoge().OfType(Of T)().Any(Function(d) d.Visible), sekunden)
+    End Function
+
+    ' Closes what the job opened, also what opens while another window closes.
+    Public Sub SchliesseAlles()
+        Programm.Warte(Function()
+                           Programm.SchliesseDialoge()
+                           Return Programm.Dialoge().Count = 0
+                       End Function, 20)
+    End Sub
+End Module

@@ -1,0 +1,85 @@
+' The tray icon and its menu (Form1.10): show, double click, cancel, and the three backup items.
+<Collection("Programm")>
+Public Class TrayTests
+    Private ReadOnly programm As Programm
+
+    Public Sub New(programm As Programm)
+        Me.programm = programm
+    End Sub
+
+    <Fact>
+    Public Sub ShowItemBringsBackTheHiddenMinimizedWindow()
+        programm.Auf(Sub(f)
+                         f.WindowState = FormWindowState.Minimized
+                         f.Hide()
+                         f._showMenuItem.PerformClick()
+                     End Sub)
+        Assert.True(programm.Auf(Function(f) f.Visible AndAlso f.WindowState = FormWindowState.Normal))
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickOnTheIconRestoresTheMinimizedWindow()
+        programm.Auf(Sub(f)
+                         f.WindowState = FormWindowState.Minimized
+                         Loese(f._trayIcon, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+                     End Sub)
+        Assert.True(programm.Auf(Function(f) f.WindowState = FormWindowState.Normal AndAlso f.ShowInTaskbar))
+    End Sub
+
+    <Fact>
+    Public Sub CancelItemAsksTheRunningWorkersToStop()
+        Dim gestoppt As Boolean = False
+        Dim arbeit As ComponentModel.DoWorkEventHandler =
+            Sub(sender, e)
+                Dim ende As Date = Now.AddSeconds(20)
+                While Not CType(sender, ComponentModel.BackgroundWorker).CancellationPending AndAlso Now < ende
+                    Threading.Thread.Sleep(20)
+                End While
+                gestoppt = Now < ende
+            End Sub
+        programm.Auf(Sub(f)
+                         AddHandler f.bw.DoWork, arbeit
+                         f.bw.RunWorkerAsync()
+                         f._cancelBackupMenuItem.PerformClick()
+                     End Sub)
+        Try
+            Assert.True(Programm.Warte(Function() gestoppt, 10))
+            Assert.Equal("Beende...", programm.Auf(Function(f) f.LblStatus.Text))
+        Finally
+            programm.Auf(Sub(f) RemoveHandler f.bw.DoWork, arbeit)
+        End Try
+    End Sub
+
+    ' Each backup starter first refuses an empty job list with a message (the scheduler's and the
+    ' database-server run's texts are hidden ones).
+    <Theory>
+    <InlineData("_watchMenuItem", "")>
+    <InlineData("_fullBackupMenuItem", "")>
+    <InlineData("BackupStarten", "")>
+    <InlineData("_incrementalBackupMenuItem", "Es ist kein Job zum starten vorhanden! Bitte überprüfen Sie Ihre Konfiguration.")>
+    <InlineData("Button15", "Es ist kein Job zum starten vorhanden! Bitte überprüfen Sie Ihre Konfiguration.")>
+    Public Sub BackupItemRefusesAnEmptyJobList(name As String, text As String)
+        KlickeAuf(programm, name)
+        Assert.Equal(text, Meldung(10))
+        SchliesseAlles()
+    End Sub
+
+    ' With a job listed, the scheduler (watch) and the full run go on to their database, whose
+    ' connection string is a hidden text: they stop there.
+    <Theory>
+    <InlineData("_watchMenuItem", "lvwJobs")>
+    <InlineData("_fullBackupMenuItem", "ListView1")>
+    Public Sub WithAJobListedTheRunStopsAtItsHiddenConnectionString(name As String, liste As String)
+        Dim ausnahme As Exception = Fehler(programm, Sub(f)
+                                                         Dim jobs As ListView = CType(Teil(f, liste), ListView)
+                                                         jobs.Items.Add("Job")
+                                                         Try
+                                                             CType(Teil(f, name), ToolStripItem).PerformClick()
+                                                         Finally
+                                                             jobs.Items.Clear()
+                                                         End Try
+                                                     End Sub)
+        Assert.IsType(Of ArgumentException)(ausnahme)
+        Assert.Contains("SqlCeConnection", ausnahme.StackTrace)
+    End Sub
+End Class
