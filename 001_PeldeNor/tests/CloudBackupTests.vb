@@ -29,11 +29,7 @@ Public Class CloudBackupTests
             Sql(Datenbank.Datei, "INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (1, @p0, 'Datei')", windows & "a.txt")
             Sql(Datenbank.Datei, "INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (2, @p0, 'Farbe')", windows & "alt.txt")
             Sql(Datenbank.Datei, "INSERT INTO uebersicht (ID, Verzeichnis, Original_Verzeichnis, Backuptyp) VALUES (3, @p0, @p1, 'Namensänderung')", windows & "neu.txt", windows & "b.txt")
-            programm.Auf(Sub(f)
-                             f._dropboxCheckBox.Checked = True
-                             f._dropboxWorkerLabel.Text = "processing"
-                             f.tbx0.Text = "0"
-                         End Sub)
+            DropboxAn(programm)
 
             Dim ende As Programm.Ende = programm.Lauf(Function(f) f._dropboxWorker)
 
@@ -57,11 +53,7 @@ Public Class CloudBackupTests
             File.Delete(BeimProgramm("Settings.ini"))
             Sql(Datenbank.Datei, "DELETE FROM uebersicht")
             Sql(Datenbank.Datei, "INSERT INTO uebersicht (ID, Verzeichnis, Backuptyp) VALUES (1, @p0, 'Datei')", "\." & quelle.Replace("/", "\") & "\a.txt")
-            programm.Auf(Sub(f)
-                             f._dropboxCheckBox.Checked = True
-                             f._dropboxWorkerLabel.Text = "processing"
-                             f.tbx0.Text = "0"
-                         End Sub)
+            DropboxAn(programm)
 
             Dim ende As Programm.Ende = programm.Lauf(Function(f) f._dropboxWorker)
 

@@ -59,6 +59,22 @@ Public Module Wolke
         Return Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), name)
     End Function
 
+    ' The Dropbox change queue armed as a user arms it: the Dropbox box ticked (with dw.exe beside the
+    ' program, which the box asks for), the worker label "processing" and a number in tbx0.
+    Public Sub DropboxAn(programm As Programm)
+        Dim dw As String = BeimProgramm("dw.exe")
+        File.WriteAllBytes(dw, New Byte() {})
+        Try
+            programm.Auf(Sub(f)
+                             f._dropboxCheckBox.Checked = True
+                             f._dropboxWorkerLabel.Text = "processing"
+                             f.tbx0.Text = "0"
+                         End Sub)
+        Finally
+            File.Delete(dw)
+        End Try
+    End Sub
+
     ' The main window's log (AddLogEntry, AddLogMessage, AppendLog, ... write there).
     Public Function Protokoll(programm As Programm) As String
         Return programm.Auf(Function(f) f.RichTextBox1.Text)
