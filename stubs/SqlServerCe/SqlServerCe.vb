@@ -33,6 +33,8 @@ Namespace System.Data.SqlServerCe
             End Get
             Set(value As String)
                 text = value
+                ' As in SQL Server Compact, an empty connection string is taken here and fails at Open.
+                If String.IsNullOrEmpty(value) Then Return
                 Inner.ConnectionString = "Data Source=" & FilePath(value) & ";FailIfMissing=True;Journal Mode=Wal"
             End Set
         End Property
@@ -60,7 +62,8 @@ Namespace System.Data.SqlServerCe
             Dim builder As New Common.DbConnectionStringBuilder()
             builder.ConnectionString = connectionString
             Dim source As Object = Nothing
-            If Not builder.TryGetValue("Data Source", source) Then
+            ' SQL Server Compact also takes the key written without a space ("DataSource").
+            If Not builder.TryGetValue("Data Source", source) AndAlso Not builder.TryGetValue("DataSource", source) Then
                 Throw New ArgumentException("The connection string names no Data Source.")
             End If
             Dim path As String = CStr(source).Trim()
