@@ -27,7 +27,7 @@ Partial Public Class Form2
         Form4.Show()
     End Sub
 
-    Private Sub LaunchProcess(sender As Object, e As EventArgs)
+    Private Sub LaunchProcess(sender As Object, e As EventArgs) Handles Label47.Click
         Dim myProcess As New Process()
         myProcess.StartInfo.FileName = "http://www.vendor.example/Randomizer/start.html"
         myProcess.Start()
@@ -38,7 +38,7 @@ Partial Public Class Form2
     ''' four may be off. The clears re-enter the other handlers, which act only on True, so there is
     ''' no loop.
     ''' </summary>
-    Private Sub OnOptionOneChecked(sender As Object, e As EventArgs)
+    Private Sub OnOptionOneChecked(sender As Object, e As EventArgs) Handles _rijndaelCheckBox.CheckedChanged
         If _rijndaelCheckBox.Checked = True Then
             _desCheckBox.Checked = False
             _rc2CheckBox.Checked = False
@@ -47,7 +47,7 @@ Partial Public Class Form2
 
     End Sub
 
-    Private Sub OnOptionTwoChecked(sender As Object, e As EventArgs)
+    Private Sub OnOptionTwoChecked(sender As Object, e As EventArgs) Handles _desCheckBox.CheckedChanged
         If _desCheckBox.Checked = True Then
             _rijndaelCheckBox.Checked = False
             _rc2CheckBox.Checked = False
@@ -56,7 +56,7 @@ Partial Public Class Form2
 
     End Sub
 
-    Private Sub OnOptionThreeChecked(sender As Object, e As EventArgs)
+    Private Sub OnOptionThreeChecked(sender As Object, e As EventArgs) Handles _rc2CheckBox.CheckedChanged
         If _rc2CheckBox.Checked = True Then
             _rijndaelCheckBox.Checked = False
             _desCheckBox.Checked = False
@@ -65,7 +65,7 @@ Partial Public Class Form2
 
     End Sub
 
-    Private Sub OnOptionFourChecked(sender As Object, e As EventArgs)
+    Private Sub OnOptionFourChecked(sender As Object, e As EventArgs) Handles _tripleDesCheckBox.CheckedChanged
         If _tripleDesCheckBox.Checked = True Then
             _rijndaelCheckBox.Checked = False
             _rc2CheckBox.Checked = False
@@ -196,7 +196,7 @@ Partial Public Class Form2
             Catch ex As Exception
 
             End Try
-            Dim cname As String = path.Substring(path.LastIndexOf("\") + 1)
+            Dim cname As String = path.Substring(path.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
 
             Dim comprimieren1 As New FileEncryptor
 
@@ -294,7 +294,7 @@ Partial Public Class Form2
                 ' This skips the destination itself when it lies inside the source, so the copy
                 ' does not walk into its own output. It is a plain case-sensitive string compare.
                 If subfolder <> sDestPath Then
-                    Dim cname As String = subfolder.Substring(subfolder.LastIndexOf("\") + 1)
+                    Dim cname As String = subfolder.Substring(subfolder.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                     CopyFolder(subfolder, sDestPath & "\" & cname, bSubFolder, bOverWrite)
                 End If
 
@@ -305,7 +305,7 @@ Partial Public Class Form2
 
     End Sub
 
-    Private Sub BackupWorkerDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackupWorkerDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles _recodeWorker.DoWork
         Form4.Show()
         Try
             Form4.lblstop.Text = StringTable.ResolveString(-896950122)
@@ -330,7 +330,7 @@ Partial Public Class Form2
     End Sub
 
 
-    Private Sub SelectBackupFolders(sender As Object, e As EventArgs)
+    Private Sub SelectBackupFolders(sender As Object, e As EventArgs) Handles _button4.Click, OpenBackupButton.Click
 
         Dim velig As String = String.Empty
 
@@ -397,7 +397,7 @@ Partial Public Class Form2
 
     End Sub
 
-    Private Sub OnAutostartCheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OnAutostartCheckedChanged(sender As Object, e As EventArgs) Handles _checkBox1.CheckedChanged
 
         ' The LocalMachine key is tried first. If that throws, for example without write access
         ' there, a message is shown and the CurrentUser key is used.
@@ -458,7 +458,7 @@ Partial Public Class Form2
 
     End Sub
 
-    Private Sub ApplyFirstSqlOption(sender As Object, e As EventArgs)
+    Private Sub ApplyFirstSqlOption(sender As Object, e As EventArgs) Handles _checkBox2.CheckedChanged
         Dim Connection As New SqlCeConnection("DataSource=" & datenbankpfad & "\Userdatabase.sdf")
         Dim Command As SqlCeCommand
         Dim strSQL As String = String.Empty
@@ -497,7 +497,7 @@ Partial Public Class Form2
 
     End Sub
 
-    Private Sub ApplySecondSqlOption(sender As Object, e As EventArgs)
+    Private Sub ApplySecondSqlOption(sender As Object, e As EventArgs) Handles _checkBox3.CheckedChanged
         Dim Connection As New SqlCeConnection("DataSource=" & datenbankpfad & "\Userdatabase.sdf")
         Dim Command As SqlCeCommand
         Dim strSQL As String = String.Empty
@@ -540,7 +540,7 @@ Partial Public Class Form2
     End Sub
 
 
-    Private Sub RefreshFromServer(sender As Object, e As EventArgs)
+    Private Sub RefreshFromServer(sender As Object, e As EventArgs) Handles Button5.Click
 
         Cursor.Current = Cursors.WaitCursor
         Dim reader As SqlCeDataReader
@@ -663,7 +663,7 @@ Partial Public Class Form2
     ''' <summary>
     ''' Same steps as RefreshFromServer.
     ''' </summary>
-    Private Sub RefreshFromServerRetry(sender As Object, e As EventArgs)
+    Private Sub RefreshFromServerRetry(sender As Object, e As EventArgs) Handles Button6.Click
         Cursor.Current = Cursors.WaitCursor
         Dim reader As SqlCeDataReader
         Dim Command As SqlCeCommand
@@ -772,8 +772,8 @@ Partial Public Class Form2
     End Sub
 
 
-    Private Sub OpenOptions(sender As Object, e As EventArgs)
-        Formular13.Show()
+    Private Sub OpenOptions(sender As Object, e As EventArgs) Handles _button2.Click
+        Form3.Show()
     End Sub
 
     Private Sub OnBlankClick(sender As Object, e As EventArgs)

@@ -5,7 +5,7 @@ Partial Public Class Form2
     ''' <summary>
     ''' Runs fmt7 if CheckBox4 is checked, else fmt10; datenbankpfad must be set first.
     ''' </summary>
-    Private Sub RunDatabaseCommand(sender As Object, e As EventArgs)
+    Private Sub RunDatabaseCommand(sender As Object, e As EventArgs) Handles CheckBox4.CheckedChanged
 
         Dim sqlceConnection As New SqlCeConnection(My.Resources.fmt0 & datenbankpfad & My.Resources.fmt1)
 

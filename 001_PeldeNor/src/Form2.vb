@@ -14,16 +14,16 @@ Partial Public Class Form2
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' The caller sets this to the database location, and RunBackup builds its connection string
-    ''' from it.
+    ''' The database location, the program's folder as in the other dialogs. RunBackup builds its
+    ''' connection string from it; the options below open Userdatabase.sdf in it.
     ''' </summary>
-    Public datenbankpfad As String
+    Public datenbankpfad As String = AppDomain.CurrentDomain.BaseDirectory
     ''' <summary>
     ''' Checks the schedule and provider choices, writes every setting in a fixed order of SQL
     ''' statements, then closes the dialog. All three checks run before the connection is opened, so
     ''' a rejected choice leaves the database untouched.
     ''' </summary>
-    Private Sub RunBackup(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RunBackup(ByVal sender As Object, ByVal e As System.EventArgs) Handles _button1.Click
 
         ' VB's And binds tighter than Or, so this reads as "any of these ten boxes is checked
         ' while _passwordTextBox is empty". All operands are evaluated, since And and Or never
@@ -269,7 +269,7 @@ Partial Public Class Form2
     ''' Takes MouseEventArgs, so it matches a mouse-event handler signature rather than a plain
     ''' Click. Cancelling the dialog leaves _textBox6 as it was.
     ''' </summary>
-    Private Sub BrowseFolder(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub BrowseFolder(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _textBox6.MouseClick
         Dim JR As String = String.Empty
         Dim geweit As New FolderBrowserDialog
         geweit.Description = StringResolver.ResolveString(-896992658)
