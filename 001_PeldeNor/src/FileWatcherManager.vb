@@ -112,6 +112,9 @@ Public NotInheritable Class FileWatcherManager
 
         w.InternalBufferSize = 8192 * 8
 
+        AddHandler w.Changed, New IO.FileSystemEventHandler(AddressOf Watcher_Changed)
+        AddHandler w.Created, New IO.FileSystemEventHandler(AddressOf Watcher_Created)
+        AddHandler w.Deleted, New IO.FileSystemEventHandler(AddressOf Watcher_Deleted)
         AddHandler w.Error, New IO.ErrorEventHandler(AddressOf Watcher_Error)
         AddHandler w.Renamed, New IO.RenamedEventHandler(AddressOf Watcher_Renamed)
 

@@ -27,7 +27,7 @@ Partial Public Class Form1
     ''' and files off, z ends at 2 and Zaehler is stored as '2'. A path with no matching row updates
     ''' zero rows and leaves no trace.
     ''' </summary>
-    Private Sub BackupChangedFiles(sender As Object, e As System.IO.FileSystemEventArgs)
+    Private Sub BackupChangedFiles(sender As Object, e As System.IO.FileSystemEventArgs) Handles FileWatcher.Changed, _mediaWatcher.Changed
 
         Dim z As Integer = 0
 
@@ -120,7 +120,7 @@ Partial Public Class Form1
 
 #Region "Create"
 
-    Private Sub ProcessPendingEvents(sender As Object, e As System.IO.FileSystemEventArgs)
+    Private Sub ProcessPendingEvents(sender As Object, e As System.IO.FileSystemEventArgs) Handles FileWatcher.Created, _mediaWatcher.Created
 
         Application.DoEvents()
 
@@ -134,7 +134,7 @@ Partial Public Class Form1
     ''' Each block opens and closes the connection itself, so the connection must be closed again
     ''' before the next block calls Open. Deletions set no AktionAll or Zaehler.
     ''' </summary>
-    Private Sub LogFileRemovals(sender As Object, e As System.IO.FileSystemEventArgs)
+    Private Sub LogFileRemovals(sender As Object, e As System.IO.FileSystemEventArgs) Handles FileWatcher.Deleted, _mediaWatcher.Deleted
 
         Dim akteBEnde As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & datenbankpfad & ";")
 
@@ -210,7 +210,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Same pattern as BackupChangedFiles, but the rows are marked 'Renamed'.
     ''' </summary>
-    Private Sub BackupExistingFile(sender As Object, e As System.IO.FileSystemEventArgs)
+    Private Sub BackupExistingFile(sender As Object, e As System.IO.FileSystemEventArgs) Handles FileWatcher.Renamed, _mediaWatcher.Renamed
 
         If System.IO.File.Exists(e.FullPath) = True Then
 
@@ -310,7 +310,7 @@ Partial Public Class Form1
     ''' Runs the stop-and-upload sequence only while the watcher is not raising events. The watcher
     ''' is switched on during the upload phase below, so a call made in that phase does nothing.
     ''' </summary>
-    Private Sub StopBackup(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StopBackup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackupBeenden.Click
 
         Me.LogAusgabe.AppendText("Backup abgeschlossen" + ControlChars.NewLine)
 
@@ -477,7 +477,7 @@ Partial Public Class Form1
     ''' on the insert go to the log. In both cases the folder is still passed to FileWatcher.AddWatchPath and
     ''' added to the list.
     ''' </summary>
-    Private Sub AddBackupFolder(sender As System.Object, e As System.EventArgs)
+    Private Sub AddBackupFolder(sender As System.Object, e As System.EventArgs) Handles _addMenuItem.Click
 
         Dim OrdnerDirDialog As FolderBrowserDialog
         Dim result As DialogResult
@@ -529,14 +529,14 @@ Partial Public Class Form1
 
             Me.FileWatcher.AddWatchPath(ordnerDirectory)
 
-            Me.FilterListe.Items.Add(ordnerDirectory)
+            Me._sourceListBox.Items.Add(ordnerDirectory)
             Application.DoEvents()
 
         End If
 
     End Sub
 
-    Private Sub DeleteSelectedFolder(sender As System.Object, e As System.EventArgs)
+    Private Sub DeleteSelectedFolder(sender As System.Object, e As System.EventArgs) Handles _deleteMenuItem.Click
 
         Dim selectedOrdner As String
 
@@ -544,7 +544,7 @@ Partial Public Class Form1
 
             ' With no selection SelectedItem is Nothing and ToString throws, so the Catch returns
             ' silently. This Try serves only as that check.
-            If Me.FilterListe.SelectedItem.ToString = String.Empty Then
+            If Me._sourceListBox.SelectedItem.ToString = String.Empty Then
 
             End If
 
@@ -571,7 +571,7 @@ Partial Public Class Form1
 
         Else
 
-            selectedOrdner = Me.FilterListe.SelectedItem.ToString
+            selectedOrdner = Me._sourceListBox.SelectedItem.ToString
 
             Try
 
@@ -613,7 +613,7 @@ Partial Public Class Form1
 
                 ' The list is rebuilt from OrdnerBackupTab so that it mirrors the table after the
                 ' delete. If the reload fails, the list stays empty and FileWatcher.RemoveWatchPath is not called.
-                Me.FilterListe.Items.Clear()
+                Me._sourceListBox.Items.Clear()
 
                 Dim ordnerBEnde As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & datenbankpfad & ";")
                 Dim qu As String = "SELECT Ordner FROM OrdnerBackupTab"
@@ -626,7 +626,7 @@ Partial Public Class Form1
 
                 While reader.Read
 
-                    Me.FilterListe.Items.Add(reader("Ordner"))
+                    Me._sourceListBox.Items.Add(reader("Ordner"))
 
                 End While
 
