@@ -10,3 +10,7 @@ CREATE TABLE Log (Zeit datetime, Eintrag nvarchar(4000));
 -- FTP backups
 
 -- Cloud backups
+
+-- Options dialog, wizards, settings editors; the file watcher part (Form1.6)
+CREATE TABLE OrdnerTab (Ordner nvarchar(4000), AktionDirectory nvarchar(20), AktionLog nvarchar(20), AktionFilter nvarchar(20), AktionAll nvarchar(20), Zaehler nvarchar(10));
+CREATE TABLE OrdnerBackupTab (Ordner nvarchar(4000));
