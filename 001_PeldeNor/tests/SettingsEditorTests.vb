@@ -2,13 +2,22 @@
 ' settings_bckp.sdf and the DES-encrypted PELDENOR.DAT in the folder of the main window's path box.
 <Collection("Programm")>
 Public Class SettingsEditorTests
+    Implements IDisposable
+
     Private ReadOnly programm As Programm
     Private ReadOnly datenbank As String = AppDomain.CurrentDomain.BaseDirectory & "settings_bckp.sdf"
+    Private ReadOnly pfad As String
 
     Public Sub New(programm As Programm)
         Me.programm = programm
         Aufraeumen()
         NeueDatenbank(datenbank, "settings_bckp.sql")
+        pfad = programm.Auf(Function(f) f._pathTextBox.Text)
+    End Sub
+
+    ' The main window's path box is given back as it was.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        programm.Auf(Sub(f) f._pathTextBox.Text = pfad)
     End Sub
 
     Private Function Editor(pfad As String) As PeldeNor.Form8
