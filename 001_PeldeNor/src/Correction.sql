@@ -63,3 +63,7 @@ CREATE TABLE Laufwerk (server nvarchar(4000), laufwerk nvarchar(4000));
 CREATE TABLE Backupslot (archivieren bit);
 CREATE TABLE pfad (pfad nvarchar(4000));
 CREATE TABLE Feedback (sms bit, mail bit, nummer nvarchar(4000), nummer1 nvarchar(4000), mailadresse nvarchar(4000), mailadresse1 nvarchar(4000));
+
+-- Options dialog, wizards, settings editors; the file watcher part (Form1.6)
+CREATE TABLE OrdnerTab (Ordner nvarchar(4000), AktionDirectory nvarchar(20), AktionLog nvarchar(20), AktionFilter nvarchar(20), AktionAll nvarchar(20), Zaehler nvarchar(10));
+CREATE TABLE OrdnerBackupTab (Ordner nvarchar(4000));
