@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Threading
 Imports System.Data.SqlServerCe
 Imports Ionic.Zip
@@ -606,9 +606,9 @@ Partial Public Class Form1
                     Exit Sub
                 End If
 
-                ' A cancellation of BackgroundWorker2 also ends this run, after closing the
+                ' A cancellation of the local worker also ends this run, after closing the
                 ' reader and removing the encrypted temp file.
-                If BackgroundWorker2.CancellationPending = True Then
+                If _localWorker.CancellationPending = True Then
                     Thread.Sleep(1000)
                     reader.Close()
                     verb1.Close()

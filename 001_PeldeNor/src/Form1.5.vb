@@ -1,4 +1,4 @@
-Imports Starksoft.Net.Ftp
+﻿Imports Starksoft.Net.Ftp
 Imports AppLimit.CloudComputing.SharpBox
 Imports System.IO
 Imports Ionic.Zip
@@ -593,7 +593,7 @@ Partial Public Class Form1
         JobController.KillAllBackupThreads()
         ' ReportProgress throws InvalidOperationException unless this is True, so it is set before
         ' any worker is used.
-        BackgroundWorker2.WorkerReportsProgress = True
+        _localWorker.WorkerReportsProgress = True
         ' The label text holds the run state. The running text selects the stop path. The idle
         ' text, or the second accepted text below, starts a run. Any other text only sets and
         ' clears runvergleich.
@@ -608,9 +608,9 @@ Partial Public Class Form1
             ' CancelAsync only sets CancellationPending, and each worker stops only when its own
             ' DoWork checks that flag. The call throws if that worker's WorkerSupportsCancellation
             ' is False.
-            BackgroundWorker2.CancelAsync()
-            BackgroundWorker3.CancelAsync()
-            BackgroundWorker9.CancelAsync()
+            _localWorker.CancelAsync()
+            _ftpWorker.CancelAsync()
+            _dropboxWorker.CancelAsync()
             _cloudmeWorker.CancelAsync()
             _tonlineWorker.CancelAsync()
             _stratoWorker.CancelAsync()

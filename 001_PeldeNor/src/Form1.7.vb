@@ -189,7 +189,7 @@ Partial Public Class Form1
             Catch ex As Exception
 
             End Try
-            ' This label is set even when the start above threw. BackgroundWorker2 has no such
+            ' This label is set even when the start above threw. The local worker has no such
             ' label.
             _backup2Various2Progress.Text = StringResolver.ResolveString(-896950122)
         End If

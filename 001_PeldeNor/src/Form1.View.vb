@@ -5,11 +5,7 @@ Partial Public Class Form1
 
     Friend WithEvents abbrechen_button As System.Windows.Forms.Button
     Friend WithEvents aktoy As System.Windows.Forms.Label
-    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
-    Friend WithEvents BackgroundWorker2 As System.ComponentModel.BackgroundWorker
-    Friend WithEvents BackgroundWorker3 As System.ComponentModel.BackgroundWorker
     Friend WithEvents BackgroundWorker4 As System.ComponentModel.BackgroundWorker
-    Friend WithEvents BackgroundWorker9 As System.ComponentModel.BackgroundWorker
     Friend WithEvents backu As System.Windows.Forms.Label
     Friend WithEvents Backup_FTP As System.Windows.Forms.CheckBox
     Friend WithEvents Backup_GITDUMP As System.Windows.Forms.CheckBox
@@ -19,21 +15,14 @@ Partial Public Class Form1
     Friend WithEvents backupAbbrechBtn As System.Windows.Forms.Button
     Friend WithEvents BackupArt As System.Windows.Forms.CheckBox
     Friend WithEvents BackupBeenden As System.Windows.Forms.Button
-    Friend WithEvents backupBGWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents BackupIDLEToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BackupNeuAutom As System.Windows.Forms.CheckBox
-    Friend WithEvents backuponline_freitag1 As System.Windows.Forms.Label
-    Friend WithEvents backuponline_mittwoch1 As System.Windows.Forms.Label
-    Friend WithEvents backuponlineworker As System.ComponentModel.BackgroundWorker
     Friend WithEvents BackupProgressBar As System.Windows.Forms.ProgressBar
     Friend WithEvents BackupStarten As System.Windows.Forms.Button
     Friend WithEvents beenden_button2 As System.Windows.Forms.Button
-    Friend WithEvents bgWorker_Translation As System.ComponentModel.BackgroundWorker
-    Friend WithEvents bildausschluss_worker As System.ComponentModel.BackgroundWorker
     Friend WithEvents BreiteOni As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button15 As System.Windows.Forms.Button
-    Friend WithEvents Button29 As System.Windows.Forms.Button
     Friend WithEvents Button58 As System.Windows.Forms.Button
     Friend WithEvents Button_Start_Backup As System.Windows.Forms.Button
     Friend WithEvents ButtonBackupstartenProfile As System.Windows.Forms.Button
@@ -42,7 +31,6 @@ Partial Public Class Form1
     Friend WithEvents bwFolderBackup As System.ComponentModel.BackgroundWorker
     Friend WithEvents bwFolderFileBackup As System.ComponentModel.BackgroundWorker
     Friend WithEvents bwFTPBackup As System.ComponentModel.BackgroundWorker
-    Friend WithEvents bwLocalBackup As System.ComponentModel.BackgroundWorker
     Friend WithEvents bwMYSQLDump As System.ComponentModel.BackgroundWorker
     Friend WithEvents CaptionLabel22 As System.Windows.Forms.Label
     Friend WithEvents CaptionLabel23 As System.Windows.Forms.Label
@@ -51,10 +39,7 @@ Partial Public Class Form1
     Friend WithEvents cb_Größe As System.Windows.Forms.CheckBox
     Friend WithEvents cbxInitialisiere As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox10 As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox11 As System.Windows.Forms.CheckBox
-    Friend WithEvents CheckBox12 As System.Windows.Forms.CheckBox
-    Friend WithEvents Checkbox2 As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox28 As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox4 As System.Windows.Forms.CheckBox
@@ -74,7 +59,6 @@ Partial Public Class Form1
     Friend WithEvents chkGlobalmaxProgressinTitle As System.Windows.Forms.CheckBox
     Friend WithEvents chkGlobalmaxShowControlls As System.Windows.Forms.CheckBox
     Friend WithEvents chkPpropertiesDifferentsourcetargets As System.Windows.Forms.CheckBox
-    Friend WithEvents CloudBackupWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBox5 As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBox6 As System.Windows.Forms.ComboBox
@@ -89,8 +73,6 @@ Partial Public Class Form1
     Friend WithEvents encbutton As System.Windows.Forms.CheckBox
     Friend WithEvents EnglischToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents exchange_checkbox As System.Windows.Forms.CheckBox
-    Friend WithEvents FileListBox As System.Windows.Forms.ListBox
-    Friend WithEvents FilterListe As System.Windows.Forms.ListBox
     Friend WithEvents firstbackupcomplete As System.Windows.Forms.Label
     Friend WithEvents Form1BackupZahl As System.Windows.Forms.Label
     Friend WithEvents FS_verschlüsseln As System.ComponentModel.BackgroundWorker
@@ -99,7 +81,6 @@ Partial Public Class Form1
     Friend WithEvents FTPBackupUpload As System.ComponentModel.BackgroundWorker
     Friend WithEvents FTPUploadBytesErstregler As System.Windows.Forms.Label
     Friend WithEvents GermanToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents gswork1 As System.ComponentModel.BackgroundWorker
     Friend WithEvents IntegrityChecker As System.Windows.Forms.Timer
     Friend WithEvents job_liste As System.Windows.Forms.ListBox
     Friend WithEvents JobStateLabel As System.Windows.Forms.Label
@@ -116,7 +97,6 @@ Partial Public Class Form1
     Friend WithEvents Label81 As System.Windows.Forms.Label
     Friend WithEvents Label88 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents Label93 As System.Windows.Forms.Label
     Friend WithEvents Label_Status As System.Windows.Forms.Label
     Friend WithEvents Label_Translation_Sourcedrive As System.Windows.Forms.Label
     Friend WithEvents labelBackupRunning As System.Windows.Forms.Label
@@ -126,7 +106,6 @@ Partial Public Class Form1
     Friend WithEvents ListView1 As System.Windows.Forms.ListBox
     Friend WithEvents LoadingIndicator As ProgressControls.Controls.CircularProgress
     Friend WithEvents LogAusgabe As System.Windows.Forms.TextBox
-    Friend WithEvents LoginWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents lsv_exclude As System.Windows.Forms.ListBox
     Friend WithEvents lvdirnames As System.Windows.Forms.ListBox
     Friend WithEvents lvwJobs As System.Windows.Forms.ListView
@@ -148,7 +127,6 @@ Partial Public Class Form1
     Friend WithEvents NumericUpDown13 As System.Windows.Forms.NumericUpDown
     Friend WithEvents omw_nachrichten As System.Windows.Forms.Timer
     Friend WithEvents outlook_checkbox As System.Windows.Forms.CheckBox
-    Friend WithEvents ParallelWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
     Friend WithEvents ServerCE As System.Windows.Forms.Label
@@ -178,7 +156,6 @@ Partial Public Class Form1
     Friend WithEvents TextBox19 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
-    Friend WithEvents travelcounter As System.Windows.Forms.ProgressBar
     Friend WithEvents tsmGlobalmaxCustom1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmGlobalmaxCustom2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmGlobalmaxOnDemand As System.Windows.Forms.ToolStripMenuItem
@@ -195,7 +172,6 @@ Partial Public Class Form1
     Friend WithEvents txtout As System.Windows.Forms.TextBox
     Friend WithEvents txtreport As System.Windows.Forms.TextBox
     Friend WithEvents txtSystemout As System.Windows.Forms.TextBox
-    Friend WithEvents UploadWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents UseServer As System.Windows.Forms.Label
     Friend WithEvents value_tsmGlobalmaxWithin14Days As System.Windows.Forms.TextBox
     Friend WithEvents watcher As System.IO.FileSystemWatcher
@@ -456,11 +432,7 @@ Partial Public Class Form1
         Me._mainWorker = New System.ComponentModel.BackgroundWorker()
         Me.abbrechen_button = New System.Windows.Forms.Button()
         Me.aktoy = New System.Windows.Forms.Label()
-        Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
-        Me.BackgroundWorker2 = New System.ComponentModel.BackgroundWorker()
-        Me.BackgroundWorker3 = New System.ComponentModel.BackgroundWorker()
         Me.BackgroundWorker4 = New System.ComponentModel.BackgroundWorker()
-        Me.BackgroundWorker9 = New System.ComponentModel.BackgroundWorker()
         Me.backu = New System.Windows.Forms.Label()
         Me.Backup_FTP = New System.Windows.Forms.CheckBox()
         Me.Backup_GITDUMP = New System.Windows.Forms.CheckBox()
@@ -470,21 +442,14 @@ Partial Public Class Form1
         Me.backupAbbrechBtn = New System.Windows.Forms.Button()
         Me.BackupArt = New System.Windows.Forms.CheckBox()
         Me.BackupBeenden = New System.Windows.Forms.Button()
-        Me.backupBGWorker = New System.ComponentModel.BackgroundWorker()
         Me.BackupIDLEToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BackupNeuAutom = New System.Windows.Forms.CheckBox()
-        Me.backuponline_freitag1 = New System.Windows.Forms.Label()
-        Me.backuponline_mittwoch1 = New System.Windows.Forms.Label()
-        Me.backuponlineworker = New System.ComponentModel.BackgroundWorker()
         Me.BackupProgressBar = New System.Windows.Forms.ProgressBar()
         Me.BackupStarten = New System.Windows.Forms.Button()
         Me.beenden_button2 = New System.Windows.Forms.Button()
-        Me.bgWorker_Translation = New System.ComponentModel.BackgroundWorker()
-        Me.bildausschluss_worker = New System.ComponentModel.BackgroundWorker()
         Me.BreiteOni = New System.Windows.Forms.Label()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button15 = New System.Windows.Forms.Button()
-        Me.Button29 = New System.Windows.Forms.Button()
         Me.Button58 = New System.Windows.Forms.Button()
         Me.Button_Start_Backup = New System.Windows.Forms.Button()
         Me.ButtonBackupstartenProfile = New System.Windows.Forms.Button()
@@ -493,7 +458,6 @@ Partial Public Class Form1
         Me.bwFolderBackup = New System.ComponentModel.BackgroundWorker()
         Me.bwFolderFileBackup = New System.ComponentModel.BackgroundWorker()
         Me.bwFTPBackup = New System.ComponentModel.BackgroundWorker()
-        Me.bwLocalBackup = New System.ComponentModel.BackgroundWorker()
         Me.bwMYSQLDump = New System.ComponentModel.BackgroundWorker()
         Me.CaptionLabel22 = New System.Windows.Forms.Label()
         Me.CaptionLabel23 = New System.Windows.Forms.Label()
@@ -502,10 +466,7 @@ Partial Public Class Form1
         Me.cb_Größe = New System.Windows.Forms.CheckBox()
         Me.cbxInitialisiere = New System.Windows.Forms.CheckBox()
         Me.CheckBox1 = New System.Windows.Forms.CheckBox()
-        Me.CheckBox10 = New System.Windows.Forms.CheckBox()
         Me.CheckBox11 = New System.Windows.Forms.CheckBox()
-        Me.CheckBox12 = New System.Windows.Forms.CheckBox()
-        Me.Checkbox2 = New System.Windows.Forms.CheckBox()
         Me.CheckBox28 = New System.Windows.Forms.CheckBox()
         Me.CheckBox3 = New System.Windows.Forms.CheckBox()
         Me.CheckBox4 = New System.Windows.Forms.CheckBox()
@@ -525,7 +486,6 @@ Partial Public Class Form1
         Me.chkGlobalmaxProgressinTitle = New System.Windows.Forms.CheckBox()
         Me.chkGlobalmaxShowControlls = New System.Windows.Forms.CheckBox()
         Me.chkPpropertiesDifferentsourcetargets = New System.Windows.Forms.CheckBox()
-        Me.CloudBackupWorker = New System.ComponentModel.BackgroundWorker()
         Me.ComboBox1 = New System.Windows.Forms.ComboBox()
         Me.ComboBox5 = New System.Windows.Forms.ComboBox()
         Me.ComboBox6 = New System.Windows.Forms.ComboBox()
@@ -540,8 +500,6 @@ Partial Public Class Form1
         Me.encbutton = New System.Windows.Forms.CheckBox()
         Me.EnglischToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.exchange_checkbox = New System.Windows.Forms.CheckBox()
-        Me.FileListBox = New System.Windows.Forms.ListBox()
-        Me.FilterListe = New System.Windows.Forms.ListBox()
         Me.firstbackupcomplete = New System.Windows.Forms.Label()
         Me.Form1BackupZahl = New System.Windows.Forms.Label()
         Me.FS_verschlüsseln = New System.ComponentModel.BackgroundWorker()
@@ -550,7 +508,6 @@ Partial Public Class Form1
         Me.FTPBackupUpload = New System.ComponentModel.BackgroundWorker()
         Me.FTPUploadBytesErstregler = New System.Windows.Forms.Label()
         Me.GermanToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.gswork1 = New System.ComponentModel.BackgroundWorker()
         Me.IntegrityChecker = New System.Windows.Forms.Timer(Me._components)
         Me.job_liste = New System.Windows.Forms.ListBox()
         Me.JobStateLabel = New System.Windows.Forms.Label()
@@ -567,7 +524,6 @@ Partial Public Class Form1
         Me.Label81 = New System.Windows.Forms.Label()
         Me.Label88 = New System.Windows.Forms.Label()
         Me.Label9 = New System.Windows.Forms.Label()
-        Me.Label93 = New System.Windows.Forms.Label()
         Me.Label_Status = New System.Windows.Forms.Label()
         Me.Label_Translation_Sourcedrive = New System.Windows.Forms.Label()
         Me.labelBackupRunning = New System.Windows.Forms.Label()
@@ -577,7 +533,6 @@ Partial Public Class Form1
         Me.ListView1 = New System.Windows.Forms.ListBox()
         Me.LoadingIndicator = New ProgressControls.Controls.CircularProgress()
         Me.LogAusgabe = New System.Windows.Forms.TextBox()
-        Me.LoginWorker = New System.ComponentModel.BackgroundWorker()
         Me.lsv_exclude = New System.Windows.Forms.ListBox()
         Me.lvdirnames = New System.Windows.Forms.ListBox()
         Me.lvwJobs = New System.Windows.Forms.ListView()
@@ -599,7 +554,6 @@ Partial Public Class Form1
         Me.NumericUpDown13 = New System.Windows.Forms.NumericUpDown()
         Me.omw_nachrichten = New System.Windows.Forms.Timer(Me._components)
         Me.outlook_checkbox = New System.Windows.Forms.CheckBox()
-        Me.ParallelWorker = New System.ComponentModel.BackgroundWorker()
         Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
         Me.RichTextBox1 = New System.Windows.Forms.RichTextBox()
         Me.ServerCE = New System.Windows.Forms.Label()
@@ -629,7 +583,6 @@ Partial Public Class Form1
         Me.TextBox19 = New System.Windows.Forms.TextBox()
         Me.TextBox2 = New System.Windows.Forms.TextBox()
         Me.TextBox7 = New System.Windows.Forms.TextBox()
-        Me.travelcounter = New System.Windows.Forms.ProgressBar()
         Me.tsmGlobalmaxCustom1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmGlobalmaxCustom2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmGlobalmaxOnDemand = New System.Windows.Forms.ToolStripMenuItem()
@@ -646,7 +599,6 @@ Partial Public Class Form1
         Me.txtout = New System.Windows.Forms.TextBox()
         Me.txtreport = New System.Windows.Forms.TextBox()
         Me.txtSystemout = New System.Windows.Forms.TextBox()
-        Me.UploadWorker = New System.ComponentModel.BackgroundWorker()
         Me.UseServer = New System.Windows.Forms.Label()
         Me.value_tsmGlobalmaxWithin14Days = New System.Windows.Forms.TextBox()
         Me.watcher = New System.IO.FileSystemWatcher()
@@ -692,33 +644,19 @@ Partial Public Class Form1
         Me._components.Add(Me._backup2Various2Worker)
         Me._components.Add(Me._backup2OwnWorker)
         Me._components.Add(Me._mainWorker)
-        Me._components.Add(Me.BackgroundWorker1)
-        Me._components.Add(Me.BackgroundWorker2)
-        Me._components.Add(Me.BackgroundWorker3)
         Me._components.Add(Me.BackgroundWorker4)
-        Me._components.Add(Me.BackgroundWorker9)
         Me._components.Add(Me.Backup_VerschlüsselnBW)
-        Me._components.Add(Me.backupBGWorker)
-        Me._components.Add(Me.backuponlineworker)
-        Me._components.Add(Me.bgWorker_Translation)
-        Me._components.Add(Me.bildausschluss_worker)
         Me._components.Add(Me.bw)
         Me._components.Add(Me.bwFolderBackup)
         Me._components.Add(Me.bwFolderFileBackup)
         Me._components.Add(Me.bwFTPBackup)
-        Me._components.Add(Me.bwLocalBackup)
         Me._components.Add(Me.bwMYSQLDump)
-        Me._components.Add(Me.CloudBackupWorker)
         Me._components.Add(Me.FS_verschlüsseln)
         Me._components.Add(Me.FStoME_BW)
         Me._components.Add(Me.FTPBackupUpload)
-        Me._components.Add(Me.gswork1)
-        Me._components.Add(Me.LoginWorker)
         Me._components.Add(Me.MaxdbWorker)
         Me._components.Add(Me.MssqlWorker)
         Me._components.Add(Me.MysqlWorker)
-        Me._components.Add(Me.ParallelWorker)
-        Me._components.Add(Me.UploadWorker)
         Me._components.Add(Me.watcher)
         Me._worker1.WorkerReportsProgress = True
         Me._worker1.WorkerSupportsCancellation = True
@@ -786,26 +724,10 @@ Partial Public Class Form1
         Me._backup2OwnWorker.WorkerSupportsCancellation = True
         Me._mainWorker.WorkerReportsProgress = True
         Me._mainWorker.WorkerSupportsCancellation = True
-        Me.BackgroundWorker1.WorkerReportsProgress = True
-        Me.BackgroundWorker1.WorkerSupportsCancellation = True
-        Me.BackgroundWorker2.WorkerReportsProgress = True
-        Me.BackgroundWorker2.WorkerSupportsCancellation = True
-        Me.BackgroundWorker3.WorkerReportsProgress = True
-        Me.BackgroundWorker3.WorkerSupportsCancellation = True
         Me.BackgroundWorker4.WorkerReportsProgress = True
         Me.BackgroundWorker4.WorkerSupportsCancellation = True
-        Me.BackgroundWorker9.WorkerReportsProgress = True
-        Me.BackgroundWorker9.WorkerSupportsCancellation = True
         Me.Backup_VerschlüsselnBW.WorkerReportsProgress = True
         Me.Backup_VerschlüsselnBW.WorkerSupportsCancellation = True
-        Me.backupBGWorker.WorkerReportsProgress = True
-        Me.backupBGWorker.WorkerSupportsCancellation = True
-        Me.backuponlineworker.WorkerReportsProgress = True
-        Me.backuponlineworker.WorkerSupportsCancellation = True
-        Me.bgWorker_Translation.WorkerReportsProgress = True
-        Me.bgWorker_Translation.WorkerSupportsCancellation = True
-        Me.bildausschluss_worker.WorkerReportsProgress = True
-        Me.bildausschluss_worker.WorkerSupportsCancellation = True
         Me.bw.WorkerReportsProgress = True
         Me.bw.WorkerSupportsCancellation = True
         Me.bwFolderBackup.WorkerReportsProgress = True
@@ -814,32 +736,20 @@ Partial Public Class Form1
         Me.bwFolderFileBackup.WorkerSupportsCancellation = True
         Me.bwFTPBackup.WorkerReportsProgress = True
         Me.bwFTPBackup.WorkerSupportsCancellation = True
-        Me.bwLocalBackup.WorkerReportsProgress = True
-        Me.bwLocalBackup.WorkerSupportsCancellation = True
         Me.bwMYSQLDump.WorkerReportsProgress = True
         Me.bwMYSQLDump.WorkerSupportsCancellation = True
-        Me.CloudBackupWorker.WorkerReportsProgress = True
-        Me.CloudBackupWorker.WorkerSupportsCancellation = True
         Me.FS_verschlüsseln.WorkerReportsProgress = True
         Me.FS_verschlüsseln.WorkerSupportsCancellation = True
         Me.FStoME_BW.WorkerReportsProgress = True
         Me.FStoME_BW.WorkerSupportsCancellation = True
         Me.FTPBackupUpload.WorkerReportsProgress = True
         Me.FTPBackupUpload.WorkerSupportsCancellation = True
-        Me.gswork1.WorkerReportsProgress = True
-        Me.gswork1.WorkerSupportsCancellation = True
-        Me.LoginWorker.WorkerReportsProgress = True
-        Me.LoginWorker.WorkerSupportsCancellation = True
         Me.MaxdbWorker.WorkerReportsProgress = True
         Me.MaxdbWorker.WorkerSupportsCancellation = True
         Me.MssqlWorker.WorkerReportsProgress = True
         Me.MssqlWorker.WorkerSupportsCancellation = True
         Me.MysqlWorker.WorkerReportsProgress = True
         Me.MysqlWorker.WorkerSupportsCancellation = True
-        Me.ParallelWorker.WorkerReportsProgress = True
-        Me.ParallelWorker.WorkerSupportsCancellation = True
-        Me.UploadWorker.WorkerReportsProgress = True
-        Me.UploadWorker.WorkerSupportsCancellation = True
         Me._trayIcon.Icon = System.Drawing.SystemIcons.Application
         Me._trayIcon.ContextMenuStrip = Me._trayContextMenu
         Me._trayIcon.Visible = True
@@ -1577,16 +1487,6 @@ Partial Public Class Form1
         Me.BackupNeuAutom.Name = "BackupNeuAutom"
         Me.BackupNeuAutom.Location = New System.Drawing.Point(166, 1452)
         Me.BackupNeuAutom.Size = New System.Drawing.Size(150, 24)
-        Me.backuponline_freitag1.Name = "backuponline_freitag1"
-        Me.backuponline_freitag1.Location = New System.Drawing.Point(322, 1452)
-        Me.backuponline_freitag1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.backuponline_freitag1.AutoSize = False
-        Me.backuponline_freitag1.Size = New System.Drawing.Size(150, 24)
-        Me.backuponline_mittwoch1.Name = "backuponline_mittwoch1"
-        Me.backuponline_mittwoch1.Location = New System.Drawing.Point(478, 1452)
-        Me.backuponline_mittwoch1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.backuponline_mittwoch1.AutoSize = False
-        Me.backuponline_mittwoch1.Size = New System.Drawing.Size(150, 24)
         Me.BackupProgressBar.Name = "BackupProgressBar"
         Me.BackupProgressBar.Location = New System.Drawing.Point(634, 1452)
         Me.BackupProgressBar.Size = New System.Drawing.Size(150, 24)
@@ -1607,9 +1507,6 @@ Partial Public Class Form1
         Me.Button15.Name = "Button15"
         Me.Button15.Location = New System.Drawing.Point(322, 1482)
         Me.Button15.Size = New System.Drawing.Size(150, 24)
-        Me.Button29.Name = "Button29"
-        Me.Button29.Location = New System.Drawing.Point(478, 1482)
-        Me.Button29.Size = New System.Drawing.Size(150, 24)
         Me.Button58.Name = "Button58"
         Me.Button58.Location = New System.Drawing.Point(634, 1482)
         Me.Button58.Size = New System.Drawing.Size(150, 24)
@@ -1647,18 +1544,9 @@ Partial Public Class Form1
         Me.CheckBox1.Name = "CheckBox1"
         Me.CheckBox1.Location = New System.Drawing.Point(10, 1542)
         Me.CheckBox1.Size = New System.Drawing.Size(150, 24)
-        Me.CheckBox10.Name = "CheckBox10"
-        Me.CheckBox10.Location = New System.Drawing.Point(166, 1542)
-        Me.CheckBox10.Size = New System.Drawing.Size(150, 24)
         Me.CheckBox11.Name = "CheckBox11"
         Me.CheckBox11.Location = New System.Drawing.Point(322, 1542)
         Me.CheckBox11.Size = New System.Drawing.Size(150, 24)
-        Me.CheckBox12.Name = "CheckBox12"
-        Me.CheckBox12.Location = New System.Drawing.Point(478, 1542)
-        Me.CheckBox12.Size = New System.Drawing.Size(150, 24)
-        Me.Checkbox2.Name = "Checkbox2"
-        Me.Checkbox2.Location = New System.Drawing.Point(634, 1542)
-        Me.Checkbox2.Size = New System.Drawing.Size(150, 24)
         Me.CheckBox28.Name = "CheckBox28"
         Me.CheckBox28.Location = New System.Drawing.Point(790, 1542)
         Me.CheckBox28.Size = New System.Drawing.Size(150, 24)
@@ -1757,12 +1645,6 @@ Partial Public Class Form1
         Me.exchange_checkbox.Name = "exchange_checkbox"
         Me.exchange_checkbox.Location = New System.Drawing.Point(166, 1692)
         Me.exchange_checkbox.Size = New System.Drawing.Size(150, 24)
-        Me.FileListBox.Name = "FileListBox"
-        Me.FileListBox.Location = New System.Drawing.Point(322, 1692)
-        Me.FileListBox.Size = New System.Drawing.Size(150, 70)
-        Me.FilterListe.Name = "FilterListe"
-        Me.FilterListe.Location = New System.Drawing.Point(478, 1692)
-        Me.FilterListe.Size = New System.Drawing.Size(150, 70)
         Me.firstbackupcomplete.Name = "firstbackupcomplete"
         Me.firstbackupcomplete.Location = New System.Drawing.Point(634, 1692)
         Me.firstbackupcomplete.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
@@ -1851,11 +1733,6 @@ Partial Public Class Form1
         Me.Label9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Label9.AutoSize = False
         Me.Label9.Size = New System.Drawing.Size(150, 24)
-        Me.Label93.Name = "Label93"
-        Me.Label93.Location = New System.Drawing.Point(166, 1874)
-        Me.Label93.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Label93.AutoSize = False
-        Me.Label93.Size = New System.Drawing.Size(150, 24)
         Me.Label_Status.Name = "Label_Status"
         Me.Label_Status.Location = New System.Drawing.Point(322, 1874)
         Me.Label_Status.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
@@ -2046,9 +1923,6 @@ Partial Public Class Form1
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Location = New System.Drawing.Point(478, 2222)
         Me.TextBox7.Size = New System.Drawing.Size(150, 24)
-        Me.travelcounter.Name = "travelcounter"
-        Me.travelcounter.Location = New System.Drawing.Point(634, 2222)
-        Me.travelcounter.Size = New System.Drawing.Size(150, 24)
         Me.txt2Additional_Maindir.Name = "txt2Additional_Maindir"
         Me.txt2Additional_Maindir.Location = New System.Drawing.Point(790, 2222)
         Me.txt2Additional_Maindir.Size = New System.Drawing.Size(150, 24)
@@ -2106,7 +1980,7 @@ Partial Public Class Form1
         Me.BdsNachricht.Location = New System.Drawing.Point(166, 2358)
         Me.BdsNachricht.Size = New System.Drawing.Size(150, 70)
         Me.Controls.Add(Me._mainMenu)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.BdsNachricht, Me.TextBox3, Me.TextBox17, Me.TextBox18, Me.RichTextBox4, Me.logtext, Me._headerLabel, Me._startButton, Me._pathTextBox, Me._pathLabel, Me._sourceListBox, Me._sizeLabel, Me._ftpCheckBox, Me._localCheckBox, Me._targetGroupBox, Me._scheduleLabel, Me._fileLabel, Me._progressBar, Me._workerLabel, Me._action2Button, Me._ftpListBox, Me._action4Button, Me._bufferLabel, Me._localListBox, Me._action3Button, Me._abortLabel, Me._elapsedLabel, Me._localLabel, Me._incrementalLabel, Me._progressBar2, Me._sleepLabel, Me._dropboxCheckBox, Me._progressBar3, Me._dropboxInfoLabel, Me._dropboxLabel, Me._action5Button, Me._dropboxWorkerLabel, Me._ftpWorkerLabel, Me._localWorkerLabel, Me._dropboxListBox, Me._dropboxBufferLabel, Me._ftpBufferLabel, Me._ftpInfoLabel, Me._compressionSizeLabel, Me._action10Button, Me._ftpProgress, Me._localProgress, Me._dropboxProgress, Me._backup2GroupBox, Me._backup2Progress, Me._backup2TimeLabel, Me._backup2TitleLabel, Me._backup2SubtitleLabel, Me._backup2TargetLabel, Me._backup2PathLabel, Me._backup2DropboxProgress, Me._backup2FtpProgress, Me._backup2FtpListBox, Me._backup2DropboxListBox, Me._mediaLabel, Me._usbLabel, Me._backup3ListBox, Me._mainProgress, Me._mainStatusLabel, Me._scheduleTitleLabel, Me._pathInfoLabel, Me._sonLabel, Me._samLabel, Me._freLabel, Me._donLabel, Me._mitLabel, Me._dieLabel, Me._monLabel, Me._backup3IncrementalLabel, Me._cloudmeCheckBox, Me._progressBar4, Me._cloudmeInfoLabel, Me._cloudmeLabel, Me._cloudmeProgress, Me._cloudmeListBox, Me._cloudmeWorkerLabel, Me._cloudmeBufferLabel, Me._backup2CloudmeProgress, Me._backup2CloudmeListBox, Me._progressBar5, Me._progressInfoLabel, Me._tonlineLabel, Me._backup2TonlineProgress, Me._tonlineProgress, Me._tonlineCheckBox, Me._tonlineListBox, Me._tonlineWorkerLabel, Me._tonlineBufferLabel, Me._backup2TonlineListBox, Me._logoPictureBox, Me._progressBar6, Me._versionLabel, Me._progressBar7, Me._statusInfoLabel, Me._progressBar8, Me._speedLabel, Me._progressBar9, Me._remainingLabel, Me._progressBar10, Me._totalLabel, Me._stratoProgress, Me._eundeProgress, Me._various1Progress, Me._various2Progress, Me._ownProgress, Me._stratoLogoPictureBox, Me._stratoCheckBox, Me._stratoListBox, Me._stratoLabel, Me._stratoWorkerLabel, Me._stratoBufferLabel, Me._backup2StratoProgress, Me._backup2StratoListBox, Me._eundeLabel, Me._ownCheckBox, Me._various2CheckBox, Me._various1CheckBox, Me._eundeCheckBox, Me._various1ListBox, Me._various2ListBox, Me._various2Label, Me._various1Label, Me._ownLabel, Me._ownListBox, Me._eundeListBox, Me._backup2OwnProgress, Me._backup2Various2Progress, Me._backup2Various1Progress, Me._backup2EundeProgress, Me._backup2EundeListBox, Me._eundeWorkerLabel, Me._eundeBufferLabel, Me._various1WorkerLabel, Me._various2WorkerLabel, Me._various2BufferLabel, Me._various1BufferLabel, Me._ownWorkerLabel, Me._ownBufferLabel, Me._backup2Various1ListBox, Me._backup2Various2ListBox, Me._backup2OwnListBox, Me._adLabel, Me._adPictureBox1, Me._adPictureBox2, Me._adPictureBox3, Me._adPictureBox4, Me._adLinkLabel, Me._adTextLabel, Me._adButton, Me._adPictureBox5, Me._adPictureBox6, Me._adCheckBox2, Me._adCheckBox1, Me._adPictureBox7, Me._adGroupBox, Me._adInfoLabel, Me._adFooterLabel, Me.abbrechen_button, Me.aktoy, Me.backu, Me.Backup_FTP, Me.Backup_GITDUMP, Me.Backup_Lokal, Me.Backup_SVNDUMP, Me.backupAbbrechBtn, Me.BackupArt, Me.BackupBeenden, Me.BackupNeuAutom, Me.backuponline_freitag1, Me.backuponline_mittwoch1, Me.BackupProgressBar, Me.BackupStarten, Me.beenden_button2, Me.BreiteOni, Me.Button1, Me.Button15, Me.Button29, Me.Button58, Me.Button_Start_Backup, Me.ButtonBackupstartenProfile, Me.ButtonbackupstartenProgram, Me.CaptionLabel22, Me.CaptionLabel23, Me.cb_Datum, Me.cb_datum_VS, Me.cb_Größe, Me.cbxInitialisiere, Me.CheckBox1, Me.CheckBox10, Me.CheckBox11, Me.CheckBox12, Me.Checkbox2, Me.CheckBox28, Me.CheckBox3, Me.CheckBox4, Me.CheckBox5, Me.CheckBox7, Me.CheckBox_Full_Backup_at_Sync_End, Me.chk2Do_Backup_Additional_dir, Me.Chkbxencrypt, Me.Chkbxgenerell1000, Me.chkDoBackupGlobalMaxOnDemand, Me.chkDoBackupGlobalmaxOthers, Me.chkDoBackupGlobalMaxWithin14Days, Me.chkdobackupinfinite, Me.chkGlobalmaxBevorteststarts, Me.chkGlobalmaxConsoleOutput, Me.chkGlobalmaxDoDebug, Me.chkGlobalmaxProgressinTitle, Me.chkGlobalmaxShowControlls, Me.chkPpropertiesDifferentsourcetargets, Me.ComboBox1, Me.ComboBox5, Me.ComboBox6, Me.ComboBox8, Me.ComboZeiten, Me.CopyStatusLabel, Me.CountTextBox, Me.DateiNeukomprimieren, Me.DobackupOwnCustom1, Me.DobackupOwnCustom2, Me.einstellungen_button2, Me.encbutton, Me.exchange_checkbox, Me.FileListBox, Me.FilterListe, Me.firstbackupcomplete, Me.Form1BackupZahl, Me.FTPUploadBytesErstregler, Me.job_liste, Me.JobStateLabel, Me.Label1, Me.Label17, Me.Label32, Me.Label36, Me.Label38, Me.Label46, Me.label5, Me.Label6, Me.Label60, Me.Label64, Me.Label81, Me.Label88, Me.Label9, Me.Label93, Me.Label_Status, Me.Label_Translation_Sourcedrive, Me.labelBackupRunning, Me.LB_Prozessanzeige, Me.LblStatus, Me.lblstatusGroesse, Me.ListView1, Me.LoadingIndicator, Me.LogAusgabe, Me.lsv_exclude, Me.lvdirnames, Me.lvwJobs, Me.MaschieneNotyIcon, Me.mastertimerlabel, Me.maxdb_checkbox, Me.ModeLabel, Me.mssql_checkbox, Me.myrealbackupthread, Me.mysql_checkbox, Me.MySQL_Dump, Me.NextFileCheckBox, Me.nudcompress, Me.number_serverbackupversion, Me.NumericUpDown1, Me.NumericUpDown13, Me.outlook_checkbox, Me.ProgressBar1, Me.RichTextBox1, Me.ServerCE, Me.Shut_Down_Actions, Me.StatusLabel, Me.Std_Progressbarcount_var, Me.StopSignalLabel, Me.StopStateLabel, Me.StopStatusLabel, Me.TabControl1, Me.tbx0, Me.Text12, Me.Text15, Me.Text23, Me.Text3, Me.Text32, Me.Text41, Me.Text43, Me.Text51, Me.Text61, Me.TextBox1, Me.TextBox12, Me.TextBox13, Me.TextBox19, Me.TextBox2, Me.TextBox7, Me.travelcounter, Me.txt2Additional_Maindir, Me.txt2Standard_MainDir, Me.txtGlobalInfinite_MaxFilenumbers, Me.txtGlobalInfinite_MaxSizeforInfinite, Me.txtGlobalmaxOthersDays, Me.txtGlobalMaxOthersMaxfilenumbers, Me.txtGlobalOnDemand_maxFilenumbers, Me.txtout, Me.txtreport, Me.txtSystemout, Me.UseServer, Me.value_tsmGlobalmaxWithin14Days})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.BdsNachricht, Me.TextBox3, Me.TextBox17, Me.TextBox18, Me.RichTextBox4, Me.logtext, Me._headerLabel, Me._startButton, Me._pathTextBox, Me._pathLabel, Me._sourceListBox, Me._sizeLabel, Me._ftpCheckBox, Me._localCheckBox, Me._targetGroupBox, Me._scheduleLabel, Me._fileLabel, Me._progressBar, Me._workerLabel, Me._action2Button, Me._ftpListBox, Me._action4Button, Me._bufferLabel, Me._localListBox, Me._action3Button, Me._abortLabel, Me._elapsedLabel, Me._localLabel, Me._incrementalLabel, Me._progressBar2, Me._sleepLabel, Me._dropboxCheckBox, Me._progressBar3, Me._dropboxInfoLabel, Me._dropboxLabel, Me._action5Button, Me._dropboxWorkerLabel, Me._ftpWorkerLabel, Me._localWorkerLabel, Me._dropboxListBox, Me._dropboxBufferLabel, Me._ftpBufferLabel, Me._ftpInfoLabel, Me._compressionSizeLabel, Me._action10Button, Me._ftpProgress, Me._localProgress, Me._dropboxProgress, Me._backup2GroupBox, Me._backup2Progress, Me._backup2TimeLabel, Me._backup2TitleLabel, Me._backup2SubtitleLabel, Me._backup2TargetLabel, Me._backup2PathLabel, Me._backup2DropboxProgress, Me._backup2FtpProgress, Me._backup2FtpListBox, Me._backup2DropboxListBox, Me._mediaLabel, Me._usbLabel, Me._backup3ListBox, Me._mainProgress, Me._mainStatusLabel, Me._scheduleTitleLabel, Me._pathInfoLabel, Me._sonLabel, Me._samLabel, Me._freLabel, Me._donLabel, Me._mitLabel, Me._dieLabel, Me._monLabel, Me._backup3IncrementalLabel, Me._cloudmeCheckBox, Me._progressBar4, Me._cloudmeInfoLabel, Me._cloudmeLabel, Me._cloudmeProgress, Me._cloudmeListBox, Me._cloudmeWorkerLabel, Me._cloudmeBufferLabel, Me._backup2CloudmeProgress, Me._backup2CloudmeListBox, Me._progressBar5, Me._progressInfoLabel, Me._tonlineLabel, Me._backup2TonlineProgress, Me._tonlineProgress, Me._tonlineCheckBox, Me._tonlineListBox, Me._tonlineWorkerLabel, Me._tonlineBufferLabel, Me._backup2TonlineListBox, Me._logoPictureBox, Me._progressBar6, Me._versionLabel, Me._progressBar7, Me._statusInfoLabel, Me._progressBar8, Me._speedLabel, Me._progressBar9, Me._remainingLabel, Me._progressBar10, Me._totalLabel, Me._stratoProgress, Me._eundeProgress, Me._various1Progress, Me._various2Progress, Me._ownProgress, Me._stratoLogoPictureBox, Me._stratoCheckBox, Me._stratoListBox, Me._stratoLabel, Me._stratoWorkerLabel, Me._stratoBufferLabel, Me._backup2StratoProgress, Me._backup2StratoListBox, Me._eundeLabel, Me._ownCheckBox, Me._various2CheckBox, Me._various1CheckBox, Me._eundeCheckBox, Me._various1ListBox, Me._various2ListBox, Me._various2Label, Me._various1Label, Me._ownLabel, Me._ownListBox, Me._eundeListBox, Me._backup2OwnProgress, Me._backup2Various2Progress, Me._backup2Various1Progress, Me._backup2EundeProgress, Me._backup2EundeListBox, Me._eundeWorkerLabel, Me._eundeBufferLabel, Me._various1WorkerLabel, Me._various2WorkerLabel, Me._various2BufferLabel, Me._various1BufferLabel, Me._ownWorkerLabel, Me._ownBufferLabel, Me._backup2Various1ListBox, Me._backup2Various2ListBox, Me._backup2OwnListBox, Me._adLabel, Me._adPictureBox1, Me._adPictureBox2, Me._adPictureBox3, Me._adPictureBox4, Me._adLinkLabel, Me._adTextLabel, Me._adButton, Me._adPictureBox5, Me._adPictureBox6, Me._adCheckBox2, Me._adCheckBox1, Me._adPictureBox7, Me._adGroupBox, Me._adInfoLabel, Me._adFooterLabel, Me.abbrechen_button, Me.aktoy, Me.backu, Me.Backup_FTP, Me.Backup_GITDUMP, Me.Backup_Lokal, Me.Backup_SVNDUMP, Me.backupAbbrechBtn, Me.BackupArt, Me.BackupBeenden, Me.BackupNeuAutom, Me.BackupProgressBar, Me.BackupStarten, Me.beenden_button2, Me.BreiteOni, Me.Button1, Me.Button15, Me.Button58, Me.Button_Start_Backup, Me.ButtonBackupstartenProfile, Me.ButtonbackupstartenProgram, Me.CaptionLabel22, Me.CaptionLabel23, Me.cb_Datum, Me.cb_datum_VS, Me.cb_Größe, Me.cbxInitialisiere, Me.CheckBox1, Me.CheckBox11, Me.CheckBox28, Me.CheckBox3, Me.CheckBox4, Me.CheckBox5, Me.CheckBox7, Me.CheckBox_Full_Backup_at_Sync_End, Me.chk2Do_Backup_Additional_dir, Me.Chkbxencrypt, Me.Chkbxgenerell1000, Me.chkDoBackupGlobalMaxOnDemand, Me.chkDoBackupGlobalmaxOthers, Me.chkDoBackupGlobalMaxWithin14Days, Me.chkdobackupinfinite, Me.chkGlobalmaxBevorteststarts, Me.chkGlobalmaxConsoleOutput, Me.chkGlobalmaxDoDebug, Me.chkGlobalmaxProgressinTitle, Me.chkGlobalmaxShowControlls, Me.chkPpropertiesDifferentsourcetargets, Me.ComboBox1, Me.ComboBox5, Me.ComboBox6, Me.ComboBox8, Me.ComboZeiten, Me.CopyStatusLabel, Me.CountTextBox, Me.DateiNeukomprimieren, Me.DobackupOwnCustom1, Me.DobackupOwnCustom2, Me.einstellungen_button2, Me.encbutton, Me.exchange_checkbox, Me.firstbackupcomplete, Me.Form1BackupZahl, Me.FTPUploadBytesErstregler, Me.job_liste, Me.JobStateLabel, Me.Label1, Me.Label17, Me.Label32, Me.Label36, Me.Label38, Me.Label46, Me.label5, Me.Label6, Me.Label60, Me.Label64, Me.Label81, Me.Label88, Me.Label9, Me.Label_Status, Me.Label_Translation_Sourcedrive, Me.labelBackupRunning, Me.LB_Prozessanzeige, Me.LblStatus, Me.lblstatusGroesse, Me.ListView1, Me.LoadingIndicator, Me.LogAusgabe, Me.lsv_exclude, Me.lvdirnames, Me.lvwJobs, Me.MaschieneNotyIcon, Me.mastertimerlabel, Me.maxdb_checkbox, Me.ModeLabel, Me.mssql_checkbox, Me.myrealbackupthread, Me.mysql_checkbox, Me.MySQL_Dump, Me.NextFileCheckBox, Me.nudcompress, Me.number_serverbackupversion, Me.NumericUpDown1, Me.NumericUpDown13, Me.outlook_checkbox, Me.ProgressBar1, Me.RichTextBox1, Me.ServerCE, Me.Shut_Down_Actions, Me.StatusLabel, Me.Std_Progressbarcount_var, Me.StopSignalLabel, Me.StopStateLabel, Me.StopStatusLabel, Me.TabControl1, Me.tbx0, Me.Text12, Me.Text15, Me.Text23, Me.Text3, Me.Text32, Me.Text41, Me.Text43, Me.Text51, Me.Text61, Me.TextBox1, Me.TextBox12, Me.TextBox13, Me.TextBox19, Me.TextBox2, Me.TextBox7, Me.txt2Additional_Maindir, Me.txt2Standard_MainDir, Me.txtGlobalInfinite_MaxFilenumbers, Me.txtGlobalInfinite_MaxSizeforInfinite, Me.txtGlobalmaxOthersDays, Me.txtGlobalMaxOthersMaxfilenumbers, Me.txtGlobalOnDemand_maxFilenumbers, Me.txtout, Me.txtreport, Me.txtSystemout, Me.UseServer, Me.value_tsmGlobalmaxWithin14Days})
         Me.MainMenuStrip = Me._mainMenu
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(1240, 760)

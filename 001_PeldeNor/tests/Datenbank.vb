@@ -15,13 +15,14 @@ Public Module Datenbank
     End Sub
 
     ' Makes (or makes again) a database file from a schema shipped beside the program, as the README says.
-    Public Sub Schema(datei As String, schemaDatei As String)
+    Public Function Schema(datei As String, schemaDatei As String) As String
         For Each teil As String In {"", "-wal", "-shm"}
             File.Delete(datei & teil)
         Next
         File.WriteAllBytes(datei, New Byte() {})
         Sql(datei, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, schemaDatei)))
-    End Sub
+        Return datei
+    End Function
 
     ' Runs SQL on a database file; the values are its parameters @p0, @p1, ...
     Public Sub Sql(datei As String, befehl As String, ParamArray werte() As Object)

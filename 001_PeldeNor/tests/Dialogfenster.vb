@@ -1,25 +1,6 @@
-' What the tests of the options dialog, the wizards and the settings editors need besides Programm:
-' their databases made from the shipped schemas, and the windows they open (message boxes, the
+﻿' What the tests of the windows need besides Programm: the rows of their databases, and the windows they open (message boxes, the
 ' exception dialog, the folder browser) seen and answered as a user would.
 Public Module Dialogfenster
-
-    ' Makes the database file pfad anew from the shipped schema <schema> (the dialogs join the
-    ' program's BaseDirectory and their file names as the program does, so pfad is given whole).
-    Public Function NeueDatenbank(pfad As String, schema As String) As String
-        For Each teil As String In {"", "-wal", "-shm"}
-            File.Delete(pfad & teil)
-        Next
-        File.WriteAllBytes(pfad, New Byte() {})
-        SqlAus(pfad, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, schema)))
-        Return pfad
-    End Function
-
-    Public Sub SqlAus(pfad As String, sql As String)
-        Using verbindung As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & pfad)
-            verbindung.Open()
-            Call New System.Data.SqlServerCe.SqlCeCommand(sql, verbindung).ExecuteNonQuery()
-        End Using
-    End Sub
 
     ' The rows of a query, each as its columns' texts joined by "|".
     Public Function Zeilen(pfad As String, sql As String) As List(Of String)
@@ -43,12 +24,14 @@ Public Module Dialogfenster
         Return ergebnis
     End Function
 
-    ' Closes what an earlier test left open, so that each test opens its windows anew.
-    ' A closed window is gone from the program's default instances only once disposed.
+    ' Closes what a test left open, also what opens while another window closes, so that each test
+    ' opens its windows anew. A closed window is gone from the program's default instances only once disposed.
     Public Sub Aufraeumen()
-        Dim offen As List(Of Form) = Programm.Dialoge()
-        Programm.SchliesseDialoge()
-        Programm.Warte(Function() Programm.Dialoge().Count = 0 AndAlso offen.All(Function(f) f.IsDisposed OrElse f.Modal), 10)
+        Dim offen As New List(Of Form)
+        Programm.Warte(Function()
+                           offen.AddRange(Programm.SchliesseDialoge())
+                           Return Programm.Dialoge().Count = 0 AndAlso offen.All(Function(f) f.IsDisposed OrElse f.Modal)
+                       End Function, 20)
     End Sub
 
     ' Starts code on the window's thread without waiting for it, as a click does: a modal window it

@@ -1,4 +1,4 @@
-' The folder list of the main window's watcher part (Form1.6): its context menu adds a folder to
+﻿' The folder list of the main window's watcher part (Form1.6): its context menu adds a folder to
 ' OrdnerBackupTab, the list and the FileWatcher; the watcher's events (FileWatcherManager) mark the
 ' file's row in OrdnerTab. The watcher filters with a hidden text, so no change on disk reaches it
 ' here; the tests raise its FileSystemWatcher's events as the system raises them.
@@ -9,7 +9,13 @@ Public Class FileWatcherTests
     Public Sub New(programm As Programm)
         Me.programm = programm
         Aufraeumen()
-        SqlAus(Datenbank.Datei, "DELETE FROM OrdnerTab; DELETE FROM OrdnerBackupTab")
+        Sql(Datenbank.Datei, "DELETE FROM OrdnerTab; DELETE FROM OrdnerBackupTab")
+        ' The three categories the handlers mark, as their target check boxes set them.
+        programm.Auf(Sub(f)
+                         f.BackupDocuments = True
+                         f.BackupLogs = True
+                         f.BackupFiles = True
+                     End Sub)
     End Sub
 
     ' Adds the folder through the list's context menu and gives the watcher made for it.
@@ -61,7 +67,7 @@ Public Class FileWatcherTests
         Try
             Dim beobachter = Beobachte(ordner)
             Dim geaendert As String = Path.Combine(ordner, "a.txt"), geloescht As String = Path.Combine(ordner, "b.txt")
-            SqlAus(Datenbank.Datei, "INSERT INTO OrdnerTab (Ordner) VALUES ('" & geaendert & "'); INSERT INTO OrdnerTab (Ordner) VALUES ('" & geloescht & "')")
+            Sql(Datenbank.Datei, "INSERT INTO OrdnerTab (Ordner) VALUES ('" & geaendert & "'); INSERT INTO OrdnerTab (Ordner) VALUES ('" & geloescht & "')")
             Assert.Null(Melde(beobachter, "OnChanged", New FileSystemEventArgs(WatcherChangeTypes.Changed, ordner, "a.txt")))
             Assert.Null(Melde(beobachter, "OnDeleted", New FileSystemEventArgs(WatcherChangeTypes.Deleted, ordner, "b.txt")))
             Assert.Equal("ChangedTemp|ChangedTemp|ChangedTemp|ChangedTemp|3", Zeile(geaendert))
@@ -77,7 +83,7 @@ Public Class FileWatcherTests
         Try
             Dim beobachter = Beobachte(ordner)
             Dim neu As String = Path.Combine(ordner, "neu.txt")
-            SqlAus(Datenbank.Datei, "INSERT INTO OrdnerTab (Ordner) VALUES ('" & neu & "')")
+            Sql(Datenbank.Datei, "INSERT INTO OrdnerTab (Ordner) VALUES ('" & neu & "')")
             Dim fehler As Exception = Melde(beobachter, "OnRenamed", New RenamedEventArgs(WatcherChangeTypes.Renamed, ordner, "neu.txt", "alt.txt"))
             Assert.Equal("Renamed|Renamed|Renamed|Renamed|3", Zeile(neu))
             ' Its own bookkeeping then replaces a hidden text in the paths, which an empty text cannot be.

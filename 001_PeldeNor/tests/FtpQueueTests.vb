@@ -1,4 +1,4 @@
-' The FTP change queue (Form1.16 RunBackupWork on _ftpWorker, which StartPendingWorkers starts), the
+﻿' The FTP change queue (Form1.16 RunBackupWork on _ftpWorker, which StartPendingWorkers starts), the
 ' remote folder deletion it falls back on (Form1.10 PerformFtpBackup), and the scheduled FTP backup
 ' (Form1.24 RunBackup7 on _backup2FtpWorker, which CheckScheduledBackups starts).
 <Collection("Programm")>
@@ -82,18 +82,18 @@ Public Class FtpQueueTests
         Assert.Contains("USER 'backup' failed login.", server.Protokoll)
     End Sub
 
-    ' Its first read (settings) stops at a column named by a hidden text (or at the missing table) and
+    ' Its first read (settings) stops at a column named by a hidden text and
     ' leaves the connection open: the read of its FTP login from onlinebackup reports that, and the
     ' next query ends the job before the login.
     <Fact>
     Public Sub ScheduledBackupStopsAtItsHiddenSettingsColumnBeforeTheLogin()
         Sql(Datenbank.Datei, "INSERT INTO onlinebackup (ftphost, ftpusername, ftppw, ftpport, targetdir) VALUES (@p0, @p1, @p2, @p3, @p4)", "127.0.0.1", FtpServer.Benutzer, FtpServer.Kennwort, server.Port, "/backup")
         Sql(Datenbank.Datei, "INSERT INTO storagepath (path) VALUES (@p0)", quelle)
+        Sql(Datenbank.Datei, "INSERT INTO settings (encull7z, ftppw) VALUES (0, @p0)", FtpServer.Kennwort)
         Dim ende As Programm.Ende = programm.Lauf(Function(f) f._backup2FtpWorker)
         Dim meldungen As List(Of String) = ende.Meldungen
         Dim fehler As Exception = ende.Fehler
-        Assert.Equal(2, meldungen.Count)
-        Assert.Equal(fehler.Message, meldungen(1))
+        Assert.Equal({"Index was outside the bounds of the array.", fehler.Message}, meldungen)
         Assert.IsType(Of InvalidOperationException)(fehler)
         Assert.Equal("BackupBGWorkerBusy", programm.Auf(Function(f) f._ftpWorkerLabel.Text))
         Assert.Contains(meldungen(1), programm.Auf(Function(f) f.RichTextBox1.Text))

@@ -1,5 +1,5 @@
 ' Helpers of the main window's job tests: reach the window's role-named parts by name, raise the
-' events of its components as they raise them themselves, and read the message boxes the jobs show.
+' events of its components as they raise them themselves.
 Public Module Hauptfenster
     Private Const Alle As Reflection.BindingFlags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
@@ -35,29 +35,4 @@ Public Module Hauptfenster
         End While
         Return ausnahme
     End Function
-
-    ' The text of the open message box (Mono's MessageBoxForm keeps it in msgbox_text), after waiting for one.
-    Public Function Meldung(sekunden As Integer) As String
-        Dim text As String = Nothing
-        Programm.Warte(Function()
-                           For Each dialog As Form In Programm.Dialoge()
-                               Dim feld As Reflection.FieldInfo = dialog.GetType().GetField("msgbox_text", Alle)
-                               If feld IsNot Nothing Then text = CStr(feld.GetValue(dialog))
-                           Next
-                           Return text IsNot Nothing
-                       End Function, sekunden)
-        Return text
-    End Function
-
-    Public Function Offen(Of T As Form)(sekunden As Integer) As Boolean
-        Return Programm.Warte(Function() Programm.Dialoge().OfType(Of T)().Any(Function(d) d.Visible), sekunden)
-    End Function
-
-    ' Closes what the job opened, also what opens while another window closes.
-    Public Sub SchliesseAlles()
-        Programm.Warte(Function()
-                           Programm.SchliesseDialoge()
-                           Return Programm.Dialoge().Count = 0
-                       End Function, 20)
-    End Sub
 End Module

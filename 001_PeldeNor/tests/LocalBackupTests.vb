@@ -158,7 +158,7 @@ Public Class LocalBackupTests
         Assert.Equal("Inhalt von a.txt", File.ReadAllText(Path.Combine(gespiegelt, "a.txt")))
         Assert.False(File.Exists(Path.Combine(gespiegelt, "alt.txt")))
         Assert.Equal("umbenannt", File.ReadAllText(Path.Combine(gespiegelt, "neu.txt")))
-        Assert.Equal("1 Datei|3 ", String.Join("|", Lokal.Zeilen("SELECT ID, SourceMode FROM SourceListBackup ORDER BY ID", 2)))
+        Assert.Equal("1|Datei|3|", String.Join("|", Zeilen(Datenbank.Datei, "SELECT ID, SourceMode FROM SourceListBackup ORDER BY ID")))
     End Sub
 
     ' Unarmed (the check box off), the timer's sync stops itself and leaves the list as it is.
@@ -169,7 +169,7 @@ Public Class LocalBackupTests
         Sql(Datenbank.Datei, "INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (1, @p0, 'Datei')", Path.Combine(herkunft, "a.txt"))
         Synchronisiere(False)
         Assert.False(Directory.Exists(ziel))
-        Assert.Equal("1 Datei", String.Join("|", Lokal.Zeilen("SELECT ID, SourceMode FROM SourceListBackup", 2)))
+        Assert.Equal("1|Datei", String.Join("|", Zeilen(Datenbank.Datei, "SELECT ID, SourceMode FROM SourceListBackup")))
     End Sub
 
     ' The scheduled backup (started by the backup2 timer at the set time) stops at its first
@@ -202,20 +202,6 @@ Public Module Lokal
                                        Return (gestartet Is Nothing OrElse gestartet.IsCompleted) AndAlso Not programm.Auf(Function(f) worker(f).IsBusy)
                                    End Function, 60))
         Return gesehen.Count
-    End Function
-
-    ' The rows of a query, each as its values joined by blanks.
-    Public Function Zeilen(text As String, spalten As Integer) As List(Of String)
-        Dim ergebnis As New List(Of String)
-        Using verbindung As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & Datenbank.Datei)
-            verbindung.Open()
-            Dim leser As System.Data.SqlServerCe.SqlCeDataReader = New System.Data.SqlServerCe.SqlCeCommand(text, verbindung).ExecuteReader()
-            While leser.Read()
-                ergebnis.Add(String.Join(" ", Enumerable.Range(0, spalten).Select(Function(i) CStr(If(IsDBNull(leser(i)), "", leser(i))))))
-            End While
-            leser.Close()
-        End Using
-        Return ergebnis
     End Function
 
     Public Sub DateiWeg(datei As String)

@@ -22,7 +22,7 @@ Public Class MenueTests
     Public Sub ItemOpensItsWindow(name As String, fenster As Type)
         KlickeAuf(programm, name)
         Assert.True(Programm.Warte(Function() Programm.Dialoge().Any(Function(d) d.GetType() Is fenster AndAlso d.Visible), 15))
-        SchliesseAlles()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -39,14 +39,14 @@ Public Class MenueTests
     Public Sub LogItemReportsAFolderItCannotOpen()
         KlickeAuf(programm, "_logMenuItem")
         Assert.Equal("Folder konnte nicht geöffnet werden: " & Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\man", Meldung(10))
-        SchliesseAlles()
+        Aufraeumen()
     End Sub
 
     <Fact>
     Public Sub RepairItemFindsTheDatabaseSound()
         KlickeAuf(programm, "_repairMenuItem")
         Assert.Equal("Datenbank wurde bereits repariert.", Meldung(10))
-        SchliesseAlles()
+        Aufraeumen()
     End Sub
 
     ' A copy of Correction.sdf whose free-page list is damaged: Verify fails, the user is told,
@@ -72,7 +72,7 @@ Public Class MenueTests
                                  f._repairMenuItem.PerformClick()
                              End Sub)
             Assert.Equal("Die Datenbank ist defekt und wird repariert. Sofern Repair erfolgreich war, starten Sie das Programm bitte neu.", Meldung(10))
-            SchliesseAlles()
+            Aufraeumen()
             Assert.True(Programm.Warte(Function() New SqlCeEngine("Data Source=" & kopie).Verify(), 10))
         Finally
             programm.Auf(Sub(f) f.datenbankpfad = Datenbank.Datei)

@@ -50,8 +50,8 @@ Public Class OptionenTests
         Klicke(programm, Sub(f) f._dropboxCheckBox.Checked = True)
         Assert.StartsWith("External Device Support benötigt die Datei dw.exe.", Meldung(10))
         Programm.SchliesseDialoge()
-        Assert.True(Offen(Of Form2)(10))
-        SchliesseAlles()
+        Assert.NotNull(Offen(Of Form2)(10))
+        Aufraeumen()
         Assert.False(programm.Auf(Function(f) f._dropboxCheckBox.Checked OrElse f.BackupDocuments))
 
         ' Beside the program as the tests load it (a shadow copy in a temporary folder).
@@ -61,7 +61,7 @@ Public Class OptionenTests
             Klicke(programm, Sub(f) f._dropboxCheckBox.Checked = True)
             Assert.True(Programm.Warte(Function() programm.Auf(Function(f) f.BackupDocuments), 10))
         Finally
-            SchliesseAlles()
+            Aufraeumen()
             programm.Auf(Sub(f) f._dropboxCheckBox.Checked = False)
             File.Delete(dw)
         End Try

@@ -10,8 +10,8 @@ Public Class OptionsDialogTests
     Public Sub New(programm As Programm)
         Me.programm = programm
         Aufraeumen()
-        NeueDatenbank(userdatabase, "Userdatabase.sql")
-        NeueDatenbank(AppDomain.CurrentDomain.BaseDirectory & "settings.sdf", "settings.sql")
+        Schema(userdatabase, "Userdatabase.sql")
+        Schema(AppDomain.CurrentDomain.BaseDirectory & "settings.sdf", "settings.sql")
     End Sub
 
     Private Function Optionen() As PeldeNor.Form2
@@ -78,7 +78,7 @@ Public Class OptionsDialogTests
 
     <Fact>
     Public Sub TrayOptionsAreStoredInEveryRowOfOptionen()
-        SqlAus(userdatabase, "INSERT INTO Optionen (vor_Start_Fenster, Loginfenster) VALUES ('False', 'False')")
+        Sql(userdatabase, "INSERT INTO Optionen (vor_Start_Fenster, Loginfenster) VALUES ('False', 'False')")
         Dim form2 = Optionen()
         programm.Auf(Sub(f)
                          form2._checkBox2.Checked = True
@@ -121,7 +121,7 @@ Public Class OptionsDialogTests
 
     <Fact>
     Public Sub RefreshLoadsTheServerListIntoUpdateserverlisteAndBothLists()
-        SqlAus(userdatabase, "INSERT INTO Updateserverliste (aaaa, zahlen) VALUES ('alt', '0')")
+        Sql(userdatabase, "INSERT INTO Updateserverliste (aaaa, zahlen) VALUES ('alt', '0')")
         Dim form2 = Optionen()
         Using server As New Listenserver("alpha;1;beta;2")
             Ausloesen(programm, Sub(f)
@@ -139,7 +139,7 @@ Public Class OptionsDialogTests
 
     <Fact>
     Public Sub RetryWithTheServerUnreachableReportsItAndKeepsTheStoredList()
-        SqlAus(userdatabase, "INSERT INTO Updateserverliste (aaaa, zahlen) VALUES ('alt', '0')")
+        Sql(userdatabase, "INSERT INTO Updateserverliste (aaaa, zahlen) VALUES ('alt', '0')")
         Dim form2 = Optionen()
         Using server As New Listenserver(Nothing)
             Ausloesen(programm, Sub(f)
@@ -154,7 +154,7 @@ Public Class OptionsDialogTests
 
     <Fact>
     Public Sub FolderCopyAfterTheEncryptionChoiceCopiesIntoTheTarget()
-        SqlAus(userdatabase, "INSERT INTO Optionen (hatpasswort, comprimieren) VALUES (0, 0)")
+        Sql(userdatabase, "INSERT INTO Optionen (hatpasswort, comprimieren) VALUES (0, 0)")
         Dim quelle As String = NeuerOrdner(), ablage As String = NeuerOrdner()
         Dim ziel As String = Path.Combine(ablage, "ziel")
         File.WriteAllText(Path.Combine(quelle, "a.txt"), "A")

@@ -11,7 +11,7 @@ Public Class SettingsEditorTests
     Public Sub New(programm As Programm)
         Me.programm = programm
         Aufraeumen()
-        NeueDatenbank(datenbank, "settings_bckp.sql")
+        Schema(datenbank, "settings_bckp.sql")
         pfad = programm.Auf(Function(f) f._pathTextBox.Text)
     End Sub
 
@@ -91,7 +91,7 @@ Public Class SettingsEditorTests
 
     <Fact>
     Public Sub LoadTurnsToEnglishOnceAStoredRowHasAnId()
-        SqlAus(datenbank, "INSERT INTO settings_bckp (id, inkrement) VALUES (1, 'True')")
+        Sql(datenbank, "INSERT INTO settings_bckp (id, inkrement) VALUES (1, 'True')")
         Dim form8 = Editor("")
         Assert.Equal("Bind Settings|Save settings and close.", programm.Auf(Function(f) form8.Text & "|" & form8.BackupButton.Text))
         Schliessen()

@@ -61,7 +61,7 @@ Public Class TrayTests
     Public Sub BackupItemRefusesAnEmptyJobList(name As String, text As String)
         KlickeAuf(programm, name)
         Assert.Equal(text, Meldung(10))
-        SchliesseAlles()
+        Aufraeumen()
     End Sub
 
     ' With a job listed, the scheduler (watch) and the full run go on to their database, whose
@@ -71,7 +71,7 @@ Public Class TrayTests
     <InlineData("_fullBackupMenuItem", "ListView1")>
     Public Sub WithAJobListedTheRunStopsAtItsHiddenConnectionString(name As String, liste As String)
         Dim ausnahme As Exception = Fehler(programm, Sub(f)
-                                                         Dim jobs As ListView = CType(Teil(f, liste), ListView)
+                                                         Dim jobs As Object = Teil(f, liste)
                                                          jobs.Items.Add("Job")
                                                          Try
                                                              CType(Teil(f, name), ToolStripItem).PerformClick()

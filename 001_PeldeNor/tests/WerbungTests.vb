@@ -13,7 +13,7 @@ Public Class WerbungTests
     Public Sub AdButtonShowsTheNetworkBalloon()
         KlickeAuf(programm, "_adButton")
         Assert.True(Programm.Warte(Function() Programm.Dialoge().Any(Function(d) d.GetType().Name = "BalloonWindow"), 10))
-        SchliesseAlles()
+        Aufraeumen()
     End Sub
 
     <Fact>

@@ -11,11 +11,11 @@ Public Class WizardTests
     Public Sub New(programm As Programm)
         Me.programm = programm
         Aufraeumen()
-        backupgui = NeueDatenbank(basis & "db_backupgui.sdf", "db_backupgui.sql")
-        swxdb = NeueDatenbank(basis & "SWXDB.dbf", "SWXDB.sql")
-        swxtemp = NeueDatenbank(basis & "swxtemp.dbf", "swxtemp.sql")
-        datenbank = NeueDatenbank(basis & "Datenbank.sdf", "Datenbank.sql")
-        einstellungen = NeueDatenbank(basis & "Einstellungen.sdf", "Einstellungen.sql")
+        backupgui = Schema(basis & "db_backupgui.sdf", "db_backupgui.sql")
+        swxdb = Schema(basis & "SWXDB.dbf", "SWXDB.sql")
+        swxtemp = Schema(basis & "swxtemp.dbf", "swxtemp.sql")
+        datenbank = Schema(basis & "Datenbank.sdf", "Datenbank.sql")
+        einstellungen = Schema(basis & "Einstellungen.sdf", "Einstellungen.sql")
     End Sub
 
     Private Function Oeffne(Of T As Form)(oeffnen As Action) As T
@@ -97,7 +97,7 @@ Public Class WizardTests
 
     <Fact>
     Public Sub RestoreWizardStepsForwardAndBackAndLoadsTheFtpNames()
-        SqlAus(einstellungen, "INSERT INTO Ftpname (ftpname) VALUES ('erster'); INSERT INTO Ftpname (ftpname) VALUES ('zweiter')")
+        Sql(einstellungen, "INSERT INTO Ftpname (ftpname) VALUES ('erster'); INSERT INTO Ftpname (ftpname) VALUES ('zweiter')")
         Dim form6 = Wiederherstellung()
         Assert.Equal("Weiter >", programm.Auf(Function(f) form6.NextButton.Text))
         ZuSeiteZwei(form6)
@@ -227,7 +227,7 @@ Public Class WizardTests
 
     <Fact>
     Public Sub JobWizardReadsItsOrderAndStepsThroughItsPages()
-        SqlAus(swxtemp, "INSERT INTO Einstellungen_Allgemein (schluessel, wert) VALUES ('Auf', '4')")
+        Sql(swxtemp, "INSERT INTO Einstellungen_Allgemein (schluessel, wert) VALUES ('Auf', '4')")
         Dim ordner As String = NeuerOrdner()
         Try
             Dim form7 = Auftrag()

@@ -19,7 +19,7 @@ Public Class ZeitgeberTests
                     label.Text = "wartet"
                 Next
                 Loese(f._extraCheckTimer, "OnTick", EventArgs.Empty)
-                Dim arbeiter As ComponentModel.BackgroundWorker() = {f.BackgroundWorker2, f.BackgroundWorker3, f.BackgroundWorker4, f._cloudmeWorker, f._tonlineWorker, f._stratoWorker, f._eundeWorker, f._various1Worker, f._various2Worker, f._ownWorker}
+                Dim arbeiter As ComponentModel.BackgroundWorker() = {f._localWorker, f._ftpWorker, f._dropboxWorker, f._cloudmeWorker, f._tonlineWorker, f._stratoWorker, f._eundeWorker, f._various1Worker, f._various2Worker, f._ownWorker}
                 Return arbeiter.Select(Function(w) w.IsBusy).Concat(puffer.Select(Function(l) l.Text = "")).ToArray()
             End Function)
         Assert.All(ergebnis, Sub(wahr) Assert.True(wahr))
