@@ -64,6 +64,9 @@ CREATE TABLE Backupslot (archivieren bit);
 CREATE TABLE pfad (pfad nvarchar(4000));
 CREATE TABLE Feedback (sms bit, mail bit, nummer nvarchar(4000), nummer1 nvarchar(4000), mailadresse nvarchar(4000), mailadresse1 nvarchar(4000));
 
+-- 1&1 backup2, SmartDrive (Form1.40 RunBackup18)
+CREATE TABLE einstellungen (logic_ftp bit, usebackupname_value bit, ftp_password nvarchar(4000), ftp_server nvarchar(4000), date_directory_value nvarchar(4000), ftp_username nvarchar(4000), cb_ziplogic_value bit, cb_logic_nicht_komprimierte_daten_value bit, cb_logic_schlecht_komprimierte_daten_value bit, cb_logic_gut_komprimierte_daten_value bit, cb_logic_sehr_gut_komprimierte_daten_value bit, cb_use_compresseddirectory_value bit, logic_dropbox bit, dropboxusername nvarchar(4000), dropboxpass nvarchar(4000), dp_direcory_value nvarchar(4000));
+CREATE TABLE Directories (userpath_value nvarchar(4000), cb_separate_directories_value bit, SourceDirectory_value nvarchar(4000));
 -- Options dialog, wizards, settings editors; the file watcher part (Form1.6)
 CREATE TABLE OrdnerTab (Ordner nvarchar(4000), AktionDirectory nvarchar(20), AktionLog nvarchar(20), AktionFilter nvarchar(20), AktionAll nvarchar(20), Zaehler nvarchar(10));
 CREATE TABLE OrdnerBackupTab (Ordner nvarchar(4000));

@@ -1,4 +1,4 @@
-Imports System.ComponentModel
+﻿Imports System.ComponentModel
 
 ' PeldeNor's cloud backup jobs, each started on the worker the program joins it to, storing through
 ' the SharpBox stand-in into a temp folder that stands for the cloud.
@@ -286,6 +286,25 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
+    ' The SmartDrive backup2 (Form1.40) reads its login from Directories under columns its query does
+    ' not select, which it reports: it opens without a user, is refused and ends before storing anything.
+    <Fact>
+    Public Sub SmartDriveBackup2WithoutUserIsRefused()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            Sql(Datenbank.Datei, "DELETE FROM Directories")
+            Sql(Datenbank.Datei, "INSERT INTO Directories (userpath_value, SourceDirectory_value) VALUES ('benutzer', @p0)", quelle)
+
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._backup2EundeWorker)
+
+            Assert.Null(ende.Fehler)
+            Assert.Equal({"Index was outside the bounds of the array."}, ende.Meldungen)
+            Assert.Empty(Directory.GetFileSystemEntries(wolke))
+        Finally
+            OrdnerWeg(wolke, quelle)
+        End Try
+    End Sub
+
     Private Shared Sub WebDavEinstellungen(benutzer As String, quelle As String)
         For Each tabelle As String In {"Netzwerk", "Laufwerk", "pfad", "Backupslot"}
             Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
@@ -306,7 +325,6 @@ Public Class CloudBackupTests
     <InlineData("_backup2TonlineWorker")>
     <InlineData("_backup2StratoWorker")>
     <InlineData("_worker9")>
-    <InlineData("_backup2EundeWorker")>
     <InlineData("_eundeWorker")>
     <InlineData("_various1Worker")>
     <InlineData("_various2Worker")>
