@@ -814,9 +814,11 @@ Partial Public Class Form1
         Me.BackupIDLEToolStripMenuItem.AutoSize = False
         Me.BackupIDLEToolStripMenuItem.Size = New System.Drawing.Size(60, 20)
         Me.EnglischToolStripMenuItem.Name = "EnglischToolStripMenuItem"
+        Me.EnglischToolStripMenuItem.CheckOnClick = True
         Me.EnglischToolStripMenuItem.AutoSize = False
         Me.EnglischToolStripMenuItem.Size = New System.Drawing.Size(60, 20)
         Me.GermanToolStripMenuItem.Name = "GermanToolStripMenuItem"
+        Me.GermanToolStripMenuItem.CheckOnClick = True
         Me.GermanToolStripMenuItem.AutoSize = False
         Me.GermanToolStripMenuItem.Size = New System.Drawing.Size(60, 20)
         Me.tsmGlobalmaxCustom1.Name = "tsmGlobalmaxCustom1"
@@ -832,9 +834,11 @@ Partial Public Class Form1
         Me.tsmGlobalmaxWithin14Days.AutoSize = False
         Me.tsmGlobalmaxWithin14Days.Size = New System.Drawing.Size(60, 20)
         Me.tsmi_dateien_aktivieren.Name = "tsmi_dateien_aktivieren"
+        Me.tsmi_dateien_aktivieren.CheckOnClick = True
         Me.tsmi_dateien_aktivieren.AutoSize = False
         Me.tsmi_dateien_aktivieren.Size = New System.Drawing.Size(60, 20)
         Me.tsmi_dateien_deaktivieren.Name = "tsmi_dateien_deaktivieren"
+        Me.tsmi_dateien_deaktivieren.CheckOnClick = True
         Me.tsmi_dateien_deaktivieren.AutoSize = False
         Me.tsmi_dateien_deaktivieren.Size = New System.Drawing.Size(60, 20)
         Me._mainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._settingsMenuItem, Me._extraMenuItem, Me._repairMenuItem, Me._logMenuItem, Me._wizardMenuItem, Me._decryptMenuItem, Me._settings2MenuItem, Me._donateMenuItem, Me._infoMenuItem, Me.BackupIDLEToolStripMenuItem, Me.EnglischToolStripMenuItem, Me.GermanToolStripMenuItem, Me.tsmGlobalmaxCustom1, Me.tsmGlobalmaxCustom2, Me.tsmGlobalmaxOnDemand, Me.tsmGlobalmaxWithin14Days, Me.tsmi_dateien_aktivieren, Me.tsmi_dateien_deaktivieren})

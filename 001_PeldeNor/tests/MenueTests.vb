@@ -1,4 +1,4 @@
-Imports System.Data.SqlServerCe
+﻿Imports System.Data.SqlServerCe
 
 ' The main menu (and the tray's settings item and the settings button): the windows it opens,
 ' extras, log, repair, the language switch and the activate / deactivate items.
@@ -102,12 +102,12 @@ Public Class MenueTests
         Assert.True(programm.Auf(Function(f)
                                      vorher(f)
                                      f.GermanToolStripMenuItem.Checked = True
-                                     f.EnglischToolStripMenuItem.Checked = True
+                                     f.EnglischToolStripMenuItem.PerformClick()
                                      Return gesetzt(f) AndAlso Not f.GermanToolStripMenuItem.Checked
                                  End Function))
         Assert.True(programm.Auf(Function(f)
                                      vorher(f)
-                                     f.EnglischToolStripMenuItem.Checked = False
+                                     f.EnglischToolStripMenuItem.PerformClick()
                                      Return gesetzt(f) AndAlso f.GermanToolStripMenuItem.Checked
                                  End Function))
     End Sub
@@ -128,12 +128,12 @@ Public Class MenueTests
         End Using
         Try
             Assert.False(programm.Auf(Function(f)
-                                          f.tsmi_dateien_aktivieren.Checked = True
+                                          f.tsmi_dateien_aktivieren.PerformClick()
                                           Return f.tsmi_dateien_deaktivieren.Checked
                                       End Function))
             Assert.Equal(0L, stand())
             Assert.True(programm.Auf(Function(f)
-                                         f.tsmi_dateien_aktivieren.Checked = False
+                                         f.tsmi_dateien_aktivieren.PerformClick()
                                          Return f.tsmi_dateien_deaktivieren.Checked
                                      End Function))
             Assert.Equal(2L, stand())
