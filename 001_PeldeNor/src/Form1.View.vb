@@ -618,6 +618,10 @@ Partial Public Class Form1
         Me._components.Add(Me._worker3)
         Me._components.Add(Me._worker5)
         Me._components.Add(Me._handoverWatcher)
+        ' The hand-over file "force" that LoadResultFile reads, in CommonApplicationData.
+        Me._handoverWatcher.Path = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
+        Me._handoverWatcher.Filter = "force"
+        Me._handoverWatcher.EnableRaisingEvents = True
         Me._components.Add(Me._backup2Worker)
         Me._components.Add(Me._backup2FtpWorker)
         Me._components.Add(Me._backup2DropboxWorker)

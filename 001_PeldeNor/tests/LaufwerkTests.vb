@@ -1,4 +1,4 @@
-' The drive watcher the window creates (Form1.2 SetDriveWatcher, Form1.21 OnDriveInserted) and the
+﻿' The drive watcher the window creates (Form1.2 SetDriveWatcher, Form1.21 OnDriveInserted) and the
 ' handover watcher (Form1.21 LoadResultFile).
 <Collection("Programm")>
 Public Class LaufwerkTests
@@ -24,19 +24,23 @@ Public Class LaufwerkTests
         Assert.Equal(laufwerk.Name & " : " & laufwerk.DriveType.ToString(), anzeige)
     End Sub
 
-    ' The handover file "force" in CommonApplicationData is missing here: the job logs its start and
-    ' the read error.
+    ' The hand-over file "force" in CommonApplicationData: once it is created, the job logs that and
+    ' selects the entry its first line names in the backup2 list of the own target.
     <Fact>
-    Public Sub HandoverWatcherReportsAMissingForceFile()
-        Dim text As String = programm.Auf(
-            Function(f)
-                f.RichTextBox1.Clear()
-                Loese(f._handoverWatcher, "OnCreated", New FileSystemEventArgs(WatcherChangeTypes.Created, Path.GetTempPath(), "force"))
-                Return f.RichTextBox1.Text
-            End Function)
-        Dim zeilen As String() = text.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
-        Assert.Equal("Folder'force' created.", zeilen(0))
-        Assert.Contains("force", zeilen(1))
-        Assert.Equal(2, zeilen.Length)
+    Public Sub HandoverFileSelectsTheEntryItNames()
+        Dim datei As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "force")
+        programm.Auf(Sub(f)
+                         f.RichTextBox1.Clear()
+                         f._backup2OwnListBox.Items.Clear()
+                         f._backup2OwnListBox.Items.AddRange({"/daten/a", "/daten/b"})
+                     End Sub)
+        File.WriteAllText(datei, "/daten/b" & vbCr & "/daten/a")
+        Try
+            Assert.True(Programm.Warte(Function() programm.Auf(Function(f) CStr(f._backup2OwnListBox.SelectedItem)) = "/daten/b", 10))
+            Assert.Equal("Folder'force' created." & vbCrLf, programm.Auf(Function(f) f.RichTextBox1.Text))
+        Finally
+            File.Delete(datei)
+            programm.Auf(Sub(f) f._backup2OwnListBox.Items.Clear())
+        End Try
     End Sub
 End Class
