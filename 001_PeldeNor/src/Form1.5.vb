@@ -1,4 +1,4 @@
-﻿Imports Starksoft.Net.Ftp
+Imports Starksoft.Net.Ftp
 Imports AppLimit.CloudComputing.SharpBox
 Imports System.IO
 Imports Ionic.Zip

@@ -1,4 +1,4 @@
-﻿Imports System.ComponentModel
+Imports System.ComponentModel
 
 ' PeldeNor's cloud backup jobs, each started on the worker the program joins it to, storing through
 ' the SharpBox stand-in into a temp folder that stands for the cloud.

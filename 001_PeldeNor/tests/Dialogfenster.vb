@@ -1,4 +1,4 @@
-﻿' What the tests of the windows need besides Programm: the rows of their databases, and the windows they open (message boxes, the
+' What the tests of the windows need besides Programm: the rows of their databases, and the windows they open (message boxes, the
 ' exception dialog, the folder browser) seen and answered as a user would.
 Public Module Dialogfenster
 

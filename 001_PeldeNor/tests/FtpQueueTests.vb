@@ -1,4 +1,4 @@
-﻿' The FTP change queue (Form1.16 RunBackupWork on _ftpWorker, which StartPendingWorkers starts), the
+' The FTP change queue (Form1.16 RunBackupWork on _ftpWorker, which StartPendingWorkers starts), the
 ' remote folder deletion it falls back on (Form1.10 PerformFtpBackup), and the scheduled FTP backup
 ' (Form1.24 RunBackup7 on _backup2FtpWorker, which CheckScheduledBackups starts).
 <Collection("Programm")>

@@ -1,4 +1,4 @@
-﻿' The drive watcher the window creates (Form1.2 SetDriveWatcher, Form1.21 OnDriveInserted) and the
+' The drive watcher the window creates (Form1.2 SetDriveWatcher, Form1.21 OnDriveInserted) and the
 ' handover watcher (Form1.21 LoadResultFile).
 <Collection("Programm")>
 Public Class LaufwerkTests

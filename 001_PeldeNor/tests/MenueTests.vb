@@ -1,4 +1,4 @@
-﻿Imports System.Data.SqlServerCe
+Imports System.Data.SqlServerCe
 
 ' The main menu (and the tray's settings item and the settings button): the windows it opens,
 ' extras, log, repair, the language switch and the activate / deactivate items.

@@ -1,4 +1,4 @@
-﻿' PeldeNor's start: its Main (the My application with Form1 as main window) on a thread of its own.
+' PeldeNor's start: its Main (the My application with Form1 as main window) on a thread of its own.
 ' It runs in the collection of the shared program, which thus is the first window thread of the process
 ' (Mono's Windows Forms posts the workers' completion through a control of the first window thread).
 <Collection("Programm")>
