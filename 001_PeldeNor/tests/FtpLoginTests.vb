@@ -55,7 +55,7 @@ Public Class FtpLoginTests
         Dim text As String = Nothing
         Assert.True(Programm.Warte(Function()
                                        Dim dialog As Form = Programm.SchliesseDialoge().FirstOrDefault()
-                                       If dialog IsNot Nothing AndAlso text Is Nothing Then text = Programm.Meldung(dialog)
+                                       If dialog IsNot Nothing AndAlso text Is Nothing Then text = Inhalt(dialog)
                                        Return text IsNot Nothing AndAlso Programm.Dialoge().Count = 0
                                    End Function, 30))
         programm.Auf(Sub(f) button.FindForm().Dispose())

@@ -63,7 +63,7 @@ Public Class Programm
             Dim gesehen As New HashSet(Of Form)
             Assert.True(Warte(Function()
                                   For Each dialog As Form In SchliesseDialoge()
-                                      If gesehen.Add(dialog) Then ergebnis.Meldungen.Add(Meldung(dialog))
+                                      If gesehen.Add(dialog) Then ergebnis.Meldungen.Add(Inhalt(dialog))
                                   Next
                                   Return fertig
                               End Function, sekunden), "The job did not end.")
@@ -71,12 +71,6 @@ Public Class Programm
             RemoveHandler w.RunWorkerCompleted, beendet
         End Try
         Return ergebnis
-    End Function
-
-    ' The text of a message box (MsgBox) as Mono's message box window keeps it.
-    Public Shared Function Meldung(dialog As Form) As String
-        Dim feld As Reflection.FieldInfo = dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Return If(feld Is Nothing, dialog.Text, CStr(feld.GetValue(dialog)))
     End Function
 
     ' The windows the program has open besides its main window (dialogs, message boxes).
