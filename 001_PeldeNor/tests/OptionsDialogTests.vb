@@ -172,7 +172,11 @@ Public Class OptionsDialogTests
             Assert.Contains("table sprache already exists", Meldung(10))
             Dim form10 = Offen(Of PeldeNor.Form10)(10)
             Threading.Thread.Sleep(1000)
+            ' The copy shows its progress window on the worker's thread: the windows of this thread
+            ' are hidden meanwhile (see Programm.Verborgen).
+            programm.Auf(Sub(f) f.Hide())
             form10.Invoke(Sub()
+                              form2.Hide()
                               form10.ZipCheckBox.Checked = True
                               form10.RijndaelCheckBox.Checked = True
                               form10.PasswordTextBox.Text = "geheim"
@@ -189,6 +193,7 @@ Public Class OptionsDialogTests
             Assert.Equal(File.ReadAllText(Path.Combine(quelle, Path.GetFileName(kopiert(0)))), File.ReadAllText(kopiert(0)))
             Schliessen()
         Finally
+            programm.Auf(Sub(f) f.Show())
             Directory.Delete(quelle, True)
             Directory.Delete(ablage, True)
         End Try

@@ -50,6 +50,22 @@ Public Class Programm
     ' Starts the worker as its starter does (RunWorkerAsync on the window's thread) and waits for its end,
     ' closing the message boxes the job shows on the way as a user would.
     Public Function Lauf(worker As Func(Of Form1, ComponentModel.BackgroundWorker), Optional sekunden As Integer = 120) As Ende
+        Return Verborgen(Function() Lauf2(worker, sekunden))
+    End Function
+
+    ' Mono's drawing library keeps one font map for all threads, so text that the window's thread
+    ' draws while a job's message box draws on the job's thread can corrupt memory. The window is
+    ' hidden (as in the tray) while the job runs and shown again after it.
+    Public Function Verborgen(Of T)(code As Func(Of T)) As T
+        Auf(Sub(f) f.Hide())
+        Try
+            Return code()
+        Finally
+            Auf(Sub(f) f.Show())
+        End Try
+    End Function
+
+    Private Function Lauf2(worker As Func(Of Form1, ComponentModel.BackgroundWorker), sekunden As Integer) As Ende
         Dim w As ComponentModel.BackgroundWorker = Auf(Function(f) worker(f))
         Dim ergebnis As New Ende()
         Dim fertig As Boolean = False

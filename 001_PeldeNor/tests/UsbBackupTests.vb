@@ -29,7 +29,7 @@ Public Class UsbBackupTests
         Dim f As Form1 = programm.Fenster
         Dim bereit As [Delegate] = CType(GetType(DriveWatcher).GetField("DriveReadyEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.SetDriveWatcher), [Delegate])
         Dim laufwerkInfo As Object = Activator.CreateInstance(GetType(DriveInfo), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Object() {laufwerk, "vfat"}, Nothing)
-        Return Lokal.Fertig(programm, Function(g) g._backup3Worker, f.BeginInvoke(New Action(Sub() bereit.DynamicInvoke(f.SetDriveWatcher, laufwerkInfo))))
+        Return programm.Verborgen(Function() Lokal.Fertig(programm, Function(g) g._backup3Worker, f.BeginInvoke(New Action(Sub() bereit.DynamicInvoke(f.SetDriveWatcher, laufwerkInfo)))))
     End Function
 
     ' login.osb~ as PeldeNor's settings editor writes such lists (Form8: DES, the same key and IV):
