@@ -125,6 +125,11 @@ Public Module Dialogfenster
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(steuerelement, {EventArgs.Empty})
     End Sub
 
+    ' A left mouse click on a control (raises MouseClick).
+    Public Sub MausKlick(steuerelement As Control)
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(steuerelement, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+    End Sub
+
     ' Waits until a condition read on the window's thread holds, e.g. the end of the handler that
     ' opened a dialog the test has answered.
     Public Function WarteAuf(programm As Programm, bedingung As Func(Of Form1, Boolean)) As Boolean

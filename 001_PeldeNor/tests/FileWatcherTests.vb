@@ -31,17 +31,7 @@ Public Class FileWatcherTests
 
     ' Raises an event of the watcher on a thread of its own, as the system does.
     Private Shared Function Melde(beobachter As FileSystemWatcher, methode As String, argumente As FileSystemEventArgs) As Exception
-        Dim fehler As Exception = Nothing
-        Dim faden As New Threading.Thread(Sub()
-                                              Try
-                                                  GetType(FileSystemWatcher).GetMethod(methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(beobachter, {argumente})
-                                              Catch ex As Reflection.TargetInvocationException
-                                                  fehler = ex.InnerException
-                                              End Try
-                                          End Sub)
-        faden.Start()
-        Assert.True(faden.Join(30000))
-        Return fehler
+        Return AufEigenemFaden(GetType(FileSystemWatcher).GetMethod(methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance), beobachter, New Object() {argumente}, 30)
     End Function
 
     Private Shared Function Zeile(datei As String) As String

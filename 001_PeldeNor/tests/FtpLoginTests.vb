@@ -51,7 +51,7 @@ Public Class FtpLoginTests
     ' that answers, closing it.
     Private Function Klick(knopf As Func(Of Form1, Button)) As String
         Dim button As Button = programm.Auf(knopf)
-        programm.Fenster.BeginInvoke(Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(button, New Object() {EventArgs.Empty}))
+        programm.Fenster.BeginInvoke(Sub() Dialogfenster.Klick(button))
         Dim text As String = Nothing
         Assert.True(Programm.Warte(Function()
                                        Dim dialog As Form = Programm.SchliesseDialoge().FirstOrDefault()

@@ -107,17 +107,6 @@ Public Class FtpQueueTests
     ' Runs PerformFtpBackup off the window's thread, as RunBackupWork calls it on _ftpWorker; gives
     ' what it threw.
     Private Function Loesche(pfad As String) As Exception
-        Dim fehler As Exception = Nothing
-        Dim methode As Reflection.MethodInfo = GetType(Form1).GetMethod("PerformFtpBackup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim lauf As New Threading.Thread(Sub()
-                                             Try
-                                                 methode.Invoke(programm.Fenster, New Object() {pfad})
-                                             Catch ex As Reflection.TargetInvocationException
-                                                 fehler = ex.InnerException
-                                             End Try
-                                         End Sub)
-        lauf.Start()
-        Assert.True(lauf.Join(60000))
-        Return fehler
+        Return AufEigenemFaden(GetType(Form1).GetMethod("PerformFtpBackup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance), programm.Fenster, New Object() {pfad}, 60)
     End Function
 End Class

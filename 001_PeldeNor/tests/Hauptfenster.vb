@@ -27,6 +27,22 @@ Public Module Hauptfenster
         End Try
     End Sub
 
+    ' Runs a method on a thread of its own, as a worker or the system calls it; gives the exception
+    ' it ended with, or Nothing.
+    Public Function AufEigenemFaden(methode As Reflection.MethodInfo, ziel As Object, argumente As Object(), sekunden As Integer) As Exception
+        Dim fehler As Exception = Nothing
+        Dim faden As New Threading.Thread(Sub()
+                                              Try
+                                                  methode.Invoke(ziel, argumente)
+                                              Catch ex As Reflection.TargetInvocationException
+                                                  fehler = ex.InnerException
+                                              End Try
+                                          End Sub)
+        faden.Start()
+        Assert.True(faden.Join(sekunden * 1000))
+        Return fehler
+    End Function
+
     ' The exception a job on the window's thread ends with (Mono's Invoke hands it on wrapped).
     Public Function Fehler(programm As Programm, code As Action(Of Form1)) As Exception
         Dim ausnahme As Exception = Record.Exception(Sub() programm.Auf(code))

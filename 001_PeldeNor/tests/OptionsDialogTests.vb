@@ -20,10 +20,6 @@ Public Class OptionsDialogTests
         Return Offen(Of PeldeNor.Form2)(10)
     End Function
 
-    Private Sub Schliessen()
-        Aufraeumen()
-    End Sub
-
     <Fact>
     Public Sub SaveRefusesATargetOrAlgorithmWithoutPasswordAndAPasswordWithoutAlgorithm()
         Dim form2 = Optionen()
@@ -45,7 +41,7 @@ Public Class OptionsDialogTests
                             End Sub)
         Assert.Equal("", Meldung(5))
         Assert.True(programm.Auf(Function(f) form2.Visible))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -59,7 +55,7 @@ Public Class OptionsDialogTests
                             End Sub)
         Assert.StartsWith("Format of the initialization string", Meldung(5))
         Assert.True(Programm.Warte(Function() form2.IsDisposed, 5))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -73,7 +69,7 @@ Public Class OptionsDialogTests
                                                Return String.Join(",", form2._rijndaelCheckBox.Checked, form2._desCheckBox.Checked, form2._rc2CheckBox.Checked, form2._tripleDesCheckBox.Checked)
                                            End Function)
         Assert.Equal("False,False,False,True", stand)
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -87,7 +83,7 @@ Public Class OptionsDialogTests
         Assert.Equal({"True|True"}, Zeilen(userdatabase, "SELECT vor_Start_Fenster, Loginfenster FROM Optionen"))
         programm.Auf(Sub(f) form2._checkBox3.Checked = False)
         Assert.Equal({"True|False"}, Zeilen(userdatabase, "SELECT vor_Start_Fenster, Loginfenster FROM Optionen"))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -96,7 +92,7 @@ Public Class OptionsDialogTests
         ' The statements fmt7/fmt10 are empty resource texts: the command stops at them.
         Ausloesen(programm, Sub(f) form2.CheckBox4.Checked = True)
         Assert.Equal("Empty SQL statement", Meldung(5))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -113,7 +109,7 @@ Public Class OptionsDialogTests
             Ausloesen(programm, Sub(f) MausKlick(form2._textBox6))
             WaehleOrdner(Nothing, 10)
             Assert.Equal(ordner, programm.Auf(Function(f) form2._textBox6.Text))
-            Schliessen()
+            Aufraeumen()
         Finally
             Directory.Delete(ordner, True)
         End Try
@@ -134,7 +130,7 @@ Public Class OptionsDialogTests
         Assert.Equal({"alpha|1", "beta|2"}, Zeilen(userdatabase, "SELECT aaaa, zahlen FROM Updateserverliste"))
         Assert.Equal("alpha,beta/alpha,beta", programm.Auf(Function(f) String.Join(",", form2.ComboBox1.Items.Cast(Of Object)) & "/" & String.Join(",", form2.ComboBox2.Items.Cast(Of Object))))
         File.Delete(AppDomain.CurrentDomain.BaseDirectory & "liste.txt")
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -149,7 +145,7 @@ Public Class OptionsDialogTests
             Assert.StartsWith("Die Webseite konnte nicht erreicht werden", Meldung(30))
         End Using
         Assert.Equal({"alt|0"}, Zeilen(userdatabase, "SELECT aaaa, zahlen FROM Updateserverliste"))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -191,7 +187,7 @@ Public Class OptionsDialogTests
             Dim kopiert As String() = Directory.GetFiles(ziel)
             Assert.Single(kopiert)
             Assert.Equal(File.ReadAllText(Path.Combine(quelle, Path.GetFileName(kopiert(0)))), File.ReadAllText(kopiert(0)))
-            Schliessen()
+            Aufraeumen()
         Finally
             programm.Auf(Sub(f) f.Show())
             Directory.Delete(quelle, True)
@@ -218,7 +214,7 @@ Public Class OptionsDialogTests
             Threading.Thread.Sleep(1000)
             Assert.False(programm.Auf(Function(f) form2._recodeWorker.IsBusy))
             Assert.False(Directory.Exists(ziel))
-            Schliessen()
+            Aufraeumen()
         Finally
             Directory.Delete(quelle, True)
             Directory.Delete(ablage, True)
@@ -235,11 +231,7 @@ Public Class OptionsDialogTests
         ' Form3's own Load reports where its database (resource texts) stops.
         Assert.NotNull(Meldung(10))
         Assert.NotNull(Offen(Of PeldeNor.Form3)(10))
-        Schliessen()
-    End Sub
-
-    Private Shared Sub MausKlick(steuerelement As Control)
-        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(steuerelement, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        Aufraeumen()
     End Sub
 
     ' A web proxy on this machine for the dialog's download: it answers the one request with the

@@ -28,10 +28,6 @@ Public Class SettingsEditorTests
         Return Offen(Of PeldeNor.Form8)(10)
     End Function
 
-    Private Sub Schliessen()
-        Aufraeumen()
-    End Sub
-
     ' The save button is enabled by the editor's own check box (hidden in the designer, an alpha
     ' feature); the tests check it as its handler expects.
     <Fact>
@@ -74,7 +70,7 @@ Public Class SettingsEditorTests
         Assert.Equal("Fehler beim speichern der Datei von " & ziel & "PELDENOR.DAT", Meldung(10))
         Assert.False(form8.IsDisposed)
         Assert.Single(Zeilen(datenbank, "SELECT id FROM settings_bckp"))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -86,7 +82,7 @@ Public Class SettingsEditorTests
                                            form8.DeleteMenuItem.PerformClick()
                                            Return String.Join(",", form8.PathListBox.Items.Cast(Of Object))
                                        End Function))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -94,6 +90,6 @@ Public Class SettingsEditorTests
         Sql(datenbank, "INSERT INTO settings_bckp (id, inkrement) VALUES (1, 'True')")
         Dim form8 = Editor("")
         Assert.Equal("Bind Settings|Save settings and close.", programm.Auf(Function(f) form8.Text & "|" & form8.BackupButton.Text))
-        Schliessen()
+        Aufraeumen()
     End Sub
 End Class

@@ -23,10 +23,6 @@ Public Class WizardTests
         Return Offen(Of T)(10)
     End Function
 
-    Private Sub Schliessen()
-        Aufraeumen()
-    End Sub
-
     ' Form5 reads its start box with SELECT TOP 1, which SQLite (the stand-in) does not know, and then
     ' finds its connection still open; both are reported and the first-run texts stay.
     Private Function Wahl() As PeldeNor.Form5
@@ -55,7 +51,7 @@ Public Class WizardTests
                             End Sub)
         Assert.NotNull(Offen(Of PeldeNor.Form7)(10))
         Assert.True(Programm.Warte(Function() form5.IsDisposed, 5))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -67,7 +63,7 @@ Public Class WizardTests
                             End Sub)
         Dim form12 = Offen(Of PeldeNor.Form12)(10)
         Assert.Equal("So wird die Datensicherung durchgeführt...|False|False", programm.Auf(Function(f) form12.TextBox2.Text & "|" & form12.TextBox2.Visible & "|" & form12.ComboBox1.Visible))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -76,7 +72,7 @@ Public Class WizardTests
         programm.Auf(Sub(f) form5.AutoCleanupCheckBox.Checked = True)
         programm.Auf(Sub(f) form5.AutoCleanupCheckBox.Checked = False)
         Assert.Equal({"True", "False"}, Zeilen(backupgui, "SELECT Per FROM tpointer"))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     Private Function Wiederherstellung() As PeldeNor.Form6
@@ -115,7 +111,7 @@ Public Class WizardTests
         Assert.Equal("2", Seite(form6))
         programm.Auf(Sub(f) form6.BackButton.PerformClick())
         Assert.Equal("1", Seite(form6))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -133,7 +129,7 @@ Public Class WizardTests
                                                      form6.SecondListPanel.DeleteItem.PerformClick()
                                                      Return form6.SecondListPanel.FolderList.Items.Count & "|" & form6.NextButton.Enabled
                                                  End Function))
-            Schliessen()
+            Aufraeumen()
         Finally
             Directory.Delete(ordner, True)
         End Try
@@ -147,7 +143,7 @@ Public Class WizardTests
             ZuSeiteZwei(form6)
             Ausloesen(programm, Sub(f)
                                     form6.SecondEntryPanel.CheckBox3.Checked = True
-                                    GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form6.SecondEntryPanel.TextBox6, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                                    MausKlick(form6.SecondEntryPanel.TextBox6)
                                 End Sub)
             WaehleOrdner(ordner, 10)
             Assert.True(WarteAuf(programm, Function(f) form6.SecondEntryPanel.TextBox6.Text = ordner))
@@ -157,7 +153,7 @@ Public Class WizardTests
                                                                     p.TripleDesCheck.Checked = True
                                                                     Return String.Join(",", p.RijndaelCheck.Checked, p.DesCheck.Checked, p.TripleDesCheck.Checked, p.Rc2Check.Checked)
                                                                 End Function))
-            Schliessen()
+            Aufraeumen()
         Finally
             Directory.Delete(ordner, True)
         End Try
@@ -185,7 +181,7 @@ Public Class WizardTests
         Ausloesen(programm, Sub(f) form6.StartBackupButton.PerformClick())
         Assert.Equal("", Meldung(5))
         Assert.Equal("2", Seite(form6))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -207,7 +203,7 @@ Public Class WizardTests
         ' The restart that ends the save cannot start a program from the test host.
         Assert.Equal("System.NotSupportedException: The method 'Restart' is not supported by this application type.", texte.Last())
         Assert.Contains("server SQLite error", programm.Auf(Function(f) f.RichTextBox1.Text))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     Private Function Auftrag() As PeldeNor.Form7
@@ -253,7 +249,7 @@ Public Class WizardTests
                                                      form7.ViewPanel.DeleteMenuItem.PerformClick()
                                                      Return form7.ViewPanel.FolderList.Items.Count & "|" & form7.NextButton.Enabled
                                                  End Function))
-            Schliessen()
+            Aufraeumen()
         Finally
             Directory.Delete(ordner, True)
         End Try
@@ -286,7 +282,7 @@ Public Class WizardTests
         Assert.Equal("Bitte Datum eingeben!", Meldung(5))
         Assert.Equal("2|0", Schritt(form7) & "|" & programm.Auf(Function(f) form7.SettingsPanel.TargetTabControl.SelectedIndex))
         Assert.Empty(Zeilen(swxdb, "SELECT * FROM tabelle_zeitraeume"))
-        Schliessen()
+        Aufraeumen()
     End Sub
 
     <Fact>
@@ -322,7 +318,7 @@ Public Class WizardTests
             Assert.Contains("RadioButton14|True", zeitraeume)
             Assert.Equal({ordner}, Zeilen(swxdb, "SELECT pfad FROM tabelle_auswahl_dateien2"))
             Assert.Equal({"keine Sicherung"}, Zeilen(swxdb, "SELECT verbindung FROM TabelleAbweichendeVerbindung"))
-            Schliessen()
+            Aufraeumen()
         Finally
             Directory.Delete(ordner, True)
         End Try
