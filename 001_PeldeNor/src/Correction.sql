@@ -63,6 +63,11 @@ CREATE TABLE Laufwerk (server nvarchar(4000), laufwerk nvarchar(4000));
 CREATE TABLE Backupslot (archivieren bit);
 CREATE TABLE pfad (pfad nvarchar(4000));
 CREATE TABLE Feedback (sms bit, mail bit, nummer nvarchar(4000), nummer1 nvarchar(4000), mailadresse nvarchar(4000), mailadresse1 nvarchar(4000));
+-- own cloud immediate, WebDAV (Form1.39 RunBackup17)
+CREATE TABLE einstellungen_backup (GAufbewahrungOff bit, passwort nvarchar(4000), FAktivieren bit, FMontag bit, FDienstag bit, FMittwoch bit, FAlleLaufwerke bit, Inserts bit);
+CREATE TABLE einstellungen_oline (passwort nvarchar(4000), buname nvarchar(4000), Server nvarchar(4000));
+CREATE TABLE laufwerksauswahl_backup (bucname nvarchar(4000));
+CREATE TABLE uere (sno bit, msg bit, car nvarchar(4000), mein nvarchar(4000), nurgeht nvarchar(4000), mysql nvarchar(4000));
 
 -- 1&1 backup2, SmartDrive (Form1.40 RunBackup18)
 CREATE TABLE einstellungen (logic_ftp bit, usebackupname_value bit, ftp_password nvarchar(4000), ftp_server nvarchar(4000), date_directory_value nvarchar(4000), ftp_username nvarchar(4000), cb_ziplogic_value bit, cb_logic_nicht_komprimierte_daten_value bit, cb_logic_schlecht_komprimierte_daten_value bit, cb_logic_gut_komprimierte_daten_value bit, cb_logic_sehr_gut_komprimierte_daten_value bit, cb_use_compresseddirectory_value bit, logic_dropbox bit, dropboxusername nvarchar(4000), dropboxpass nvarchar(4000), dp_direcory_value nvarchar(4000));

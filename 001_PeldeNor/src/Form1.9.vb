@@ -447,7 +447,7 @@ Partial Public Class Form1
             ' the workers after it are not asked to cancel.
             Me.bwFTPBackup.CancelAsync()
             Me._worker1.CancelAsync()
-            Me.bwMYSQLDump.CancelAsync()
+            Me._worker3.CancelAsync()
             Me._worker4.CancelAsync()
             Me._worker6.CancelAsync()
             Me._worker7.CancelAsync()
@@ -459,7 +459,7 @@ Partial Public Class Form1
             MsgBox(ex.Message())
         End Try
 
-        While Me.bwFTPBackup.IsBusy And Me._worker1.IsBusy And Me.bwMYSQLDump.IsBusy And Me._worker4.IsBusy And Me._worker6.IsBusy And Me._worker7.IsBusy And Me._worker8.IsBusy And Me._worker9.IsBusy And Me._worker10.IsBusy And Me._worker11.IsBusy
+        While Me.bwFTPBackup.IsBusy And Me._worker1.IsBusy And Me._worker3.IsBusy And Me._worker4.IsBusy And Me._worker6.IsBusy And Me._worker7.IsBusy And Me._worker8.IsBusy And Me._worker9.IsBusy And Me._worker10.IsBusy And Me._worker11.IsBusy
             ' DoEvents keeps the form processing messages, so worker completion events, which
             ' BackgroundWorker raises on the UI thread, can still run while this handler waits.
             Application.DoEvents()
@@ -495,7 +495,7 @@ Partial Public Class Form1
 
         If MySQL_Dump.Checked = True Then
             Try
-                Me.bwMYSQLDump.RunWorkerAsync()
+                Me._worker3.RunWorkerAsync()
             Catch ex As Exception
                 BackupCounter = BackupCounter + 1
             End Try

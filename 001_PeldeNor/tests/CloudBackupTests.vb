@@ -286,6 +286,29 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
+    ' Own cloud immediate (Form1.39 RunBackup17 on _worker11): it logs in to the WebDAV server of
+    ' einstellungen_oline and lists the files of the listed folder, but cuts each path at its last
+    ' backslash, which Mono's paths lack: each upload is logged as failed.
+    <Fact>
+    Public Sub OwnCloudImmediateLogsInAndFailsAtItsWindowsPaths()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            Sql(Datenbank.Datei, "DELETE FROM laufwerksauswahl_backup")
+            Sql(Datenbank.Datei, "INSERT INTO laufwerksauswahl_backup (bucname) VALUES (@p0)", quelle)
+            Sql(Datenbank.Datei, "INSERT INTO einstellungen_oline (buname, passwort, Server) VALUES ('user', 'secret', 'http://127.0.0.1/dav')")
+            programm.Auf(Sub(f) f._ownCheckBox.Checked = True)
+
+            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker11)
+
+            Assert.Null(ende.Fehler)
+            Assert.Equal(2, programm.Auf(Function(f) f._ownListBox.Items.Count))
+            Assert.Equal(2, Split(Protokoll(programm), "Probleme beim Upload").Length - 1)
+            Assert.True(Directory.Exists(Path.Combine(wolke, "WebDav_127.0.0.1_dav")))
+        Finally
+            OrdnerWeg(wolke, quelle)
+        End Try
+    End Sub
+
     ' The SmartDrive backup2 (Form1.40) reads its login from Directories under columns its query does
     ' not select, which it reports: it opens without a user, is refused and ends before storing anything.
     <Fact>
