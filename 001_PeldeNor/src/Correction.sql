@@ -15,6 +15,11 @@ CREATE TABLE exchange (Backupordner nvarchar(4000), Loginname nvarchar(4000));
 CREATE TABLE Ms_outlook (Pfad nvarchar(4000), Backupordner nvarchar(4000), Loginname nvarchar(4000));
 CREATE TABLE lotuus_notes (Pfad nvarchar(4000), Backupordner nvarchar(4000), Loginname nvarchar(4000));
 CREATE TABLE Oracle (Pfad nvarchar(4000));
+-- The tables the clear button (Form1.48 CreateDatabaseTables) empties; the code names only their identity numbering
+CREATE TABLE Backupsätze (ID int);
+CREATE TABLE Quellverzeichnisse (ID int);
+CREATE TABLE Zielverzeichnisse (ID int);
+CREATE TABLE CBSD_Backupsätze (ID int);
 
 -- Local and USB backups
 -- tb_standardpath, tb_directory, tb_optionen and tb_ftp are read by column position (Form1.12); feldN are columns it skips.

@@ -134,7 +134,7 @@ Partial Public Class Form1
     End Function
 #End Region
 
-    Private Sub CancelBackgroundWorkers(ByVal sender As Object, ByVal e As System.EventArgs) Handles _cancelBackupMenuItem.Click
+    Private Sub CancelBackgroundWorkers(ByVal sender As Object, ByVal e As System.EventArgs) Handles _cancelBackupMenuItem.Click, _action2Button.Click, Button1.Click, abbrechen_button.Click, backupAbbrechBtn.Click
         lblStatus.Text = "Beende..."
         ' CancelAsync only requests a stop and returns at once. Each job ends when it next checks
         ' for cancellation.

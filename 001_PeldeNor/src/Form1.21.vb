@@ -229,7 +229,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnStartClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnStartClick(ByVal sender As Object, ByVal e As EventArgs) Handles _action4Button.Click
 
         Try
             Me.BackgroundWorker4.RunWorkerAsync()
@@ -242,7 +242,7 @@ Partial Public Class Form1
     ''' Runs on the worker thread, so every label or message update goes through Invoke to the UI
     ''' thread.
     ''' </summary>
-    Private Sub OnBackupDoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+    Private Sub OnBackupDoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BackgroundWorker4.DoWork
         Try
 
             Me.Invoke(New UiCallback(AddressOf Me.tllabelle3), New Object() {CStr(Now) & " Source Value "})
@@ -357,7 +357,7 @@ Partial Public Class Form1
     ''' without the flag a second click could start a nested comparison. OnRunComparisonAgain shares
     ''' the same flag, so only one of the two runs at a time.
     ''' </summary>
-    Private Sub OnRunComparison(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRunComparison(ByVal sender As Object, ByVal e As EventArgs) Handles _action10Button.Click
 
         If Me.runvergleich = True Then
 
@@ -468,7 +468,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub OnRunComparisonAgain(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRunComparisonAgain(ByVal sender As Object, ByVal e As EventArgs) Handles _action3Button.Click
 
         ' Same guard and sequence as OnRunComparison, using the shared runvergleich flag.
         If Me.runvergleich = True Then
@@ -635,7 +635,7 @@ Partial Public Class Form1
 
 #End Region
 
-    Private Sub OnOpenBackupClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnOpenBackupClick(ByVal sender As Object, ByVal e As EventArgs) Handles _action5Button.Click
         AppContainer.GetForms.Form2.Show()
         ' The options form must be shown before the click is triggered so the button acts on a
         ' visible form.

@@ -602,7 +602,7 @@ Partial Public Class Form1
         My.Forms.Form1.Show()
     End Sub
 
-    Private Sub LaunchExternalProgram(e As Object, [as] As EventArgs)
+    Private Sub LaunchExternalProgram(e As Object, [as] As EventArgs) Handles _logoPictureBox.Click
         Dim Process1 As System.Diagnostics.Process
 
         Process1 = New System.Diagnostics.Process()

@@ -12,7 +12,7 @@ Partial Public Class Form1
     ''' Empties the four backup tables and resets their numbering. The first failing statement skips
     ''' all later ones, and the connection is closed either way.
     ''' </summary>
-    Private Sub CreateDatabaseTables(sender As Object, e As EventArgs)
+    Private Sub CreateDatabaseTables(sender As Object, e As EventArgs) Handles Button58.Click
         Dim cmd As New SqlCeCommand
         Dim cn As SqlCeConnection
         Dim strQuery As String = String.Empty
@@ -62,14 +62,14 @@ Partial Public Class Form1
         cn.Close()
     End Sub
 
-    Private Sub LaunchExternalProgram2(sender As Object, e As EventArgs)
+    Private Sub LaunchExternalProgram2(sender As Object, e As EventArgs) Handles _stratoLogoPictureBox.Click
         Dim proc As New System.Diagnostics.Process()
         ' With no folder given, the file must be found at start time or Start throws.
         proc.StartInfo.FileName = "ExternalProgram.exe"
         proc.Start()
     End Sub
 
-    Private Sub HandlePlaceholderClick(sender As Object, e As EventArgs)
+    Private Sub HandlePlaceholderClick(sender As Object, e As EventArgs) Handles _adPictureBox5.Click, _adPictureBox6.Click, _adPictureBox7.Click
 
     End Sub
 End Class

@@ -19,7 +19,7 @@ Partial Public Class Form1
     ''' series of database statements. It then either stops a running schedule, or waits for the
     ''' database and starts the timed backups. Nothing here cancels the close.
     ''' </summary>
-    Private Sub StartBackup(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosing
+    Private Sub StartBackup(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosing, ButtonbackupstartenProgram.Click, ButtonBackupstartenProfile.Click
         ' An empty job list stops the method here, before any database work or change of state.
         If lvwJobs.Items.Count < 1 Then
             MsgBox(StringTable.ResolveString(-896954157))

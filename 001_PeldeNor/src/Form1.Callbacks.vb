@@ -39,9 +39,10 @@ Partial Public Class Form1
         RichTextBox1.AppendText(CStr(Now) & vbCrLf)
     End Sub
 
-    ' The comparison of the source with the database, run from the worker on the UI thread.
+    ' The comparison worker's change into the database (OnBackupDoWork, between "Source Value" and
+    ' "Job beendet"): it records that step in the Log table. The comparison itself is its starter's.
     Private Sub aenderungindb()
-        Invoke(New MethodInvoker(Sub() OnRunComparison(Me, EventArgs.Empty)))
+        LogToDatabase("Source Value")
     End Sub
 
     Private Sub aceptinit(ByVal text As String)

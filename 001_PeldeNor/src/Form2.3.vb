@@ -23,7 +23,7 @@ Partial Public Class Form2
     Public efertig, eabbruch As Boolean
 
 
-    Private Sub ShowReport(sender As Object, e As EventArgs)
+    Private Sub ShowReport(sender As Object, e As EventArgs) Handles _button3.Click
         Form4.Show()
     End Sub
 

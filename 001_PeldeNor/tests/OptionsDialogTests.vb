@@ -221,6 +221,27 @@ Public Class OptionsDialogTests
         End Try
     End Sub
 
+    ' The main window's backup button shows the options (open already: their Load stops at its
+    ' first line) and clicks their backup button, which asks for the folder to copy.
+    <Fact>
+    Public Sub MainWindowsBackupButtonOpensTheOptionsFolderCopy()
+        Optionen()
+        KlickeAuf(programm, "_action5Button")
+        Assert.Equal("Please choose a folder.", WaehleOrdner(Nothing, 10))
+        Aufraeumen()
+    End Sub
+
+    <Fact>
+    Public Sub DeleteBackupsButtonShowsTheProgressWindow()
+        Dim form2 = Optionen()
+        Ausloesen(programm, Sub(f)
+                                form2._tabControl1.SelectedTab = form2._tabPage2
+                                form2._button3.PerformClick()
+                            End Sub)
+        Assert.NotNull(Offen(Of PeldeNor.Form4)(10))
+        Aufraeumen()
+    End Sub
+
     <Fact>
     Public Sub DropboxButtonOpensTheDropboxLogin()
         Dim form2 = Optionen()

@@ -25,8 +25,10 @@ Public Class WerbungTests
                                  End Function))
     End Sub
 
-    ' Each link opens a web page whose address is a hidden text: the start of the browser fails there.
+    ' Each link opens a web page whose address is a hidden text (the logo: the program it starts):
+    ' the start fails there.
     <Theory>
+    <InlineData("_logoPictureBox")>
     <InlineData("_adPictureBox1")>
     <InlineData("_adPictureBox2")>
     <InlineData("_adPictureBox3")>
@@ -42,6 +44,14 @@ Public Class WerbungTests
                                                          End If
                                                      End Sub)
         Assert.IsType(Of InvalidOperationException)(ausnahme)
+        Assert.Contains("Process.Start", ausnahme.StackTrace)
+    End Sub
+
+    ' The Strato logo starts ExternalProgram.exe from the working folder, where there is none.
+    <Fact>
+    Public Sub StratoLogoStartsAProgramThatIsNotThere()
+        Dim ausnahme As Exception = Fehler(programm, Sub(f) Loese(f._stratoLogoPictureBox, "OnClick", EventArgs.Empty))
+        Assert.IsType(Of ComponentModel.Win32Exception)(ausnahme)
         Assert.Contains("Process.Start", ausnahme.StackTrace)
     End Sub
 End Class
