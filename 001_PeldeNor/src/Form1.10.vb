@@ -138,9 +138,10 @@ Partial Public Class Form1
         lblStatus.Text = "Beende..."
         ' CancelAsync only requests a stop and returns at once. Each job ends when it next checks
         ' for cancellation.
-        bw.CancelAsync()
-        bwFolderBackup.CancelAsync()
-        bwFolderFileBackup.CancelAsync()
+        _worker1.CancelAsync()
+        bwFTPBackup.CancelAsync()
+        _localWorker.CancelAsync()
+        _backup3Worker.CancelAsync()
         _worker4.CancelAsync()
         _worker6.CancelAsync()
         _worker7.CancelAsync()

@@ -407,7 +407,7 @@ Partial Public Class Form1
             Try
                 ' RunWorkerAsync throws while the worker is already busy. The exception is
                 ' ignored, so a running upload simply continues.
-                Me.FTPBackupUpload.RunWorkerAsync()
+                Me.bwFTPBackup.RunWorkerAsync()
             Catch ex As Exception
 
             End Try

@@ -23,7 +23,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub BackupButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         ' An empty job list is refused before the settings database is opened.
-        If job_liste.Items.Count < 1 Then
+        If lvwJobs.Items.Count < 1 Then
             MsgBox("Es ist kein Job zum starten vorhanden! Bitte überprüfen Sie Ihre Konfiguration.")
             Exit Sub
         End If

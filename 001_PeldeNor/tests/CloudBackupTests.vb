@@ -286,6 +286,30 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
+    ' The database-server run (Form1.8's start, Button15) with a job listed starts the ticked job,
+    ' here various2 on _worker10, waits for it and reports the run done.
+    <Fact>
+    Public Sub ServerRunStartsTheTickedJobAndReportsItsEnd()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            WebDavEinstellungen("user", quelle)
+            Klicke(programm, Sub(f)
+                                 For Each schalter As CheckBox In {f.mssql_checkbox, f.mysql_checkbox, f.maxdb_checkbox, f._cloudmeCheckBox, f._tonlineCheckBox, f._stratoCheckBox, f.exchange_checkbox, f.outlook_checkbox, f._ownCheckBox}
+                                     schalter.Checked = False
+                                 Next
+                                 f._various2CheckBox.Checked = True
+                                 f.lvwJobs.Items.Add("Job")
+                                 f.Button15.PerformClick()
+                             End Sub)
+            ' The window hides while the job runs (see Programm.Verborgen): the click has come first.
+            Assert.True(programm.Verborgen(Function() Programm.Warte(Function() Programm.SchliesseDialoge() IsNot Nothing AndAlso programm.Auf(Function(f) f._mainStatusLabel.Text) = "Backup beendet. Bereit", 60)))
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup"), "", quelle), "a.txt")))
+        Finally
+            programm.Auf(Sub(f) f.lvwJobs.Items.Clear())
+            OrdnerWeg(wolke, quelle)
+        End Try
+    End Sub
+
     ' The SmartDrive backup2 (Form1.40) reads its login from Directories under columns its query does
     ' not select, which it reports: it opens without a user, is refused and ends before storing anything.
     <Fact>

@@ -33,7 +33,8 @@ Public Class LocalBackupTests
     End Function
 
     ' The immediate backup as the backup button's worker runs it: the sources of tb_standardpath into
-    ' the target of tb_directory; cancelled at once when abbrechen is set. Gives the BackupCounter rise.
+    ' the target of tb_directory; when abbrechen is set, the tray's cancel item (Form1.10) is clicked
+    ' once the first file is saved. Gives the BackupCounter rise.
     Private Function Sichere(ziel As String, abbrechen As Boolean, ParamArray quellen As String()) As Integer
         For Each tabelle As String In {"tb_standardpath", "tb_directory", "tb_optionen"}
             Sql(Datenbank.Datei, "DELETE FROM " & tabelle)
@@ -44,10 +45,10 @@ Public Class LocalBackupTests
         Sql(Datenbank.Datei, "INSERT INTO tb_directory (id, zielpfad) VALUES (1, @p0)", ziel)
         Sql(Datenbank.Datei, "INSERT INTO tb_optionen (id, zeitstempel) VALUES (1, 0)")
         Dim zaehler As Integer = programm.Auf(Function(f) f.BackupCounter)
-        programm.Auf(Sub(f)
-                         f._worker1.RunWorkerAsync()
-                         If abbrechen Then f._worker1.CancelAsync()
-                     End Sub)
+        programm.Auf(Sub(f) f._worker1.RunWorkerAsync())
+        If abbrechen AndAlso Programm.Warte(Function() Directory.Exists(ziel) AndAlso Directory.EnumerateFiles(ziel, "*", SearchOption.AllDirectories).Any(), 30) Then
+            programm.Auf(Sub(f) f._cancelBackupMenuItem.PerformClick())
+        End If
         Assert.Equal(0, Lokal.Fertig(programm, Function(f) f._worker1))
         Return programm.Auf(Function(f) f.BackupCounter) - zaehler
     End Function
@@ -100,14 +101,22 @@ Public Class LocalBackupTests
         Assert.Equal("Inhalt von c.txt", File.ReadAllText(Gesichert(zwei, "c.txt")))
     End Sub
 
-    ' A target that cannot be made (below a file) and a cancel: nothing is saved, the run is counted as done.
+    ' A target that cannot be made (below a file): nothing is saved, the run is counted as done.
     <Fact>
-    Public Sub ImmediateBackupToAnUnreachableTargetOrCancelledSavesNothingAndIsCounted()
+    Public Sub ImmediateBackupToAnUnreachableTargetSavesNothingAndIsCounted()
         Dim eins As String = Quelle("eins", "a.txt")
         File.WriteAllText(Path.Combine(ordner, "datei"), "")
         Assert.Equal(1, Sichere(Path.Combine(ordner, "datei", "ziel"), False, eins))
-        Assert.Equal(1, Sichere(ziel, True, eins))
         Assert.False(Directory.Exists(ziel))
+    End Sub
+
+    ' The tray's cancel item stops a running copy: of 300 files only those saved before the click are there.
+    <Fact>
+    Public Sub CancelItemStopsARunningImmediateBackup()
+        Dim eins As String = Quelle("eins", Enumerable.Range(1, 300).Select(Function(i) i & ".txt").ToArray())
+        Sichere(ziel, True, eins)
+        Assert.InRange(Directory.GetFiles(ziel & eins).Length, 1, 299)
+        Assert.Equal("Beende...", programm.Auf(Function(f) f.LblStatus.Text))
     End Sub
 
     ' A locked source file (opened by another program) goes through the hand-over files in

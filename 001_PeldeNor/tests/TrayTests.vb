@@ -1,4 +1,4 @@
-' The tray icon and its menu (Form1.10): show, double click, cancel, and the three backup items.
+' The tray icon and its menu (Form1.10): show, double click and the three backup items (cancel: LocalBackupTests).
 <Collection("Programm")>
 Public Class TrayTests
     Private ReadOnly programm As Programm
@@ -24,30 +24,6 @@ Public Class TrayTests
                          Loese(f._trayIcon, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
                      End Sub)
         Assert.True(programm.Auf(Function(f) f.WindowState = FormWindowState.Normal AndAlso f.ShowInTaskbar))
-    End Sub
-
-    <Fact>
-    Public Sub CancelItemAsksTheRunningWorkersToStop()
-        Dim gestoppt As Boolean = False
-        Dim arbeit As ComponentModel.DoWorkEventHandler =
-            Sub(sender, e)
-                Dim ende As Date = Now.AddSeconds(20)
-                While Not CType(sender, ComponentModel.BackgroundWorker).CancellationPending AndAlso Now < ende
-                    Threading.Thread.Sleep(20)
-                End While
-                gestoppt = Now < ende
-            End Sub
-        programm.Auf(Sub(f)
-                         AddHandler f.bw.DoWork, arbeit
-                         f.bw.RunWorkerAsync()
-                         f._cancelBackupMenuItem.PerformClick()
-                     End Sub)
-        Try
-            Assert.True(Programm.Warte(Function() gestoppt, 10))
-            Assert.Equal("Beende...", programm.Auf(Function(f) f.LblStatus.Text))
-        Finally
-            programm.Auf(Sub(f) RemoveHandler f.bw.DoWork, arbeit)
-        End Try
     End Sub
 
     ' Each backup starter first refuses an empty job list with a message (the scheduler's and the
