@@ -83,6 +83,14 @@ Partial Public Class Form1
 
                     cb_use_compresseddirectory_value = reader("cb_use_compresseddirectory_value")
                 End If
+                If (Not IsDBNull(reader("date_directory_value"))) Then
+
+                    dropboxpass = reader("date_directory_value")
+                End If
+                If (Not IsDBNull(reader("dropboxusername"))) Then
+
+                    dropboxusername = reader("dropboxusername")
+                End If
 
             End While
             reader.Close()
@@ -100,14 +108,6 @@ Partial Public Class Form1
             command.ExecuteNonQuery()
             reader = command.ExecuteReader()
             While reader.Read()
-                If (Not IsDBNull(reader("date_directory_value"))) Then
-
-                    dropboxpass = reader("date_directory_value")
-                End If
-                If (Not IsDBNull(reader("dropboxusername"))) Then
-
-                    dropboxusername = reader("dropboxusername")
-                End If
 
             End While
             reader.Close()

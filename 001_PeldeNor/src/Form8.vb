@@ -100,6 +100,7 @@ Public Class Form8
 
     'Laden
     Private Sub Form8_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
+        EnableBackupCheckBox.Visible = True
         Dim verbindung As SqlCeConnection
         Dim chek As Boolean = False
         verbindung = New SqlCeConnection("Data Source=" & AppDomain.CurrentDomain.BaseDirectory & "settings_bckp.sdf" & ";")

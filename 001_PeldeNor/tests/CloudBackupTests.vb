@@ -286,21 +286,29 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' The SmartDrive backup2 (Form1.40) reads its login from Directories under columns its query does
-    ' not select, which it reports: it opens without a user, is refused and ends before storing anything.
+    ' SmartDrive backup2 (Form1.40 RunBackup18 on _backup2EundeWorker): logs in with the account of
+    ' einstellungen and uploads the files of its list, each into its folder. Its closing notice reads columns
+    ' the settings table lacks (reported), then it sleeps a minute: the test waits for that report.
     <Fact>
-    Public Sub SmartDriveBackup2WithoutUserIsRefused()
+    Public Sub SmartDriveBackup2UploadsTheListedFiles()
         Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
         Try
+            Sql(Datenbank.Datei, "DELETE FROM einstellungen")
             Sql(Datenbank.Datei, "DELETE FROM Directories")
-            Sql(Datenbank.Datei, "INSERT INTO Directories (userpath_value, SourceDirectory_value) VALUES ('benutzer', @p0)", quelle)
+            Sql(Datenbank.Datei, "INSERT INTO einstellungen (dropboxusername, date_directory_value) VALUES ('user', 'secret')")
+            Sql(Datenbank.Datei, "INSERT INTO Directories (SourceDirectory_value) VALUES (@p0)", quelle)
+            Dim bericht As String = programm.Verborgen(Function()
+                                                          programm.Auf(Sub(f)
+                                                                           f._backup2EundeListBox.Items.Add("\." & quelle.Replace("/", "\") & "\a.txt")
+                                                                           f._backup2EundeWorker.RunWorkerAsync()
+                                                                       End Sub)
+                                                          Return Meldung(30)
+                                                      End Function)
 
-            Dim ende As Programm.Ende = programm.Lauf(Function(f) f._backup2EundeWorker)
-
-            Assert.Null(ende.Fehler)
-            Assert.Equal({"Index was outside the bounds of the array."}, ende.Meldungen)
-            Assert.Empty(Directory.GetFileSystemEntries(wolke))
+            Assert.Contains("no such column: put_notifications_bool", bericht)
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(wolke, "SmartDrive", quelle.TrimStart("/"c), "a.txt")))
         Finally
+            programm.Auf(Sub(f) f._backup2EundeListBox.Items.Clear())
             OrdnerWeg(wolke, quelle)
         End Try
     End Sub

@@ -23,13 +23,12 @@ Public Class SettingsEditorTests
     Private Function Editor(pfad As String) As PeldeNor.Form8
         Ausloesen(programm, Sub(f)
                                 f._pathTextBox.Text = pfad
-                                PeldeNor.My.MyProject.Forms.Form8.Show()
+                                f._settings2MenuItem.PerformClick()
                             End Sub)
         Return Offen(Of PeldeNor.Form8)(10)
     End Function
 
-    ' The save button is enabled by the editor's own check box (hidden in the designer, an alpha
-    ' feature); the tests check it as its handler expects.
+    ' The save button is enabled by the editor's own check box, which its Load shows.
     <Fact>
     Public Sub SaveStoresTheSettingsAndWritesTheFolderListEncrypted()
         Dim ziel As String = NeuerOrdner(), ordner As String = NeuerOrdner()
@@ -39,8 +38,9 @@ Public Class SettingsEditorTests
             Ausloesen(programm, Sub(f) Klick(form8.LogoPictureBox))
             Assert.Equal("Pfad zum Datenbank speicherort auswählen.", WaehleOrdner(ordner, 10))
             Assert.True(WarteAuf(programm, Function(f) form8.PathListBox.Items.Count = 1))
+            Assert.True(programm.Auf(Function(f) form8.EnableBackupCheckBox.Visible))
             Ausloesen(programm, Sub(f)
-                                    form8.EnableBackupCheckBox.Checked = True
+                                    Klick(form8.EnableBackupCheckBox)
                                     form8.TripleDesCheckBox.Checked = True
                                     form8.ZipCheckBox.Checked = True
                                     form8.PasswordTextBox.Text = "geheim"
@@ -64,7 +64,7 @@ Public Class SettingsEditorTests
         Dim ziel As String = Path.Combine(Path.GetTempPath(), "peldenor-fehlt-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         Dim form8 = Editor(ziel)
         Ausloesen(programm, Sub(f)
-                                form8.EnableBackupCheckBox.Checked = True
+                                Klick(form8.EnableBackupCheckBox)
                                 form8.BackupButton.PerformClick()
                             End Sub)
         Assert.Equal("Fehler beim speichern der Datei von " & ziel & "PELDENOR.DAT", Meldung(10))
