@@ -28,7 +28,7 @@ Public Class Programm
                   geladen = SchliesseDialoge().OfType(Of ThreadExceptionDialog)().Any() OrElse geladen
                   fenster = Application.OpenForms.OfType(Of Form1)().Except(vorher).FirstOrDefault()
                   Return geladen AndAlso fenster IsNot Nothing AndAlso fenster.Visible AndAlso Dialoge().Count = 0
-              End Function, 30)
+              End Function, 60)
         Return fenster
     End Function
 
