@@ -325,7 +325,7 @@ Partial Public Class Form1
 
             Dim akteBEnde As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & datenbankpfad & ";")
 
-            Me.FStimer.Stop()
+            Me._dbBackupTimer.Stop()
 
             Application.DoEvents()
 
@@ -440,7 +440,7 @@ Partial Public Class Form1
 
             Application.DoEvents()
 
-            Me.FStimer.Enabled = True
+            Me._dbBackupTimer.Enabled = True
             Me._extraCheckTimer.Enabled = True
 
         End If
