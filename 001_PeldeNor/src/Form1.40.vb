@@ -83,9 +83,9 @@ Partial Public Class Form1
 
                     cb_use_compresseddirectory_value = reader("cb_use_compresseddirectory_value")
                 End If
-                If (Not IsDBNull(reader("date_directory_value"))) Then
+                If (Not IsDBNull(reader("dropboxpass"))) Then
 
-                    dropboxpass = reader("date_directory_value")
+                    dropboxpass = reader("dropboxpass")
                 End If
                 If (Not IsDBNull(reader("dropboxusername"))) Then
 

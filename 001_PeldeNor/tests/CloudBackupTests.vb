@@ -342,7 +342,7 @@ Public Class CloudBackupTests
         Try
             Sql(Datenbank.Datei, "DELETE FROM einstellungen")
             Sql(Datenbank.Datei, "DELETE FROM Directories")
-            Sql(Datenbank.Datei, "INSERT INTO einstellungen (dropboxusername, date_directory_value) VALUES ('user', 'secret')")
+            Sql(Datenbank.Datei, "INSERT INTO einstellungen (dropboxusername, dropboxpass) VALUES ('user', 'secret')")
             Sql(Datenbank.Datei, "INSERT INTO Directories (SourceDirectory_value) VALUES (@p0)", quelle)
             Dim bericht As String = programm.Verborgen(Function()
                                                           programm.Auf(Sub(f)
@@ -369,9 +369,8 @@ Public Class CloudBackupTests
         Sql(Datenbank.Datei, "INSERT INTO pfad (pfad) VALUES (@p0)", quelle)
     End Sub
 
-    ' The routines whose database connection string is a hidden text (or, in Form1.40, names
-    ' "DataSource" without the space) or whose first statement is one: each is joined to its
-    ' worker and stops there, before any cloud access.
+    ' The routines whose database connection string is a hidden text or whose first statement is
+    ' one: each is joined to its worker and stops there, before any cloud access.
     <Theory>
     <InlineData("_worker3")>
     <InlineData("_cloudmeWorker")>

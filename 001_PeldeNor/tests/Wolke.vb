@@ -59,8 +59,9 @@ Public Module Wolke
         Return Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), name)
     End Function
 
-    ' The Dropbox change queue armed as a user arms it: the Dropbox box ticked (with dw.exe beside the
-    ' program, which the box asks for), the worker label "processing" and a number in tbx0.
+    ' The Dropbox change queue armed: the Dropbox box ticked as a user ticks it (with dw.exe beside the
+    ' program, which the box asks for); the worker label "processing", which no starter sets (see the
+    ' README), and a number in tbx0.
     Public Sub DropboxAn(programm As Programm)
         Dim dw As String = BeimProgramm("dw.exe")
         File.WriteAllBytes(dw, New Byte() {})
