@@ -48,6 +48,19 @@ namespace ProgressControls.Tests
 		}
 
 		[Fact]
+		public void PieSpinStartedTwiceStepsOncePerTick()
+		{
+			var spin = new PieSpin { Value = 0 };
+			spin.StartAuto(1, 5);
+			spin.StartAuto(1, 5);
+			var clock = Stopwatch.StartNew();
+			while (spin.Value == 0 && clock.ElapsedMilliseconds < 5000)
+				Application.DoEvents();
+			spin.StopAuto();
+			Assert.Equal(5, spin.Value);
+		}
+
+		[Fact]
 		public void PieSpinRunsOneStepPastMaximumThenWrapsToZero()
 		{
 			var spin = new PieSpin { Maximum = 100, Value = 100 };

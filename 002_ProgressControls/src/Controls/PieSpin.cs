@@ -47,16 +47,18 @@ namespace ProgressControls.Controls
 		public void StartAuto(int IntervalAsMs= 50, int Step = 5)
 		{
 			main.Interval = IntervalAsMs;
-			// Each call adds another Tick handler without removing the old one, so calling
-			// StartAuto twice makes each tick add Step twice.
-			main.Tick += (sender, e) => {
+			// Each call replaces the previous Tick handler, so only the latest Step applies.
+			main.Tick -= autoTick;
+			autoTick = (sender, e) => {
 				// Each tick adds Step until Value passes Maximum, then wraps to 0, so Value can
 				// run one step past Maximum (with Step 5 and Maximum 100 the last painted value is
 				// 105). The wrap goes to 0, not to Minimum.
 				Value = Convert.ToInt32(Interaction.IIf((Value <= Maximum), Value + Step, 0));
 			};
+			main.Tick += autoTick;
 			main.Start();
 		}
+		private EventHandler autoTick;
 		private Timer main = new Timer();
 		protected override void OnPaint(PaintEventArgs e)
 		{
