@@ -48,6 +48,14 @@ namespace ProgressControls.Tests
 		}
 
 		[Fact]
+		public void ProgressBarPaintsAtZeroProgress()
+		{
+			var bar = new Controls.ProgressBar { Size = new Size(200, 30), Value = 0 };
+			using (var bitmap = new Bitmap(200, 30))
+				bar.DrawToBitmap(bitmap, new Rectangle(0, 0, 200, 30));
+		}
+
+		[Fact]
 		public void PieSpinStartedTwiceStepsOncePerTick()
 		{
 			var spin = new PieSpin { Value = 0 };

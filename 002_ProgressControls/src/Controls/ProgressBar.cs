@@ -67,12 +67,14 @@ namespace ProgressControls.Controls
 			decimal progress = (Value - Minimum) / (decimal) (Maximum - Minimum);
 
 			// Fill width scales the inner width by the fraction: Width 205 at 0.5 gives 100 px.
-			// Values outside Minimum..Maximum give a bar wider than the track or a negative width.
+			// Values above Maximum give a bar wider than the track; at or below Minimum nothing is filled.
 			var recProgress = new Rectangle(2, 2, Convert.ToInt32((Width - 5) * progress), Height - 6);
-			var prog = RectanglePath(recProgress, 11);
-			var progGradBrush = new LinearGradientBrush(recProgress, ThemeColor, Color.FromArgb(190, ThemeColor), 90);
-			progGradBrush.SetSigmaBellShape(1);
-			e.Graphics.FillPath(progGradBrush, prog);
+			if (recProgress.Width > 0) {
+				var prog = RectanglePath(recProgress, 11);
+				var progGradBrush = new LinearGradientBrush(recProgress, ThemeColor, Color.FromArgb(190, ThemeColor), 90);
+				progGradBrush.SetSigmaBellShape(1);
+				e.Graphics.FillPath(progGradBrush, prog);
+			}
 
 		}
 		
