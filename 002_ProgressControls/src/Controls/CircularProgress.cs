@@ -17,11 +17,11 @@ namespace ProgressControls.Controls
 			get { return _ThemeColor; }
 			set { _ThemeColor = value; }
 		}
-		private int a;
+		private int _AnimationSpeed;
 		public int AnimationSpeed {
-			get { return a; }
+			get { return _AnimationSpeed; }
 			set {
-				a = value;
+				_AnimationSpeed = value;
 				// Sets the timer period in milliseconds directly; a larger value makes the spin
 				// slower, and zero is rejected by the Windows Forms timer.
 				main.Interval = value;
@@ -35,9 +35,9 @@ namespace ProgressControls.Controls
 			main.Interval = AnimationSpeed;
 			// Autostart is still false at this point, so the timer always starts disabled; set
 			// Autostart to run it.
-			main.Enabled = (Autostart) ? true : false;
+			main.Enabled = Autostart;
 			TickWidth = 140;
-			z = false;
+			_Autostart = false;
 			Angle1 = 270;
 			Angle2 = 90;
 			ThemeColor = Color.Firebrick;
@@ -58,11 +58,11 @@ namespace ProgressControls.Controls
 			get { return _TickStyle; }
 			set { _TickStyle = value; }
 		}
-		private bool z;
+		private bool _Autostart;
 		public bool Autostart {
-			get { return z; }
+			get { return _Autostart; }
 			set {
-				z = value;
+				_Autostart = value;
 				main.Enabled = value;
 			}
 		}
@@ -78,12 +78,12 @@ namespace ProgressControls.Controls
 
 		int Angle1;
 		int Angle2;
-		public int TranslateToAngel(int @int)
+		public int TranslateToAngel(int angle)
 		{
-			if (@int > 360) {
-				return @int - 360;
+			if (angle > 360) {
+				return angle - 360;
 			} else {
-				return @int;
+				return angle;
 			}
 		}
 		protected override void OnPaint(PaintEventArgs e)

@@ -18,11 +18,11 @@ namespace ProgressControls.Controls
 			get { return _Maximum; }
 			set { _Maximum = value; }
 		}
-		private int ii;
+		private int _Current;
 		public int Current {
-			get { return ii; }
+			get { return _Current; }
 			set {
-				ii = value;
+				_Current = value;
 				if (ValueChangedEvent != null) {
 					ValueChangedEvent(this, value);
 				}
@@ -91,11 +91,9 @@ namespace ProgressControls.Controls
 			// the horizontal centring value is ignored.
 			var p = new Point(Convert.ToInt32(Math.Round((Width - Maximum * 15) * 0.5)), Convert.ToInt32(Math.Round((Height - 10) * 0.5)));
 			{
-				var _with5 = p;
 				var itemx = 5;
-				var itemy = _with5.Y;
-				var loopTo = Maximum;
-				for (int i = 1; i <= loopTo; i++) {
+				var itemy = p.Y;
+				for (int i = 1; i <= Maximum; i++) {
 					itemx += 15;
 					e.Graphics.FillEllipse(recGradBrush, new Rectangle(itemx, itemy, 10, 10));
 					Rects.Add(new Rectangle(itemx, itemy, 10, 10));

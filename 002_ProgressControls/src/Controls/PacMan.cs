@@ -15,13 +15,12 @@ namespace ProgressControls.Controls
 		
 		public PacMan()
 		{
-			var _with3 = main;
-			_with3.Interval = 200;
-			// z is still false here, so the timer is off until Autostart is set to true.
-			_with3.Enabled = (Autostart) ? true : false;
+			main.Interval = 200;
+			// Autostart is still false here, so the timer is off until Autostart is set to true.
+			main.Enabled = Autostart;
 			Angle = 270;
 			Angle2 = 30;
-			z = false;
+			_Autostart = false;
 			ThemeColor = Color.Firebrick;
 			SetStyle(ControlStyles.OptimizedDoubleBuffer, true);
 			main.Tick += Tick;
@@ -35,11 +34,11 @@ namespace ProgressControls.Controls
 			Angle2 = (Angle2 == 30) ? 360 : 30;
 			Invalidate();
 		}
-		private bool z;
+		private bool _Autostart;
 		public bool Autostart {
-			get { return z; }
+			get { return _Autostart; }
 			set {
-				z = value;
+				_Autostart = value;
 				if (value) {
 					main.Start();
 				} else {

@@ -2,7 +2,6 @@ using System;
 using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
-using Microsoft.VisualBasic;
 
 namespace ProgressControls.Controls
 {
@@ -11,8 +10,7 @@ namespace ProgressControls.Controls
 
 		public PieSpin()
 		{
-			var _with1 = main;
-			_with1.Interval = 50;
+			main.Interval = 50;
 			Maximum = 100;
 			Value = 50;
 			this.Size = new Size(300, 300);
@@ -53,7 +51,7 @@ namespace ProgressControls.Controls
 				// Each tick adds Step until Value passes Maximum, then wraps to 0, so Value can
 				// run one step past Maximum (with Step 5 and Maximum 100 the last painted value is
 				// 105). The wrap goes to 0, not to Minimum.
-				Value = Convert.ToInt32(Interaction.IIf((Value <= Maximum), Value + Step, 0));
+				Value = Value <= Maximum ? Value + Step : 0;
 			};
 			main.Tick += autoTick;
 			main.Start();

@@ -12,11 +12,11 @@ namespace ProgressControls.Controls
 			get { return _ThemeColor; }
 			set { _ThemeColor = value; }
 		}
-		private int ii;
+		private int _Value;
 		public int Value {
-			get { return ii; }
+			get { return _Value; }
 			set {
-				ii = value;
+				_Value = value;
 				// Only raises ProgressChanged; it does not call Invalidate, so the bar repaints
 				// only when something else triggers it.
 				if (ProgressChangedEvent != null) {
