@@ -515,11 +515,11 @@ Public Class Form1
                 log(Chr(34) & "Durchsuche Ordner:" & Chr(34) & path)
 
                 Try
-                    Dim fbt As New ay("*.*")
-                    fbt.sf(path, True)
+                    Dim fbt As New DateiSuche("*.*")
+                    fbt.Suche(path, True)
 
                     Try
-                        For Each GefundeneDateien As FileInfo In fbt.sf()
+                        For Each GefundeneDateien As FileInfo In fbt.Dateien()
                             pfad = GefundeneDateien.FullName.ToString()
                             If pfad.Contains(",") Then
                                 neuername = pfad.Replace(",", "_")
@@ -754,11 +754,11 @@ Public Class Form1
                 log(Chr(34) & "Durchsuche Ordner:" & Chr(34) & path)
 
                 Try
-                    Dim fbt As New ay("*.*")
-                    fbt.sf(path, True)
+                    Dim fbt As New DateiSuche("*.*")
+                    fbt.Suche(path, True)
 
                     Try
-                        For Each GefundeneDateien As FileInfo In fbt.sf()
+                        For Each GefundeneDateien As FileInfo In fbt.Dateien()
                             pfad = GefundeneDateien.FullName.ToString()
                             If pfad.Contains(",") Then
                                 neuername = pfad.Replace(",", "_")

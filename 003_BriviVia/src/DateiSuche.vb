@@ -1,6 +1,6 @@
-' File search of the indexing workers: sf(path, True) collects the files below path that fit
-' the pattern, sf() gives the files collected so far.
-Public Class ay
+' File search of the indexing workers: Suche(path, True) collects the files below path that fit
+' the pattern, Dateien() gives the files collected so far.
+Public Class DateiSuche
     Private ReadOnly muster As String
     Private ReadOnly gefunden As New List(Of IO.FileInfo)
 
@@ -8,12 +8,12 @@ Public Class ay
         Me.muster = muster
     End Sub
 
-    Public Sub sf(pfad As String, unterordner As Boolean)
+    Public Sub Suche(pfad As String, unterordner As Boolean)
         Dim tiefe As IO.SearchOption = If(unterordner, IO.SearchOption.AllDirectories, IO.SearchOption.TopDirectoryOnly)
         gefunden.AddRange(New IO.DirectoryInfo(pfad).GetFiles(muster, tiefe))
     End Sub
 
-    Public Function sf() As List(Of IO.FileInfo)
+    Public Function Dateien() As List(Of IO.FileInfo)
         Return gefunden
     End Function
 End Class
