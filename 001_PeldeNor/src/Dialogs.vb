@@ -1,4 +1,4 @@
-' Dialog6, Dialog8, Dialog9: windows whose captions the language switch (Form1.49) sets and that no
+' Dialog6, Dialog8, Dialog9: windows whose captions the language switch (Form1.LanguageSwitch) sets and that no
 ' existing form is known to be; each is the plainest form holding just the captions the switch sets.
 
 Public Class Dialog6

@@ -1,4 +1,4 @@
-' Shows the drive that was last inserted: its name and type, and its size (Form1.21 OnDriveInserted).
+' Shows the drive that was last inserted: its name and type, and its size (Form1.ComparisonAndDriveWatch OnDriveInserted).
 Public Class DriveStatusForm
     Inherits Form
 

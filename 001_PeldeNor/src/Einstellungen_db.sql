@@ -1,4 +1,4 @@
--- Tables of Einstellungen_db.sdf (beside PeldeNor.exe), the settings of the FTP upload (Form1.13 RunBackup2),
+-- Tables of Einstellungen_db.sdf (beside PeldeNor.exe), the settings of the FTP upload (Form1.FtpImmediate RunBackup2),
 -- as the code's literal SQL uses them.
 -- Made with: sqlite3 Einstellungen_db.sdf < Einstellungen_db.sql
 CREATE TABLE datensicherung (aktiv bit, kennwort nvarchar(4000), aktion_mit_ftp_datei bit, zip_ja bit, dateien_loeschen bit, outlook_mail_loeschen bit, ziel_zip_loeschen bit, zip_mit_pw bit);

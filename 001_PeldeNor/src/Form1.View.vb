@@ -186,7 +186,7 @@ Partial Public Class Form1
     Public epassword As String
 
     Friend WithEvents BdsNachricht As System.Windows.Forms.RichTextBox
-    ' Texts that Form1.16 reads; nothing in the program sets them.
+    ' Texts that Form1.FtpQueue reads; nothing in the program sets them.
     Private afterbackupdeleteok As String
     Private backupmessage As String
     Private backupstart As String

@@ -3,8 +3,8 @@ Partial Class Form2
 
     Private _components As System.ComponentModel.IContainer
 
-    ' Fields of the database-server jobs that Form1.8 focuses when a job's setting is missing.
-    ' The button that Form1.21 clicks when it opens the options to a backup.
+    ' Fields of the database-server jobs that Form1.DatabaseServerRun focuses when a job's setting is missing.
+    ' The button that Form1.ComparisonAndDriveWatch clicks when it opens the options to a backup.
     Friend WithEvents OpenBackupButton As New Button
 
     Friend ad_loginname_textbox As New TextBox, adsicherung_textbox As New TextBox, exchange_loginname_textbox As New TextBox, exchangepfad_backup_textbox As New TextBox, firebird_backupfolder_textbox As New TextBox, firebird_loginname_textbox As New TextBox, ms_outlook_backupfolder_textbox As New TextBox, ms_outlook_loginname_textbox As New TextBox, ms_outlook_pfad_textbox As New TextBox, mssql_backupfolder_textbox As New TextBox, mssql_loginname_textbox As New TextBox, mssql_servername_textbox As New TextBox, mysql_dbname_textbox As New TextBox, notes_backupfolder_textbox As New TextBox, notes_data_pfad As New TextBox, notes_loginname_textbox As New TextBox, ora_backupfolder_textbox As New TextBox, pgsql_backup_textbox As New TextBox, pgsql_loginname_textbox As New TextBox

@@ -1,5 +1,5 @@
-' The settings window of the database-server jobs (Form1.9): one tab per job kind, with the fields
-' that Form1.9 focuses when a job's setting is missing.
+' The settings window of the database-server jobs (Form1.ImmediateStart): one tab per job kind, with the fields
+' that Form1.ImmediateStart focuses when a job's setting is missing.
 Public Class Form62
     Inherits Form
 

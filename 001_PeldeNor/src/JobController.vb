@@ -1,4 +1,4 @@
-' The jobs of the scheduler (Form1.5): RegisterJob keeps each job it loads, KillAllBackupThreads ends
+' The jobs of the scheduler (Form1.SchedulerStart): RegisterJob keeps each job it loads, KillAllBackupThreads ends
 ' them before a run starts or stops.
 Public Module JobController
     Private ReadOnly jobs As New List(Of Object)

@@ -1,4 +1,4 @@
--- Tables of backupconfig.un1 (beside PeldeNor.exe), the FTP change queue (Form1.16 RunBackupWork),
+-- Tables of backupconfig.un1 (beside PeldeNor.exe), the FTP change queue (Form1.FtpQueue RunBackupWork),
 -- as the code's literal SQL uses them; the columns the code names only through hidden texts are left out.
 -- Made with: sqlite3 backupconfig.un1 < backupconfig.sql
 CREATE TABLE programmsettings (bigid int, encryption bit, incrementalcheck bit, withzip bit, zippasscheck bit, smartback bit, zipoption bit);

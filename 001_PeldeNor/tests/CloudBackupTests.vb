@@ -11,7 +11,7 @@ Public Class CloudBackupTests
         programm.Auf(Sub(f) f.RichTextBox1.Clear())
     End Sub
 
-    ' Dropbox change queue (Form1.18 RunBackup4 on _dropboxWorker): a new file is uploaded, a
+    ' Dropbox change queue (Form1.DropboxQueue RunBackup4 on _dropboxWorker): a new file is uploaded, a
     ' removed one deleted and a renamed one renamed in the Dropbox folder; the deleted row leaves
     ' the queue. The queue holds Windows-shaped paths ("\." in the place of "C:").
     <Fact>
@@ -65,7 +65,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' Dropbox backup2 (Form1.25 RunBackup8 on _backup2DropboxWorker): every file of the listed
+    ' Dropbox backup2 (Form1.Backup2Dropbox RunBackup8 on _backup2DropboxWorker): every file of the listed
     ' source folders goes up, in a folder per local folder. The job then sleeps a minute, so the
     ' test waits for its "fertig" only.
     <Fact>
@@ -98,7 +98,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' CloudMe immediate (Form1.27 RunBackup9 on _worker4): logs in with the stored account and
+    ' CloudMe immediate (Form1.CloudmeImmediate RunBackup9 on _worker4): logs in with the stored account and
     ' uploads the files of the last target's source folder.
     <Fact>
     Public Sub CloudMeImmediateUploadsTheSourceFolder()
@@ -139,7 +139,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' HiDrive immediate (Form1.33 DoBackupWork2 on _worker7): with the account of the licence
+    ' HiDrive immediate (Form1.StratoImmediate DoBackupWork2 on _worker7): with the account of the licence
     ' table it uploads the files of its source folders. Its closing notice is a hidden SQL text,
     ' whose failure shows one message box.
     <Fact>
@@ -183,7 +183,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' HiDrive change queue (Form1.34 RunBackup12 on _stratoWorker): it logs in and then stops at
+    ' HiDrive change queue (Form1.StratoQueue RunBackup12 on _stratoWorker): it logs in and then stops at
     ' its count statement, whose text is "index" (no SQL), logging the error; the queue stays.
     <Fact>
     Public Sub HiDriveQueueLogsInAndStopsAtItsCountStatement()
@@ -230,7 +230,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' 1&1 immediate (Form1.36 RunBackup14 on _worker8): its account is read with hidden SQL, so
+    ' 1&1 immediate (Form1.EundeImmediate RunBackup14 on _worker8): its account is read with hidden SQL, so
     ' the SmartDrive login has no user and is refused, which the job logs.
     <Fact>
     Public Sub EundeImmediateStopsAtTheLoginWithoutItsHiddenAccountQuery()
@@ -248,7 +248,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' various2 immediate (Form1.38 RunBackup16 on _worker10): WebDAV server and account from the
+    ' various2 immediate (Form1.Various2Immediate RunBackup16 on _worker10): WebDAV server and account from the
     ' settings, files uploaded below "SYLERIX Backup" in the server's folder.
     <Fact>
     Public Sub WebDavImmediateUploadsTheSourceFolder()
@@ -286,7 +286,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' Own cloud immediate (Form1.39 RunBackup17 on _worker11): it logs in to the WebDAV server of
+    ' Own cloud immediate (Form1.OwnCloudImmediate RunBackup17 on _worker11): it logs in to the WebDAV server of
     ' einstellungen_oline and lists the files of the listed folder, but cuts each path at its last
     ' backslash, which Mono's paths lack: each upload is logged as failed.
     <Fact>
@@ -309,7 +309,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' The database-server run (Form1.8's start, Button15) with a job listed starts the ticked job,
+    ' The database-server run (Form1.DatabaseServerRun's start, Button15) with a job listed starts the ticked job,
     ' here various2 on _worker10, waits for it and reports the run done.
     <Fact>
     Public Sub ServerRunStartsTheTickedJobAndReportsItsEnd()
@@ -333,7 +333,7 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' SmartDrive backup2 (Form1.40 RunBackup18 on _backup2EundeWorker): logs in with the account of
+    ' SmartDrive backup2 (Form1.Backup2Eunde RunBackup18 on _backup2EundeWorker): logs in with the account of
     ' einstellungen and uploads the files of its list, each into its folder. Its closing notice reads columns
     ' the settings table lacks (reported), then it sleeps a minute: the test waits for that report.
     <Fact>

@@ -1,4 +1,4 @@
-' The folder list of the main window's watcher part (Form1.6): its context menu adds a folder to
+' The folder list of the main window's watcher part (Form1.FolderWatcher): its context menu adds a folder to
 ' OrdnerBackupTab, the list and the FileWatcher; the watcher's events (FileWatcherManager) mark the
 ' file's row in OrdnerTab. The watcher filters with a hidden text, so no change on disk reaches it
 ' here; the tests raise its FileSystemWatcher's events as the system raises them.

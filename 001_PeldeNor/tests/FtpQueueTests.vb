@@ -1,6 +1,6 @@
-' The FTP change queue (Form1.16 RunBackupWork on _ftpWorker, which StartPendingWorkers starts), the
-' remote folder deletion it falls back on (Form1.10 PerformFtpBackup), and the scheduled FTP backup
-' (Form1.24 RunBackup7 on _backup2FtpWorker, which CheckScheduledBackups starts).
+' The FTP change queue (Form1.FtpQueue RunBackupWork on _ftpWorker, which StartPendingWorkers starts), the
+' remote folder deletion it falls back on (Form1.TrayCancelFtpDelete PerformFtpBackup), and the scheduled FTP backup
+' (Form1.Backup2Ftp RunBackup7 on _backup2FtpWorker, which CheckScheduledBackups starts).
 <Collection("Programm")>
 Public Class FtpQueueTests
     Implements IDisposable

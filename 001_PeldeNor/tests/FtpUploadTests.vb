@@ -1,4 +1,4 @@
-' The FTP upload (Form1.13 RunBackup2) on its worker bwFTPBackup, which StartBackup2 starts when the FTP
+' The FTP upload (Form1.FtpImmediate RunBackup2) on its worker bwFTPBackup, which StartBackup2 starts when the FTP
 ' backup is chosen: the source folders and the server come from Einstellungen_db.sdf, every file goes
 ' into the remote folder named after its local folder (without the drive, the first three characters),
 ' as it is, zipped or encrypted.

@@ -1,5 +1,5 @@
-' The drive watcher the window creates (Form1.2 SetDriveWatcher, Form1.21 OnDriveInserted) and the
-' handover watcher (Form1.21 LoadResultFile).
+' The drive watcher the window creates (Form1.FieldsAndDispose SetDriveWatcher, Form1.ComparisonAndDriveWatch OnDriveInserted) and the
+' handover watcher (Form1.ComparisonAndDriveWatch LoadResultFile).
 <Collection("Programm")>
 Public Class LaufwerkTests
     Private ReadOnly programm As Programm

@@ -1,6 +1,6 @@
-' PeldeNor's local backup jobs on the running window: the immediate backup (Form1.12 RunBackup with
-' Form1.11 CopyFolder on _worker1), the sync of the change list (Form1.15 RunBackup3 on _localWorker)
-' and the scheduled backup (Form1.23 RunBackup6 on _backup2Worker).
+' PeldeNor's local backup jobs on the running window: the immediate backup (Form1.LocalImmediate RunBackup with
+' Form1.LocalCopyFolder CopyFolder on _worker1), the sync of the change list (Form1.LocalSync RunBackup3 on _localWorker)
+' and the scheduled backup (Form1.Backup2Local RunBackup6 on _backup2Worker).
 <Collection("Programm")>
 Public Class LocalBackupTests
     Implements IDisposable
@@ -33,7 +33,7 @@ Public Class LocalBackupTests
     End Function
 
     ' The immediate backup as the backup button's worker runs it: the sources of tb_standardpath into
-    ' the target of tb_directory; when abbrechen is set, the tray's cancel item (Form1.10) is clicked
+    ' the target of tb_directory; when abbrechen is set, the tray's cancel item (Form1.TrayCancelFtpDelete) is clicked
     ' once the first file is saved. Gives the BackupCounter rise.
     Private Function Sichere(ziel As String, abbrechen As Boolean, ParamArray quellen As String()) As Integer
         For Each tabelle As String In {"tb_standardpath", "tb_directory", "tb_optionen"}
@@ -124,7 +124,7 @@ Public Class LocalBackupTests
     ' helper's "backup_beendet" and saves that copy.
     <Fact>
     Public Sub ImmediateBackupHandsALockedFileToTheHelperAndSavesItsCopy()
-        ' ReadCounter (Form1.21) reads the main window's SETTINGS table first.
+        ' ReadCounter (Form1.ComparisonAndDriveWatch) reads the main window's SETTINGS table first.
         Sql(Datenbank.Datei, "CREATE TABLE IF NOT EXISTS SETTINGS (KEY_VAR nvarchar(4000), STRING_VAR nvarchar(4000), BOOL_VAR bit, LONG_VAR bigint, TEXT_VAR ntext)")
         Dim eins As String = Quelle("eins", "a.txt", "b.txt")
         Using gesperrt As New FileStream(Path.Combine(eins, "a.txt"), FileMode.Open, FileAccess.Read, FileShare.None)

@@ -1,5 +1,5 @@
-' The ten target check boxes of the main window: each one sets its own flag (Form1.21, .29, .32,
-' .35, .47), which the file watcher reads.
+' The ten target check boxes of the main window: each one sets its own flag (Form1.ComparisonAndDriveWatch, Form1.Backup2Cloudme, Form1.Backup2Tonline,
+' Form1.Backup2Strato, Form1.Backup2OwnCloud), which the file watcher reads.
 <Collection("Programm")>
 Public Class OptionenTests
     Private ReadOnly programm As Programm

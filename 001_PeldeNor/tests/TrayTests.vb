@@ -1,4 +1,4 @@
-' The tray icon and its menu (Form1.10): show, double click and the three backup items (cancel: LocalBackupTests).
+' The tray icon and its menu (Form1.TrayCancelFtpDelete): show, double click and the three backup items (cancel: LocalBackupTests).
 <Collection("Programm")>
 Public Class TrayTests
     Private ReadOnly programm As Programm

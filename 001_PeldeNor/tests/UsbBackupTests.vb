@@ -1,6 +1,6 @@
 ' PeldeNor's USB backup on the running window: a drive comes up (the drive watcher's DriveReady,
-' Form1.21 OnDriveInserted), its encrypted login.osb~ gives the profile and the folders to save
-' (Form1.25 LoadEncryptedConfig), which _backup3Worker then copies onto the drive (Form1.26
+' Form1.ComparisonAndDriveWatch OnDriveInserted), its encrypted login.osb~ gives the profile and the folders to save
+' (Form1.Backup2Dropbox LoadEncryptedConfig), which _backup3Worker then copies onto the drive (Form1.UsbBackup
 ' BackupSelectedFolders with CopyFolder3). A temp folder stands for the USB drive's root (Mono lists
 ' only "/" among this machine's drives).
 <Collection("Programm")>

@@ -1,5 +1,5 @@
-' The main window's comparison (Form1.21: its button waits for the server's ready flag, then
-' BackgroundWorker4 records its change in the Log table) and its clear button (Form1.48).
+' The main window's comparison (Form1.ComparisonAndDriveWatch: its button waits for the server's ready flag, then
+' BackgroundWorker4 records its change in the Log table) and its clear button (Form1.ResetBackupTables).
 <Collection("Programm")>
 Public Class VergleichTests
     Private ReadOnly programm As Programm

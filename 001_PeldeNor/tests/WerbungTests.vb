@@ -1,4 +1,4 @@
-' The ad panel of the main window (Form1.47) and the balloon it shows at the tray icon (Form1.32).
+' The ad panel of the main window (Form1.Backup2OwnCloud) and the balloon it shows at the tray icon (Form1.Backup2Tonline).
 <Collection("Programm")>
 Public Class WerbungTests
     Private ReadOnly programm As Programm

@@ -1,5 +1,5 @@
-' The window's timers: the change queue's timer starts the pending workers (Form1.7), the backup2
-' schedule (Form1.22) and the database queue (Form1.17) tick into their jobs.
+' The window's timers: the change queue's timer starts the pending workers (Form1.LoadAndPendingJobs), the backup2
+' schedule (Form1.Backup2Schedule) and the database queue (Form1.DatabaseQueueTimer) tick into their jobs.
 <Collection("Programm")>
 Public Class ZeitgeberTests
     Private ReadOnly programm As Programm
