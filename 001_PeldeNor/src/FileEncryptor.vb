@@ -109,10 +109,6 @@ Public Class FileEncryptor
         Transform(sourceFile, targetFile, password, mode, bufferSize, True)
     End Sub
 
-    Public Sub fx(sourceFile As String, targetFile As String, password As String, mode As EncryptionMode, bufferSize As Integer)
-        Transform(sourceFile, targetFile, password, mode, bufferSize, True)
-    End Sub
-
     Private Shared Sub Transform(sourceFile As String, targetFile As String, password As String, mode As EncryptionMode, bufferSize As Integer, encrypt As Boolean)
         Dim key As Byte() = PasswordBytes(password, mode)
         Dim names As String() = Layers(mode)

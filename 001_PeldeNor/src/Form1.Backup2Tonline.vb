@@ -274,21 +274,21 @@ Partial Public Class Form1
 
                     Application.DoEvents()
 
-                    ' Each set flag calls fx with the same input and output paths, so several set
-                    ' flags run fx several times on one file.
+                    ' Each set flag calls EncryptFile with the same input and output paths, so several set
+                    ' flags run EncryptFile several times on one file.
                     If passwortbefuellt = True Then
                         Dim verschlüsselung As New FileEncryptor
                         If binnen1 = True Then
-                            verschlüsselung.fx(Dateiname, Datei, schluessel, FileEncryptor.EncryptionMode.Key128Bits, 4096)
+                            verschlüsselung.EncryptFile(Dateiname, Datei, schluessel, FileEncryptor.EncryptionMode.Key128Bits, 4096)
                         End If
                         If binnen2 = True Then
-                            verschlüsselung.fx(Dateiname, Datei, schluessel, FileEncryptor.EncryptionMode.IV128Bits, 4096)
+                            verschlüsselung.EncryptFile(Dateiname, Datei, schluessel, FileEncryptor.EncryptionMode.IV128Bits, 4096)
                         End If
                         If binnen3 = True Then
-                            verschlüsselung.fx(Dateiname, Datei, schluessel, FileEncryptor.EncryptionMode.KeyUserBits, 4096)
+                            verschlüsselung.EncryptFile(Dateiname, Datei, schluessel, FileEncryptor.EncryptionMode.KeyUserBits, 4096)
                         End If
                         If binnen4 = True Then
-                            verschlüsselung.fx(Dateiname, Datei, schluessel, FileEncryptor.EncryptionMode.HMAC128Bits, 4096)
+                            verschlüsselung.EncryptFile(Dateiname, Datei, schluessel, FileEncryptor.EncryptionMode.HMAC128Bits, 4096)
                         End If
 
                         Application.DoEvents()
@@ -414,16 +414,16 @@ Partial Public Class Form1
                         If binnen1 = True Then
 
                             ' The input here is the helper's copy, not the locked original.
-                            verschlüsselung.fx(dateizumaxdatumhochladen, Datei, schluessel, FileEncryptor.EncryptionMode.Key128Bits, 4096)
+                            verschlüsselung.EncryptFile(dateizumaxdatumhochladen, Datei, schluessel, FileEncryptor.EncryptionMode.Key128Bits, 4096)
                         End If
                         If binnen2 = True Then
-                            verschlüsselung.fx(dateizumaxdatumhochladen, Datei, schluessel, FileEncryptor.EncryptionMode.IV128Bits, 4096)
+                            verschlüsselung.EncryptFile(dateizumaxdatumhochladen, Datei, schluessel, FileEncryptor.EncryptionMode.IV128Bits, 4096)
                         End If
                         If binnen3 = True Then
-                            verschlüsselung.fx(dateizumaxdatumhochladen, Datei, schluessel, FileEncryptor.EncryptionMode.KeyUserBits, 4096)
+                            verschlüsselung.EncryptFile(dateizumaxdatumhochladen, Datei, schluessel, FileEncryptor.EncryptionMode.KeyUserBits, 4096)
                         End If
                         If binnen4 = True Then
-                            verschlüsselung.fx(dateizumaxdatumhochladen, Datei, schluessel, FileEncryptor.EncryptionMode.HMAC128Bits, 4096)
+                            verschlüsselung.EncryptFile(dateizumaxdatumhochladen, Datei, schluessel, FileEncryptor.EncryptionMode.HMAC128Bits, 4096)
                         End If
 
                         Application.DoEvents()

@@ -286,16 +286,16 @@ Partial Public Class Form1
                     If encryptFiles Then
                         encryptor = New FileEncryptor()
                         If useRijndael Then
-                            encryptor.fx(sourceFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.Rijndael, 4096)
+                            encryptor.EncryptFile(sourceFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.Rijndael, 4096)
                         End If
                         If useDes Then
-                            encryptor.fx(sourceFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.DES, 4096)
+                            encryptor.EncryptFile(sourceFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.DES, 4096)
                         End If
                         If useRc2 Then
-                            encryptor.fx(sourceFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.RC2, 4096)
+                            encryptor.EncryptFile(sourceFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.RC2, 4096)
                         End If
                         If useTripleDes Then
-                            encryptor.fx(sourceFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.TripleDES, 4096)
+                            encryptor.EncryptFile(sourceFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.TripleDES, 4096)
                         End If
                         Application.DoEvents()
                     ElseIf zipFiles Then
@@ -395,16 +395,16 @@ Partial Public Class Form1
                     If encryptFiles Then
                         encryptor = New FileEncryptor()
                         If useRijndael Then
-                            encryptor.fx(shadowCopyFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.Rijndael, 4096)
+                            encryptor.EncryptFile(shadowCopyFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.Rijndael, 4096)
                         End If
                         If useDes Then
-                            encryptor.fx(shadowCopyFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.DES, 4096)
+                            encryptor.EncryptFile(shadowCopyFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.DES, 4096)
                         End If
                         If useRc2 Then
-                            encryptor.fx(shadowCopyFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.RC2, 4096)
+                            encryptor.EncryptFile(shadowCopyFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.RC2, 4096)
                         End If
                         If useTripleDes Then
-                            encryptor.fx(shadowCopyFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.TripleDES, 4096)
+                            encryptor.EncryptFile(shadowCopyFile, uploadFile, encryptionPassword, FileEncryptor.EncryptionMode.TripleDES, 4096)
                         End If
                         Application.DoEvents()
                     Else
