@@ -31,7 +31,7 @@ Partial Public Class Form1
     ''' UiCallback.
     ''' </summary>
     Private Sub RunBackup11(e As Object, [as] As System.ComponentModel.DoWorkEventArgs) Handles _backup2TonlineWorker.DoWork
-        Me.Invoke(New UiCallback(AddressOf ccc), New Object() {StringTable.ResolveString(-896936294)})
+        Me.Invoke(New UiCallback(AddressOf SetTonlineScheduleStatus), New Object() {StringTable.ResolveString(-896936294)})
         ' Two connections to the same database file: c2 for short settings reads, c1 held open
         ' while source folder rows are read.
         Dim c2 As New SqlCeConnection(StringTable.ResolveString(-896954356) & datenbankpfad & StringTable.ResolveString(-896956456))
@@ -192,9 +192,9 @@ Partial Public Class Form1
             cloud.Open(config, token)
 
         Catch ex As Exception
-            Me.Invoke(New UiCallback(AddressOf bzu), New Object() {StringTable.ResolveString(-896966195)})
+            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896966195)})
 
-            Me.Invoke(New UiCallback(AddressOf ccc), New Object() {StringTable.ResolveString(-896950122)})
+            Me.Invoke(New UiCallback(AddressOf SetTonlineScheduleStatus), New Object() {StringTable.ResolveString(-896950122)})
             Exit Sub
         End Try
 
@@ -217,7 +217,7 @@ Partial Public Class Form1
 
             End If
             'Zähler
-            Me.Invoke(New UiCallback(AddressOf byj), New Object() {StringTable.ResolveString(-896950122)})
+            Me.Invoke(New UiCallback(AddressOf SetTonlineScheduleStatus), New Object() {StringTable.ResolveString(-896950122)})
 
             Dim dateienanzahl As Long = 0
 
@@ -228,10 +228,10 @@ Partial Public Class Form1
             Catch ex As Exception
             End Try
 
-            Me.Invoke(New UiCallback(AddressOf bzf), New Object() {dateienanzahl.ToString})
+            Me.Invoke(New UiCallback(AddressOf DisplayFileCount), New Object() {dateienanzahl.ToString})
 
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(quellpfad, FileIO.SearchOption.SearchAllSubDirectories, StringTable.ResolveString(-896958327))
-                Me.Invoke(New UiCallback(AddressOf cba), New Object() {foundFile})
+                Me.Invoke(New UiCallback(AddressOf AddBackup2TonlineFile), New Object() {foundFile})
             Next
             ' Covers every entry _backup2TonlineListBox holds at this point, not only those found for the
             ' current quellpfad.
@@ -315,7 +315,7 @@ Partial Public Class Form1
                     Sleep(509)
 
                     If ReadCounter() = 1 Then
-                        Me.Invoke(New UiCallback(AddressOf bzu), New Object() {StringTable.ResolveString(-896966318)})
+                        Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896966318)})
                         ' Waits as long as ReadCounter returns 1, checking about every 3 seconds,
                         ' with no upper limit.
                         Do While ReadCounter() = 1
@@ -472,9 +472,9 @@ Partial Public Class Form1
 
                             letzterordner = str6
 
-                            Me.Invoke(New UiCallback(AddressOf bzu), New Object() {StringTable.ResolveString(-896967025) & str3})
+                            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896967025) & str3})
                         Catch ex As Exception
-                            Me.Invoke(New UiCallback(AddressOf bzu), New Object() {StringTable.ResolveString(-896966997)})
+                            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896966997)})
                         End Try
                     End If
                     ' Directory entries are not uploaded; only a matching folder is created under
@@ -486,13 +486,13 @@ Partial Public Class Form1
                             str2 = str2.Replace("\", "/")
 
                             cloud.CreateFolder(StringTable.ResolveString(-896964746) & maxdatumtag & StringTable.ResolveString(-896958003) & str2)
-                            Me.Invoke(New UiCallback(AddressOf bzu), New Object() {StringTable.ResolveString(-896958003) & str2 & StringTable.ResolveString(-896961764)})
+                            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896958003) & str2 & StringTable.ResolveString(-896961764)})
                         Catch ex As Exception
-                            Me.Invoke(New UiCallback(AddressOf bzu), New Object() {StringTable.ResolveString(-896967106)})
+                            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896967106)})
                         End Try
                     End If
                 Catch ex As Exception
-                    Me.Invoke(New UiCallback(AddressOf bzu), New Object() {StringTable.ResolveString(-896967980)})
+                    Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896967980)})
 
                 End Try
 
@@ -533,7 +533,7 @@ Partial Public Class Form1
 
 
         cloud.Close()
-        Me.Invoke(New UiCallback(AddressOf ccc), New Object() {StringTable.ResolveString(-896950122)})
+        Me.Invoke(New UiCallback(AddressOf SetTonlineScheduleStatus), New Object() {StringTable.ResolveString(-896950122)})
 
         Dim ftpsenden As Boolean = False
         Dim dbsichern As Boolean = False

@@ -40,7 +40,7 @@ Partial Public Class Form1
         Dim secondResponse As String
         Dim secondWebClient As System.Net.WebClient
 
-        Invoke(New UiCallback(AddressOf ccd), "Initialize")
+        Invoke(New UiCallback(AddressOf SetScheduleStatus), "Initialize")
 
         ' Two connections to the same file, so the path reader on dataConnection can stay open
         ' while settings are read.
@@ -214,8 +214,8 @@ Partial Public Class Form1
             ' file is touched.
             cloud.Open(config, credentials)
         Catch ex As Exception
-            Invoke(New UiCallback(AddressOf bzu), jobName & " Datenbank hochladen fehlgeschlagen")
-            Invoke(New UiCallback(AddressOf ccd), "A20")
+            Invoke(New UiCallback(AddressOf AppendLogLine), jobName & " Datenbank hochladen fehlgeschlagen")
+            Invoke(New UiCallback(AddressOf SetScheduleStatus), "A20")
             Exit Sub
         End Try
 
@@ -234,7 +234,7 @@ Partial Public Class Form1
             End If
 
             'Statusbar (massive Dateien)
-            Invoke(New UiCallback(AddressOf byk), "A20")
+            Invoke(New UiCallback(AddressOf ReportStatus), "A20")
 
             fileCount = 0
 
@@ -247,7 +247,7 @@ Partial Public Class Form1
             End Try
 
             For Each foundFile In My.Computer.FileSystem.GetFiles(sourcePath, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-                Invoke(New UiCallback(AddressOf cbg), foundFile)
+                Invoke(New UiCallback(AddressOf AddBackup2Various1File), foundFile)
             Next
 
             ' Invoke blocks until the UI thread has run the callback, so any list changes made
@@ -315,7 +315,7 @@ Partial Public Class Form1
 
                     System.Threading.Thread.Sleep(509)
                     If ReadCounter() = 1 Then
-                        Invoke(New UiCallback(AddressOf bzu), jobName & StringTable.ResolveString(-896969898))
+                        Invoke(New UiCallback(AddressOf AppendLogLine), jobName & StringTable.ResolveString(-896969898))
                         ' Waits in steps of about three seconds for as long as ReadCounter
                         ' returns 1, before the next request is handed over.
                         While ReadCounter() = 1
@@ -449,9 +449,9 @@ Partial Public Class Form1
                             ' Set only after a successful upload, so a failed upload makes the
                             ' next file try to create its folder again.
                             lastFolder = remoteFolder
-                            Invoke(New UiCallback(AddressOf bzu), jobName & StringTable.ResolveString(-896970619) & itemPath)
+                            Invoke(New UiCallback(AddressOf AppendLogLine), jobName & StringTable.ResolveString(-896970619) & itemPath)
                         Catch ex As Exception
-                            Invoke(New UiCallback(AddressOf bzu), jobName & StringTable.ResolveString(-896973354))
+                            Invoke(New UiCallback(AddressOf AppendLogLine), jobName & StringTable.ResolveString(-896973354))
                         End Try
                     End If
 
@@ -461,13 +461,13 @@ Partial Public Class Form1
                         Try
                             remotePath = remotePath.Replace("\"c, "/"c)
                             cloud.CreateFolder(StringTable.ResolveString(-896964746) & backupFolder & StringTable.ResolveString(-896958003) & remotePath)
-                            Invoke(New UiCallback(AddressOf bzu), StringTable.ResolveString(-896958003) & remotePath & StringTable.ResolveString(-896961764))
+                            Invoke(New UiCallback(AddressOf AppendLogLine), StringTable.ResolveString(-896958003) & remotePath & StringTable.ResolveString(-896961764))
                         Catch ex As Exception
-                            Invoke(New UiCallback(AddressOf bzu), jobName & StringTable.ResolveString(-896970691))
+                            Invoke(New UiCallback(AddressOf AppendLogLine), jobName & StringTable.ResolveString(-896970691))
                         End Try
                     End If
                 Catch ex As Exception
-                    Invoke(New UiCallback(AddressOf bzu), jobName & StringTable.ResolveString(-896973507))
+                    Invoke(New UiCallback(AddressOf AppendLogLine), jobName & StringTable.ResolveString(-896973507))
                 End Try
 
                 ' Cleanup failures are ignored so that one leftover temp file does not stop
@@ -504,7 +504,7 @@ Partial Public Class Form1
         relativeSourcePath = sourcePath.Remove(0, sourcePath.IndexOf("\") + 1)
 
         cloud.Close()
-        Invoke(New UiCallback(AddressOf ccd), "A20")
+        Invoke(New UiCallback(AddressOf SetScheduleStatus), "A20")
         'Upload durchgeführt
 
         useHttpCall = False

@@ -30,7 +30,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    ' Time stamps of a scheduled run (Form1.5) and of a comparison run (Form1.21) in their logs.
+    ' Time stamps of a scheduled run (Form1.SchedulerStart) and of a comparison run (Form1.ComparisonAndDriveWatch) in their logs.
     Private Sub WriteStartStamp()
         txtSystemout.AppendText(CStr(Now) & vbCrLf)
     End Sub
@@ -93,10 +93,6 @@ Partial Public Class Form1
         _stratoListBox.Items.Add(text)
     End Sub
 
-    Private Sub akrt1(ByVal text As String)
-        _mainStatusLabel.Text = text
-    End Sub
-
     Private Sub aktuelledateiausliste2(ByVal text As String)
         _various2BufferLabel.Text = text
     End Sub
@@ -145,40 +141,20 @@ Partial Public Class Form1
         _cloudmeWorkerLabel.Text = text
     End Sub
 
-    Private Sub byj(ByVal text As String)
+    Private Sub SetTonlineScheduleStatus(ByVal text As String)
         _tonlineWorkerLabel.Text = text
-    End Sub
-
-    Private Sub byk(ByVal text As String)
-        _various1Label.Text = text
-    End Sub
-
-    Private Sub bzf(ByVal text As String)
-        _totalLabel.Text = text
-    End Sub
-
-    Private Sub bzu(ByVal text As String)
-        RichTextBox1.AppendText(text & vbCrLf)
     End Sub
 
     Private Sub cancelok(ByVal text As String)
         _ftpWorkerLabel.Text = text
     End Sub
 
-    Private Sub cba(ByVal text As String)
+    Private Sub AddBackup2TonlineFile(ByVal text As String)
         _backup2TonlineListBox.Items.Add(text)
     End Sub
 
-    Private Sub cbg(ByVal text As String)
+    Private Sub AddBackup2Various1File(ByVal text As String)
         _backup2Various1ListBox.Items.Add(text)
-    End Sub
-
-    Private Sub ccc(ByVal text As String)
-        _tonlineWorkerLabel.Text = text
-    End Sub
-
-    Private Sub ccd(ByVal text As String)
-        _various1WorkerLabel.Text = text
     End Sub
 
     Private Sub ClearDetails(ByVal text As String)

@@ -366,7 +366,7 @@ Partial Public Class Form1
 
             Application.DoEvents()
 
-            Me.Invoke(New UiCallback(AddressOf Me.akrt1), New Object() {""})
+            Me.Invoke(New UiCallback(AddressOf Me.SetStatusText), New Object() {""})
 
             Dim path As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
             If Not path.EndsWith("\") Then path += "\"
@@ -402,7 +402,7 @@ Partial Public Class Form1
 
             Me.LogAusgabe.AppendText("Backup abgeschlossen5_" & Me._backup2EundeProgress.Text & "_" + ControlChars.NewLine)
 
-            Me.Invoke(New UiCallback(AddressOf Me.akrt1), New Object() {"Backup"})
+            Me.Invoke(New UiCallback(AddressOf Me.SetStatusText), New Object() {"Backup"})
 
             Try
                 ' RunWorkerAsync throws while the worker is already busy. The exception is
@@ -415,7 +415,7 @@ Partial Public Class Form1
             ' Reset so that the next run blocks again at the wait loop above.
             Me._backup2EundeProgress.Text = "Waiting..."
 
-            Me.Invoke(New UiCallback(AddressOf Me.akrt1), New Object() {"Waiting..."})
+            Me.Invoke(New UiCallback(AddressOf Me.SetStatusText), New Object() {"Waiting..."})
 
             ' Waits for _backup2StratoProgress to return to "Waiting..." before the watcher is
             ' switched off and the timers restart.
