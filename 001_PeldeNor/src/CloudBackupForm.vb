@@ -19,11 +19,11 @@ Public Class CloudBackupForm
     ''' Runs in Shown so the window is already visible while the log fills.
     ''' </summary>
     Private Sub test_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        Dim a = AppServices.GetForms().Form1.TextBox3.Text
-        LogTextBox.AppendText(Now & StringTable.ResolveString(-896999711) & AppServices.GetForms().Form1.TextBox3.Text & StringTable.ResolveString(-896954200))
-        If AppServices.GetForms().Form1.TextBox3.TextLength < 12 Then
+        Dim a = My.Forms.Form1.TextBox3.Text
+        LogTextBox.AppendText(Now & StringTable.ResolveString(-896999711) & My.Forms.Form1.TextBox3.Text & StringTable.ResolveString(-896954200))
+        If My.Forms.Form1.TextBox3.TextLength < 12 Then
             ' CheckBox1 picks which of the two message texts is used, here and at every log step.
-            If AppServices.GetForms().Form1.CheckBox1.Checked = True Then
+            If My.Forms.Form1.CheckBox1.Checked = True Then
 
                 MsgBox(StringTable.ResolveString(-896999919), MsgBoxStyle.OkOnly)
             Else
@@ -37,9 +37,9 @@ Public Class CloudBackupForm
         Application.DoEvents()
         Dim storage As New CloudStorage()
         Dim accessToken As New StorageProvider.GenericNetworkCredentials()
-        accessToken.UserName = AppServices.GetForms().Form1.TextBox17.Text
-        accessToken.Password = AppServices.GetForms().Form1.TextBox18.Text
-        If AppServices.GetForms().Form1.CheckBox1.Checked = True Then
+        accessToken.UserName = My.Forms.Form1.TextBox17.Text
+        accessToken.Password = My.Forms.Form1.TextBox18.Text
+        If My.Forms.Form1.CheckBox1.Checked = True Then
             LogTextBox.AppendText(Now & StringTable.ResolveString(-896999874))
         Else
             LogTextBox.AppendText(Now & StringTable.ResolveString(-896999858))
@@ -54,7 +54,7 @@ Public Class CloudBackupForm
 
             Application.DoEvents()
 
-            If AppServices.GetForms().Form1.CheckBox1.Checked = True Then
+            If My.Forms.Form1.CheckBox1.Checked = True Then
                 LogTextBox.AppendText(Now & StringTable.ResolveString(-896999530))
             Else
                 LogTextBox.AppendText(Now & StringTable.ResolveString(-896999504))
@@ -64,7 +64,7 @@ Public Class CloudBackupForm
             storage.Open(config, accessToken)
         Catch ex As Exception
 
-            If AppServices.GetForms().Form1.CheckBox1.Checked = True Then
+            If My.Forms.Form1.CheckBox1.Checked = True Then
                 LogTextBox.AppendText(Now & StringTable.ResolveString(-896999470) & ex.Message & StringTable.ResolveString(-896954200) & Now & StringTable.ResolveString(-896999430))
             Else
                 LogTextBox.AppendText(Now & StringTable.ResolveString(-896999671) & ex.Message & StringTable.ResolveString(-896954200) & Now & StringTable.ResolveString(-896999599))
@@ -75,7 +75,7 @@ Public Class CloudBackupForm
 
         End Try
         Application.DoEvents()
-        If AppServices.GetForms().Form1.CheckBox1.Checked = True Then
+        If My.Forms.Form1.CheckBox1.Checked = True Then
             LogTextBox.AppendText(Now & StringTable.ResolveString(-896999583) & Now & StringTable.ResolveString(-897000312))
         Else
             LogTextBox.AppendText(Now & StringTable.ResolveString(-897000427) & Now & StringTable.ResolveString(-897000393))
@@ -87,7 +87,7 @@ Public Class CloudBackupForm
             Test = storage.CreateFolder(StringTable.ResolveString(-896964746))
 
         Catch ex As Exception
-            If AppServices.GetForms().Form1.CheckBox1.Checked = True Then
+            If My.Forms.Form1.CheckBox1.Checked = True Then
                 LogTextBox.AppendText(Now & StringTable.ResolveString(-897000349) & ex.Message & StringTable.ResolveString(-896954200) & Now & StringTable.ResolveString(-896999430))
             Else
                 LogTextBox.AppendText(Now & StringTable.ResolveString(-897000015) & ex.Message & StringTable.ResolveString(-896954200) & Now & StringTable.ResolveString(-896999599))
@@ -98,7 +98,7 @@ Public Class CloudBackupForm
 
         End Try
         Application.DoEvents()
-        If AppServices.GetForms().Form1.CheckBox1.Checked = True Then
+        If My.Forms.Form1.CheckBox1.Checked = True Then
             LogTextBox.AppendText(Now & StringTable.ResolveString(-896999971) & Now & StringTable.ResolveString(-896999942))
         Else
             LogTextBox.AppendText(Now & StringTable.ResolveString(-897000191) & Now & StringTable.ResolveString(-897000146))

@@ -215,9 +215,9 @@ Partial Public Class Form1
             Else
                 MsgBox("External Device Support benötigt die Datei dw.exe. Bitte laden Sie die Datei Runterladen. " &
                        "Sie können die Datei auch herunterladen und in das Programmverzeichnis kopieren.")
-                AppContainer.GetForms.Form2.Show()
-                AppContainer.GetForms.Form2._tabControl1.SelectTab(1)
-                AppContainer.GetForms.Form2.Button5.Focus()
+                My.Forms.Form2.Show()
+                My.Forms.Form2._tabControl1.SelectTab(1)
+                My.Forms.Form2.Button5.Focus()
                 _dropboxCheckBox.Checked = False
                 BackupDocuments = False
             End If
@@ -596,23 +596,23 @@ Partial Public Class Form1
 
 
     Private Sub OnShowSettingsClick(ByVal sender As Object, ByVal e As EventArgs) Handles _settings2MenuItem.Click
-        AppContainer.GetForms.Form8.Show()
+        My.Forms.Form8.Show()
     End Sub
 
 
 #Region "Watch USB Port"
 
     Private Sub OnDriveInserted(ByVal sender As Object, ByVal e As DriveInfo) Handles SetDriveWatcher.DriveReady
-        AppContainer.GetForms.DriveStatusForm.labBLoc7.Visible = True
-        AppContainer.GetForms.DriveStatusForm.labBLoc7.Text = e.Name & " : " & e.DriveType.ToString
+        My.Forms.DriveStatusForm.labBLoc7.Visible = True
+        My.Forms.DriveStatusForm.labBLoc7.Text = e.Name & " : " & e.DriveType.ToString
 
-        AppContainer.GetForms.DriveStatusForm.labBHDD7.Visible = True
-        AppContainer.GetForms.DriveStatusForm.labBVerfuegbar7.Visible = True
+        My.Forms.DriveStatusForm.labBHDD7.Visible = True
+        My.Forms.DriveStatusForm.labBVerfuegbar7.Visible = True
 
 
         ' Total size is shown in MB rounded to two places, e.g. 16,000,000,000 bytes gives
         ' 15258.79 MB.
-        AppContainer.GetForms.DriveStatusForm.labBVerfuegbar7.Text = Math.Round(e.TotalSize / 1024 / 1024, 2) & " MB"
+        My.Forms.DriveStatusForm.labBVerfuegbar7.Text = Math.Round(e.TotalSize / 1024 / 1024, 2) & " MB"
 
         _usbLabel.Text = e.Name
 
@@ -636,10 +636,10 @@ Partial Public Class Form1
 #End Region
 
     Private Sub OnOpenBackupClick(ByVal sender As Object, ByVal e As EventArgs) Handles _action5Button.Click
-        AppContainer.GetForms.Form2.Show()
+        My.Forms.Form2.Show()
         ' The options form must be shown before the click is triggered so the button acts on a
         ' visible form.
-        AppContainer.GetForms.Form2.OpenBackupButton.PerformClick()
+        My.Forms.Form2.OpenBackupButton.PerformClick()
     End Sub
 
 End Class

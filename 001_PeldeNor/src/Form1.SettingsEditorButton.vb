@@ -8,7 +8,7 @@ Partial Public Class Form1
     '############################################################################################################
     Private Sub ShowBackupForm(ByVal e As Object, ByVal [as] As EventArgs) Handles einstellungen_button2.Click
         ' Show opens the settings window without waiting, so this handler returns immediately.
-        AppContainer.GetForms().Form8.Show()
+        My.Forms.Form8.Show()
     End Sub
 
 End Class

@@ -20,7 +20,7 @@ Public Class LaufwerkTests
                 Return erstes
             End Function)
         Assert.True(Programm.Warte(Function() programm.Auf(Function(f) f._usbLabel.Text) = laufwerk.Name, 10))
-        Dim anzeige As String = programm.Auf(Function(f) AppContainer.GetForms().DriveStatusForm.labBLoc7.Text)
+        Dim anzeige As String = programm.Auf(Function(f) PeldeNor.My.MyProject.Forms.DriveStatusForm.labBLoc7.Text)
         Assert.Equal(laufwerk.Name & " : " & laufwerk.DriveType.ToString(), anzeige)
     End Sub
 

@@ -92,13 +92,13 @@ Public Class MenueTests
                 f._monLabel.Text = "Mo"
                 f._mitLabel.Text = "Mi"
                 f._various1CheckBox.Text = "Verschiedene 1"
-                AppContainer.GetForms().Form10.Text = "Verschlüsselung"
+                PeldeNor.My.MyProject.Forms.Form10.Text = "Verschlüsselung"
                 f.TextBox2.Text = "4"
                 Return True
             End Function
         Dim gesetzt As Func(Of Form1, Boolean) =
             Function(f) f._monLabel.Text = "" AndAlso f._mitLabel.Text = "" AndAlso f._various1CheckBox.Text = "" AndAlso
-                        AppContainer.GetForms().Form10.Text = "" AndAlso f.TextBox2.Text = "4"
+                        PeldeNor.My.MyProject.Forms.Form10.Text = "" AndAlso f.TextBox2.Text = "4"
         Assert.True(programm.Auf(Function(f)
                                      vorher(f)
                                      f.GermanToolStripMenuItem.Checked = True
