@@ -145,9 +145,7 @@ Partial Public Class Form1
         Dim credentials As GenericNetworkCredentials = New GenericNetworkCredentials
         credentials.UserName = Benutzername33
         credentials.Password = Kennwort33
-        ' The provider is selected by numeric enum value, so this depends on the member order of
-        ' nSupportedCloudConfigurations.
-        Dim config As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(CType(6, nSupportedCloudConfigurations), credentials)
+        Dim config As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.HiDrive, credentials)
         Try
             ' If the storage cannot be opened, the method leaves here. No folder is processed and
             ' no notification is sent.

@@ -147,7 +147,7 @@ Partial Public Class Form1
         cr.UserName = ue
         cr.Password = u
 
-        Dim cn As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(CType(5, nSupportedCloudConfigurations), cr)
+        Dim cn As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.CloudMe, cr)
         Try
             st.Open(cn, cr)
         Catch ex As Exception

@@ -149,7 +149,7 @@ Partial Public Class Form1
         Dim TestCredentials1 As New GenericNetworkCredentials()
         TestCredentials1.UserName = cloudUser
         TestCredentials1.Password = cloudPassword
-        Dim TestConfig1 As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(CType(6, nSupportedCloudConfigurations), TestCredentials1)
+        Dim TestConfig1 As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.HiDrive, TestCredentials1)
         Try
             cloudhoster1.Open(TestConfig1, TestCredentials1)
         Catch exweb As Exception

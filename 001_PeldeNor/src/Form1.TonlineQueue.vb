@@ -178,7 +178,7 @@ Partial Public Class Form1
         Dim credentials As New GenericNetworkCredentials
         credentials.UserName = ftp_use_username
         credentials.Password = ftp_use_password
-        Dim config = CloudStorage.GetCloudConfigurationEasy(CType(4, nSupportedCloudConfigurations), New Uri(ftp_path))
+        Dim config = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(ftp_path))
 
 
         ' A connection failure ends the run before any queue row is read, so the queue is left

@@ -10,9 +10,6 @@ Imports AppLimit.CloudComputing.SharpBox.StorageProvider.DropBox
 
 Namespace AppLimit.CloudComputing.SharpBox
 
-    ' The numbers count: PeldeNor also picks providers with CType(4), CType(5) and CType(6): 4 comes
-    ' with a server address (WebDav), 5 in the CloudMe routine (Form1.CloudmeImmediate), 6 in the HiDrive routines
-    ' (Form1.StratoImmediate, Form1.Backup2Strato).
     Public Enum nSupportedCloudConfigurations
         DropBox = 0
         SmartDrive = 3
