@@ -8,18 +8,18 @@ Public Class CloudBackupForm
     Sub New()
         InitializeComponent()
     End Sub
-    Private Sub test_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
+    Private Sub CloudBackupForm_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
 
     End Sub
-    Private Sub test_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub CloudBackupForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
     ''' <summary>
     ''' Runs in Shown so the window is already visible while the log fills.
     ''' </summary>
-    Private Sub test_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        Dim a = My.Forms.Form1.TextBox3.Text
+    Private Sub CloudBackupForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        Dim adresse = My.Forms.Form1.TextBox3.Text
         LogTextBox.AppendText(Now & StringTable.ResolveString(-896999711) & My.Forms.Form1.TextBox3.Text & StringTable.ResolveString(-896954200))
         If My.Forms.Form1.TextBox3.TextLength < 12 Then
             ' CheckBox1 picks which of the two message texts is used, here and at every log step.
@@ -50,7 +50,7 @@ Public Class CloudBackupForm
         Try
             ' A malformed address makes New Uri throw inside this Try, so it is logged like a
             ' failed connection.
-            config = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(a))
+            config = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(adresse))
 
             Application.DoEvents()
 

@@ -1,12 +1,12 @@
 Public Class FolderSettingsControl
 
-    Private Sub UserControl_Backup_newOrder_Step_1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FolderSettingsControl_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         FolderList.Items.Clear()
 
     End Sub
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles IconBox.Click
+    Private Sub IconBox_Click(sender As Object, e As EventArgs) Handles IconBox.Click
         Dim Path As String = String.Empty
         Dim fold As New FolderBrowserDialog
 

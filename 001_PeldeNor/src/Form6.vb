@@ -23,7 +23,7 @@ Public Class Form6
     ''' label for the current page gets 26 pt bold, and the others get 14 pt regular. HeaderLabel
     ''' marks page one, SubHeaderLabel page two and SeparatorLabel page three.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextButton.Click
+    Private Sub NextButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextButton.Click
         'Weiterbutton
         If SecondListPanel.Visible = True Then
 
@@ -58,7 +58,7 @@ Public Class Form6
     ''' <summary>
     ''' Steps back one page. On page one neither branch matches, so nothing happens.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackButton.Click
+    Private Sub BackButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackButton.Click
         'zurückbutton
         If SecondEntryPanel.Visible = True Then
             SecondListPanel.Visible = True
@@ -87,7 +87,7 @@ Public Class Form6
     ''' Checks run in a fixed order, and only the first failing check is reported. Every failed
     ''' check returns the wizard to page two, shows its message and exits before any database write.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartBackupButton.Click
+    Private Sub StartBackupButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartBackupButton.Click
         ' And binds tighter than Or, so each term reads "this target is checked and the password
         ' is empty". The whole test is true when any target is checked with no password. And and
         ' Or do not short-circuit, so every term is evaluated.
