@@ -273,10 +273,6 @@ Partial Public Class Form1
         _cloudmeWorkerLabel.Text = text
     End Sub
 
-    Private Sub mittels(ByVal text As String)
-        _bufferLabel.Text = text
-    End Sub
-
     Private Sub MSG(ByVal text As String)
         RichTextBox1.AppendText(text & vbCrLf)
     End Sub
@@ -322,10 +318,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ResetCurrentFolder(ByVal text As String)
-        _bufferLabel.Text = text
-    End Sub
-
-    Private Sub ResetCurta(ByVal text As String)
         _bufferLabel.Text = text
     End Sub
 
@@ -399,10 +391,6 @@ Partial Public Class Form1
 
     Private Sub SetCurrentItem(ByVal text As String)
         _cloudmeBufferLabel.Text = text
-    End Sub
-
-    Private Sub SetCurta(ByVal text As String)
-        _bufferLabel.Text = text
     End Sub
 
     Private Sub SetDoneCountText(ByVal text As String)
@@ -623,10 +611,6 @@ Partial Public Class Form1
 
     Private Sub StopScheduledBackup(ByVal text As String)
         _ownWorkerLabel.Text = text
-    End Sub
-
-    Private Sub tllabelle3(ByVal text As String)
-        RichTextBox1.AppendText(text & vbCrLf)
     End Sub
 
     Private Sub ToggleButtons(ByVal text As String)

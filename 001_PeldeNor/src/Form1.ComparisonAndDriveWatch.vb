@@ -245,13 +245,13 @@ Partial Public Class Form1
     Private Sub OnBackupDoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BackgroundWorker4.DoWork
         Try
 
-            Me.Invoke(New UiCallback(AddressOf Me.tllabelle3), New Object() {CStr(Now) & " Source Value "})
+            Me.Invoke(New UiCallback(AddressOf Me.AppendLogLine), New Object() {CStr(Now) & " Source Value "})
 
             Me._pointTimer.Start()
 
             Call Me.aenderungindb()
             Me._pointTimer.Stop()
-            Me.Invoke(New UiCallback(AddressOf Me.tllabelle3), New Object() {vbCr & CStr(Now) & " Job beendet"})
+            Me.Invoke(New UiCallback(AddressOf Me.AppendLogLine), New Object() {vbCr & CStr(Now) & " Job beendet"})
 
 
         Catch exc As Exception
@@ -569,7 +569,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs) Handles _extraMenuItem.Click
-        Me.Invoke(New UiCallback(AddressOf Me.tllabelle3), New Object() {"Aktualisierung gestartet."})
+        Me.Invoke(New UiCallback(AddressOf Me.AppendLogLine), New Object() {"Aktualisierung gestartet."})
     End Sub
 
     Private Sub OnVerifyClick(ByVal sender As Object, ByVal e As EventArgs) Handles _repairMenuItem.Click

@@ -122,7 +122,7 @@ Partial Public Class Form1
 
                 BackupCounter = BackupCounter + 1
                 Me.Invoke(New UiCallback(AddressOf alleicons), "false")
-                Me.Invoke(New UiCallback(AddressOf mittels), "false")
+                Me.Invoke(New UiCallback(AddressOf ShowCopyAction), "false")
                 Me.Invoke(New UiCallback(AddressOf icon4), "false")
                 Me.Invoke(New UiCallback(AddressOf erhoeheanzahl), "false")
                 Me.Invoke(New UiCallback(AddressOf icon3), "false")
@@ -320,7 +320,7 @@ Partial Public Class Form1
                 ' With bOverWrite False, an existing destination file of the same name is left
                 ' untouched.
                 If bOverWrite Or Not File.Exists(sDestPath + "\" + FileN) Then
-                    Me.Invoke(New UiCallback(AddressOf mittels), "Saving: " + FileList(i))
+                    Me.Invoke(New UiCallback(AddressOf ShowCopyAction), "Saving: " + FileList(i))
                     Application.DoEvents()
 
                     If ComboZeiten.Text = "Update meta-data" Then

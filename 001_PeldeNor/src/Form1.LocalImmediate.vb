@@ -24,7 +24,7 @@ Partial Public Class Form1
     ''' Führt die Backup Funktion aus
     ''' </summary>
     Private Sub RunBackup(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs) Handles _worker1.DoWork
-        Invoke(New UiCallback(AddressOf SetCurta), String.Empty)
+        Invoke(New UiCallback(AddressOf ResetCurrentFolder), String.Empty)
         Invoke(New UiCallback(AddressOf Vis_lbl_progress_status_wsb), ChrW(9658) & " Datei-Backupdurchlauf erkennen...")
         Invoke(New UiCallback(AddressOf Vis_Progress_Status), ChrW(9658) & " Datei-Backup wird gestartet...")
         Dim xlsCon As New SqlCeConnection("Data Source=" & datenbankpfad & "; Password=")
@@ -158,7 +158,7 @@ Partial Public Class Form1
         Invoke(New UiCallback(AddressOf Vis_btn_WholeServerBackupsub), ChrW(9658) & " Datei-Backup wird gestartet...")
         Invoke(New UiCallback(AddressOf Status_desc), ChrW(9998) & " Vorgang erfolgreich abgeschlossen.")
         Invoke(New UiCallback(AddressOf Vis_Progress_Bar), ChrW(9658) & " Datei-Backup wird gestartet...")
-        Invoke(New UiCallback(AddressOf ResetCurta), String.Empty)
+        Invoke(New UiCallback(AddressOf ResetCurrentFolder), String.Empty)
 
         BackupCounter += 1
 
