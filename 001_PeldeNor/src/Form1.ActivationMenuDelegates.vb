@@ -16,7 +16,7 @@ Partial Public Class Form1
     ''' unchecking it checks the deactivate item. Each branch writes one fixed value to every row of
     ''' Pfade, since the UPDATE has no WHERE clause.
     ''' </summary>
-    Private Sub OnBackupCheckedChanged(ByVal e As Object, ByVal [as] As System.EventArgs) Handles tsmi_dateien_aktivieren.CheckedChanged
+    Private Sub OnBackupCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmi_dateien_aktivieren.CheckedChanged
         If tsmi_dateien_aktivieren.Checked Then
             tsmi_dateien_deaktivieren.Checked = False
             Dim filten As SqlCeCommand
@@ -66,7 +66,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub OnOptionsClicked(ByVal e As Object, ByVal [as] As System.EventArgs) Handles _settingsMenuItem.Click
+    Private Sub OnOptionsClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles _settingsMenuItem.Click
         Form2.Show()
 
     End Sub

@@ -22,7 +22,7 @@ Partial Public Class Form1
     ''' starts the online uploads. It runs off the UI thread, so all screen updates go through
     ''' Invoke.
     ''' </summary>
-    Private Sub RunBackup6(ByVal e As Object, ByVal [as] As DoWorkEventArgs) Handles _backup2Worker.DoWork
+    Private Sub RunBackup6(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles _backup2Worker.DoWork
 
 
 

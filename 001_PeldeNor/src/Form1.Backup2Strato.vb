@@ -13,7 +13,7 @@ Imports AppLimit.CloudComputing.SharpBox.StorageProvider
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub OnCheckBoxCheckedChanged(ByVal e As Object, ByVal [as] As EventArgs) Handles _stratoCheckBox.CheckedChanged
+    Private Sub OnCheckBoxCheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles _stratoCheckBox.CheckedChanged
         If _stratoCheckBox.Checked = True Then
             IsOptionChecked = True
         Else
@@ -25,7 +25,7 @@ Partial Public Class Form1
     ''' Runs on a BackgroundWorker thread. Every status, progress and log update goes through
     ''' Me.Invoke so the controls are changed on the UI thread.
     ''' </summary>
-    Private Sub RunBackup13(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs) Handles _backup2StratoWorker.DoWork
+    Private Sub RunBackup13(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _backup2StratoWorker.DoWork
         Me.Invoke(New UiCallback(AddressOf SetStatusText), New Object() {StringResolver.ResolveString(-896936294)})
         ' verbinung stays open under the source-folder reader for the whole main loop. The
         ' separate verbindung connection serves the settings reads before the loop and the

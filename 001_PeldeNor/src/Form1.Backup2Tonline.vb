@@ -17,7 +17,7 @@ Partial Public Class Form1
     Private Sub ShowFileCount(ByVal text As String)
     End Sub
 
-    Private Sub CompressCheckChanged(e As Object, [as] As EventArgs) Handles _tonlineCheckBox.CheckedChanged
+    Private Sub CompressCheckChanged(sender As Object, e As EventArgs) Handles _tonlineCheckBox.CheckedChanged
         If _tonlineCheckBox.Checked = True Then
             CheckTimestamps = True
         Else
@@ -30,7 +30,7 @@ Partial Public Class Form1
     ''' Runs on a BackgroundWorker thread; status texts reach the form through Me.Invoke with
     ''' UiCallback.
     ''' </summary>
-    Private Sub RunBackup11(e As Object, [as] As System.ComponentModel.DoWorkEventArgs) Handles _backup2TonlineWorker.DoWork
+    Private Sub RunBackup11(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles _backup2TonlineWorker.DoWork
         Me.Invoke(New UiCallback(AddressOf SetTonlineScheduleStatus), New Object() {StringTable.ResolveString(-896936294)})
         ' Two connections to the same database file: c2 for short settings reads, c1 held open
         ' while source folder rows are read.
@@ -598,11 +598,11 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ShowMainWindow(e As Object, [as] As EventArgs) Handles _trayIcon.BalloonTipClicked
+    Private Sub ShowMainWindow(sender As Object, e As EventArgs) Handles _trayIcon.BalloonTipClicked
         My.Forms.Form1.Show()
     End Sub
 
-    Private Sub LaunchExternalProgram(e As Object, [as] As EventArgs) Handles _logoPictureBox.Click
+    Private Sub LaunchExternalProgram(sender As Object, e As EventArgs) Handles _logoPictureBox.Click
         Dim Process1 As System.Diagnostics.Process
 
         Process1 = New System.Diagnostics.Process()

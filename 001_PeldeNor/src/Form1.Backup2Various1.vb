@@ -6,7 +6,7 @@ Partial Public Class Form1
     ''' makes the optional HTTP calls. Work that touches the UI goes through Invoke, which
     ''' blocks until the UI thread has run the callback.
     ''' </summary>
-    Private Sub RunBackup21(ByVal e As System.Object, ByVal _e As System.ComponentModel.DoWorkEventArgs) Handles _backup2Various1Worker.DoWork 'Backgroundworker ist gestartet
+    Private Sub RunBackup21(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _backup2Various1Worker.DoWork 'Backgroundworker ist gestartet
         Dim jobName As String
         Dim command, pathCommand As System.Data.SqlServerCe.SqlCeCommand
         Dim settingsConnection, dataConnection As System.Data.SqlServerCe.SqlCeConnection

@@ -6,7 +6,7 @@ Imports Ionic.Zip
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub RunBackup22(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs) Handles _backup2Various2Worker.DoWork
+    Private Sub RunBackup22(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _backup2Various2Worker.DoWork
 
         Me.Invoke(New UiCallback(AddressOf status_anzeigen), "Sicherungslauf wird vorbereitet")
 

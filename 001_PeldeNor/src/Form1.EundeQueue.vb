@@ -8,7 +8,7 @@ Imports AppLimit.CloudComputing.SharpBox
 Partial Public Class Form1
     Inherits Form
 
-    Private Sub RunBackup19(ByVal e As Object, ByVal [as] As DoWorkEventArgs) Handles _eundeWorker.DoWork
+    Private Sub RunBackup19(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles _eundeWorker.DoWork
         Sleep(135)
         If _eundeCheckBox.Checked And _eundeWorkerLabel.Text = StringResolver.ResolveString(-896950122) Then
 

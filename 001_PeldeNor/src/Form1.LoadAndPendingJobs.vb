@@ -10,7 +10,7 @@ Partial Public Class Form1
     ''' options, then applies them. Each read has its own Try, so one failed read does not stop the
     ''' next.
     ''' </summary>
-    Private Sub LoadBackupSettings(ByVal e As Object, ByVal [as] As System.EventArgs) Handles MyBase.Load
+    Private Sub LoadBackupSettings(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim appdata As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
         ' The suffix is added only when it is missing, so it never appears twice before the file
         ' name is joined on.
@@ -165,7 +165,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ExitClick(ByVal e As Object, ByVal [as] As System.EventArgs) Handles beenden_button2.Click
+    Private Sub ExitClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles beenden_button2.Click
         Application.Exit()
     End Sub
 
@@ -173,7 +173,7 @@ Partial Public Class Form1
     ''' Each job starts only when its marker text equals the shared resolved value. The checks are
     ''' independent and run in this order.
     ''' </summary>
-    Private Sub StartPendingWorkers(ByVal e As Object, ByVal [as] As System.EventArgs) Handles _extraCheckTimer.Tick
+    Private Sub StartPendingWorkers(ByVal sender As Object, ByVal e As System.EventArgs) Handles _extraCheckTimer.Tick
         If _backup2StratoProgress.Text = StringResolver.ResolveString(-896950122) Then
             ' RunWorkerAsync throws if the worker is still busy. The exception is swallowed, so a
             ' running job is not started twice.

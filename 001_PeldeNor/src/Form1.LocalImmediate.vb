@@ -23,7 +23,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Führt die Backup Funktion aus
     ''' </summary>
-    Private Sub RunBackup(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs) Handles _worker1.DoWork
+    Private Sub RunBackup(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _worker1.DoWork
         Invoke(New UiCallback(AddressOf ResetCurrentFolder), String.Empty)
         Invoke(New UiCallback(AddressOf Vis_lbl_progress_status_wsb), ChrW(9658) & " Datei-Backupdurchlauf erkennen...")
         Invoke(New UiCallback(AddressOf Vis_Progress_Status), ChrW(9658) & " Datei-Backup wird gestartet...")

@@ -6,7 +6,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     '############################################################################################################
-    Private Sub ShowBackupForm(ByVal e As Object, ByVal [as] As EventArgs) Handles einstellungen_button2.Click
+    Private Sub ShowBackupForm(ByVal sender As Object, ByVal e As EventArgs) Handles einstellungen_button2.Click
         ' Show opens the settings window without waiting, so this handler returns immediately.
         My.Forms.Form8.Show()
     End Sub

@@ -11,7 +11,7 @@ Partial Public Class Form1
     ''' start in id order. Depending on spalte3, each row is uploaded, deleted or renamed
     ''' remotely. Temp files are cleaned up per row.
     ''' </summary>
-    Private Sub RunBackup12(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs) Handles _stratoWorker.DoWork
+    Private Sub RunBackup12(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _stratoWorker.DoWork
 
 
         Thread.Sleep(347)

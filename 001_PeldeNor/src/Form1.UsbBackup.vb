@@ -478,7 +478,7 @@ Partial Public Class Form1
     ''' This has the DoWork signature, so UI changes go through Me.Invoke. It counts all files first
     ''' for the progress maximum, then backs up each listed folder.
     ''' </summary>
-    Private Sub BackupSelectedFolders(ByVal e As Object, ByVal s As System.ComponentModel.DoWorkEventArgs) Handles _backup3Worker.DoWork
+    Private Sub BackupSelectedFolders(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _backup3Worker.DoWork
         Me.Invoke(New UiCallback(AddressOf SetBackupState), StringResolver.ResolveString(-896964350))
         Dim BackupFolder As String = String.Empty
         Dim DestinationFolder As String = String.Empty
@@ -556,12 +556,12 @@ Partial Public Class Form1
 
 
 
-    Private Sub ShowSettingsForm(ByVal e As System.Object, ByVal s As System.EventArgs) Handles _wizardMenuItem.Click
+    Private Sub ShowSettingsForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _wizardMenuItem.Click
         My.Forms.Form7.Show()
     End Sub
 
 
-    Private Sub ShowHistoryForm(ByVal e As System.Object, ByVal s As System.EventArgs) Handles _decryptMenuItem.Click
+    Private Sub ShowHistoryForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _decryptMenuItem.Click
         My.Forms.Form6.Show()
 
     End Sub

@@ -8,7 +8,7 @@ Partial Public Class Form1
 #Region " Backup "
 
     '#### start the backup in the background
-    Private Sub StartBackupClick(ByVal e As System.Object, ByVal as1 As System.EventArgs) Handles _startButton.Click
+    Private Sub StartBackupClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _startButton.Click
 
         ' throws InvalidOperationException if the worker is still busy from an earlier run
         _backup3Worker.RunWorkerAsync()

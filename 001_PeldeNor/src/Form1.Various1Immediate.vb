@@ -14,7 +14,7 @@ Partial Public Class Form1
     ''' result and deletes the work copies. Every exit that resets the UI also increments
     ''' BackupCounter.
     ''' </summary>
-    Private Sub RunBackup15(ByVal e As Object, ByVal [as] As System.ComponentModel.DoWorkEventArgs) Handles _worker9.DoWork
+    Private Sub RunBackup15(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _worker9.DoWork
         Dim kunde As String
         Dim dbcommand As SqlCeCommand
         Dim com2 As SqlCeCommand

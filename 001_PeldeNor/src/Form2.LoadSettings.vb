@@ -12,7 +12,7 @@ Partial Public Class Form2
     ''' as do controls whose query returns no rows. When a query returns several rows, each row
     ''' overwrites the same controls, so the last non-null value is the one that shows.
     ''' </summary>
-    Private Sub LoadFormFromDatabase(ByVal e As System.Object, ByVal [as] As System.EventArgs) Handles MyBase.Load
+    Private Sub LoadFormFromDatabase(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The connection is opened outside any Try, so if it cannot be opened, Load ends before
         ' any section below runs. Every section reuses this one connection object.
         Dim ssl As New SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896954311))
