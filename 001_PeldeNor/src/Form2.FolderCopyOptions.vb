@@ -191,7 +191,7 @@ Partial Public Class Form2
                 ' still copied.
                 Form4.ProgressBar1.Value = Form4.ProgressBar1.Value + 1
                 Form4.lblzahl.Text = Form4.ProgressBar1.Value.ToString
-                Form4.lblname.Text = CStr(path)
+                Form4.lblname.Text = path
 
             Catch ex As Exception
 
@@ -310,10 +310,10 @@ Partial Public Class Form2
         Try
             Form4.lblstop.Text = StringTable.ResolveString(-896950122)
             Form4.ProgressBar1.Value = 0
-            Form4.ProgressBar1.Maximum = My.Computer.FileSystem.GetFiles(_pathLabel.Text.ToString, FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
+            Form4.ProgressBar1.Maximum = My.Computer.FileSystem.GetFiles(_pathLabel.Text, FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
             Form4.lblmax.Text = Form4.ProgressBar1.Maximum.ToString
 
-            Me.CopyFolder(_pathLabel.Text.ToString, _pathLabel2.Text.ToString, True, True)
+            Me.CopyFolder(_pathLabel.Text, _pathLabel2.Text, True, True)
 
         Catch ex As Exception
 

@@ -9,7 +9,7 @@ Partial Public Class Form2
 
         Dim sqlceConnection As New SqlCeConnection(My.Resources.fmt0 & datenbankpfad & My.Resources.fmt1)
 
-        Dim query As [String] = ""
+        Dim query As String = ""
         ' A failed Open is not caught and reaches the caller; command errors are only shown, so
         ' Close still runs.
         sqlceConnection.Open()

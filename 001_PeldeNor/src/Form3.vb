@@ -76,7 +76,7 @@ Public Class Form3
         Try
             sqlceConnection.Open()
             Dim reader As SqlCeDataReader
-            Dim query As [String] = My.Resources.fmt13
+            Dim query As String = My.Resources.fmt13
             Dim comm = New SqlCeCommand(query, sqlceConnection)
             comm.ExecuteNonQuery()
             reader = comm.ExecuteReader()

@@ -278,7 +278,7 @@ Public Class SettingsPanel
         ' conversion throw here, before the Try below is reached.
         Dim port As Integer = TextBox4.Text
 
-        Dim ftp As Starksoft.Net.Ftp.FtpClient = New Starksoft.Net.Ftp.FtpClient(server.ToString(), CType(port, Integer))
+        Dim ftp As Starksoft.Net.Ftp.FtpClient = New Starksoft.Net.Ftp.FtpClient(server, port)
 
         ftp.FileTransferType = Starksoft.Net.Ftp.TransferType.Binary
         ' In passive mode the client opens the data connection, which usually gets through NAT and

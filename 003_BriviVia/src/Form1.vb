@@ -6,7 +6,7 @@ Imports Alphaleonis.Win32
 Public Class Form1
     Dim cph As CopyProgressHandler
 
-    Public versuch As New Integer
+    Public versuch As Integer
     Public verzgroesse As Double = 0
 
     Private Declare Auto Function CopyFileEx Lib "kernel32.dll" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal lpProgressRoutine As CopyProgressHandler, ByVal lpData As Integer, ByVal pbCancel As Integer, ByVal dwCopyFlags As Integer) As Integer
