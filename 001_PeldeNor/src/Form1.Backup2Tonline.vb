@@ -37,12 +37,9 @@ Partial Public Class Form1
         Dim c2 As New SqlCeConnection(StringTable.ResolveString(-896954356) & datenbankpfad & StringTable.ResolveString(-896956456))
         Dim c1 As New SqlCeConnection(StringTable.ResolveString(-896954356) & datenbankpfad & StringTable.ResolveString(-896956456))
 
-        Dim str1 As String = String.Empty
-        Dim str4 As String = String.Empty
-        Dim str5 As String = String.Empty
-        Dim str2 As String = String.Empty
-        Dim str3 As String = String.Empty
-        Dim str6 As String = String.Empty
+        Dim zielpfad As String = String.Empty
+        Dim dateipfad As String = String.Empty
+        Dim zielordner As String = String.Empty
 
         Dim binnen1 As Boolean = False
         Dim binnen2 As Boolean = False
@@ -435,11 +432,11 @@ Partial Public Class Form1
 
                 End If
 
-                str3 = _backup2TonlineListBox.Items(z).ToString()
+                dateipfad = _backup2TonlineListBox.Items(z).ToString()
                 ' Drops the first three characters, for example C:\Data\a.txt becomes Data/a.txt;
                 ' entries shorter than three characters throw here, outside the Try below.
-                str2 = str3.Remove(0, 3)
-                str2 = str2.Replace("\", "/")
+                zielpfad = dateipfad.Remove(0, 3)
+                zielpfad = zielpfad.Replace("\", "/")
                 Application.DoEvents()
 
                 Try
@@ -449,10 +446,10 @@ Partial Public Class Form1
                         Try
                             'hochzuladene Datei
 
-                            str6 = str3.Remove(str3.LastIndexOf(StringTable.ResolveString(-896954364)))
-                            str6 = str6.Replace("\", "/")
+                            zielordner = dateipfad.Remove(dateipfad.LastIndexOf(StringTable.ResolveString(-896954364)))
+                            zielordner = zielordner.Replace("\", "/")
 
-                            str6 = str6.Remove(0, 2)
+                            zielordner = zielordner.Remove(0, 2)
 
                             Try
 
@@ -460,19 +457,19 @@ Partial Public Class Form1
                                 ' folder, which saves calls only while files of one folder come in
                                 ' a row; a failure such as an existing folder is ignored so the
                                 ' upload is still tried.
-                                If letzterordner <> str6 Then
-                                    cloud.CreateFolder(StringTable.ResolveString(-896964746) & maxdatumtag & str6)
+                                If letzterordner <> zielordner Then
+                                    cloud.CreateFolder(StringTable.ResolveString(-896964746) & maxdatumtag & zielordner)
                                 End If
 
                             Catch ex As Exception
                             End Try
 
 
-                            cloud.UploadFile(Datei, StringTable.ResolveString(-896964746) & maxdatumtag & str6)
+                            cloud.UploadFile(Datei, StringTable.ResolveString(-896964746) & maxdatumtag & zielordner)
 
-                            letzterordner = str6
+                            letzterordner = zielordner
 
-                            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896967025) & str3})
+                            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896967025) & dateipfad})
                         Catch ex As Exception
                             Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896966997)})
                         End Try
@@ -483,10 +480,10 @@ Partial Public Class Form1
 
                         Try
 
-                            str2 = str2.Replace("\", "/")
+                            zielpfad = zielpfad.Replace("\", "/")
 
-                            cloud.CreateFolder(StringTable.ResolveString(-896964746) & maxdatumtag & StringTable.ResolveString(-896958003) & str2)
-                            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896958003) & str2 & StringTable.ResolveString(-896961764)})
+                            cloud.CreateFolder(StringTable.ResolveString(-896964746) & maxdatumtag & StringTable.ResolveString(-896958003) & zielpfad)
+                            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896958003) & zielpfad & StringTable.ResolveString(-896961764)})
                         Catch ex As Exception
                             Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {StringTable.ResolveString(-896967106)})
                         End Try
