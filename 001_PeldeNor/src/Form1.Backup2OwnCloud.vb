@@ -446,12 +446,12 @@ Partial Public Class Form1
         End Try
         Dim proc As Process
         If reachable Then
-            BalloonNotifier.ShowBalloon(_trayIcon, StringResolver.ResolveString(-896950051), StringResolver.ResolveString(-896974205), BalloonNotifier.BalloonIcon.None, 3500)
+            _trayIcon.ShowBalloonTip(3500, StringResolver.ResolveString(-896950051), StringResolver.ResolveString(-896974205), ToolTipIcon.None)
             proc = New Process()
             proc.StartInfo.FileName = StringResolver.ResolveString(-896974273)
             proc.Start()
         Else
-            BalloonNotifier.ShowBalloon(_trayIcon, StringResolver.ResolveString(-896950051), StringResolver.ResolveString(-896974205), BalloonNotifier.BalloonIcon.None, 3500)
+            _trayIcon.ShowBalloonTip(3500, StringResolver.ResolveString(-896950051), StringResolver.ResolveString(-896974205), ToolTipIcon.None)
         End If
     End Sub
 
