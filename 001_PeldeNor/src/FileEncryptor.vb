@@ -85,19 +85,7 @@ Public Class FileEncryptor
         Transform(sourceFile, targetFile, password, mode, bufferSize, True)
     End Sub
 
-    Public Sub EncryptFileAES(sourceFile As String, targetFile As String, password As String, mode As EncryptionMode, bufferSize As Integer)
-        Transform(sourceFile, targetFile, password, mode, bufferSize, True)
-    End Sub
-
-    Public Sub BlowFishFile(sourceFile As String, targetFile As String, password As String, mode As EncryptionMode, bufferSize As Integer)
-        Transform(sourceFile, targetFile, password, mode, bufferSize, True)
-    End Sub
-
     Public Sub passworderschluesseln(sourceFile As String, targetFile As String, password As String, mode As EncryptionMode, bufferSize As Integer)
-        Transform(sourceFile, targetFile, password, mode, bufferSize, True)
-    End Sub
-
-    Public Sub change_files(sourceFile As String, targetFile As String, password As String, mode As EncryptionMode, bufferSize As Integer)
         Transform(sourceFile, targetFile, password, mode, bufferSize, True)
     End Sub
 

@@ -213,16 +213,16 @@ Partial Public Class Form1
                     If verschluesseln = True Then
                         Dim bl As New FileEncryptor()
                         If comp = True Then
-                            bl.change_files(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.Rijndael, 4096)
+                            bl.EncryptFile(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.Rijndael, 4096)
                         End If
                         If backup_delta = True Then
-                            bl.change_files(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.Des, 4096)
+                            bl.EncryptFile(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.Des, 4096)
                         End If
                         If crt = True Then
-                            bl.change_files(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.TripleDes, 4096)
+                            bl.EncryptFile(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.TripleDes, 4096)
                         End If
                         If compr = True Then
-                            bl.change_files(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.RC2, 4096)
+                            bl.EncryptFile(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.RC2, 4096)
                         End If
                         Application.DoEvents()
                     Else
@@ -303,16 +303,16 @@ Partial Public Class Form1
                         Dim bl As New FileEncryptor()
 
                         If comp = True Then
-                            bl.change_files(zippfad, zwischen, eupw, FileEncryptor.EncryptionMode.Rijndael, 4096)
+                            bl.EncryptFile(zippfad, zwischen, eupw, FileEncryptor.EncryptionMode.Rijndael, 4096)
                         End If
                         If backup_delta = True Then
-                            bl.change_files(zippfad, zwischen, eupw, FileEncryptor.EncryptionMode.Des, 4096)
+                            bl.EncryptFile(zippfad, zwischen, eupw, FileEncryptor.EncryptionMode.Des, 4096)
                         End If
                         If crt = True Then
-                            bl.change_files(zippfad, zwischen, eupw, FileEncryptor.EncryptionMode.TripleDes, 4096)
+                            bl.EncryptFile(zippfad, zwischen, eupw, FileEncryptor.EncryptionMode.TripleDes, 4096)
                         End If
                         If compr = True Then
-                            bl.change_files(zippfad, zwischen, eupw, FileEncryptor.EncryptionMode.RC2, 4096)
+                            bl.EncryptFile(zippfad, zwischen, eupw, FileEncryptor.EncryptionMode.RC2, 4096)
                         End If
                         Application.DoEvents()
                     Else

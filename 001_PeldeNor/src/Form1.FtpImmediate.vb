@@ -435,16 +435,16 @@ Partial Public Class Form1
 
 
                                 If b1 = True Then
-                                    MyCopy.EncryptFileAES(datei, zielstr, kdatei, FileEncryptor.EncryptionMode.Rijndael, 4096)
+                                    MyCopy.EncryptFile(datei, zielstr, kdatei, FileEncryptor.EncryptionMode.Rijndael, 4096)
                                 End If
                                 If b2 = True Then
-                                    MyCopy.EncryptFileAES(datei, zielstr, kdatei, FileEncryptor.EncryptionMode.Des, 4096)
+                                    MyCopy.EncryptFile(datei, zielstr, kdatei, FileEncryptor.EncryptionMode.Des, 4096)
                                 End If
                                 If b3 = True Then
-                                    MyCopy.EncryptFileAES(datei, zielstr, kdatei, FileEncryptor.EncryptionMode.TripleDes, 4096)
+                                    MyCopy.EncryptFile(datei, zielstr, kdatei, FileEncryptor.EncryptionMode.TripleDes, 4096)
                                 End If
                                 If b4 = True Then
-                                    MyCopy.EncryptFileAES(datei, zielstr, kdatei, FileEncryptor.EncryptionMode.RC2, 4096)
+                                    MyCopy.EncryptFile(datei, zielstr, kdatei, FileEncryptor.EncryptionMode.RC2, 4096)
                                 End If
                                 Application.DoEvents()
 
@@ -565,16 +565,16 @@ Partial Public Class Form1
 
                                 If b1 = True Then
                                     MsgBox("Verschlüsselung: " & pfadzip & zielstr)
-                                    MyCopy.EncryptFileAES(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.Rijndael, 4096)
+                                    MyCopy.EncryptFile(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.Rijndael, 4096)
                                 End If
                                 If b2 = True Then
-                                    MyCopy.EncryptFileAES(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.Des, 4096)
+                                    MyCopy.EncryptFile(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.Des, 4096)
                                 End If
                                 If b3 = True Then
-                                    MyCopy.EncryptFileAES(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.TripleDes, 4096)
+                                    MyCopy.EncryptFile(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.TripleDes, 4096)
                                 End If
                                 If b4 = True Then
-                                    MyCopy.EncryptFileAES(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.RC2, 4096)
+                                    MyCopy.EncryptFile(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.RC2, 4096)
                                 End If
 
                                 Application.DoEvents()

@@ -206,22 +206,22 @@ Partial Public Class Form2
             If passwortverschlüsseln Then
 
                 If verschlüsselt <> 0 Then
-                    comprimieren1.BlowFishFile(path, sDestPath & "\" & cname, passwort, FileEncryptor.EncryptionMode.Try_CRYPT_ENCRYPT, 4096)
+                    comprimieren1.EncryptFile(path, sDestPath & "\" & cname, passwort, FileEncryptor.EncryptionMode.Try_CRYPT_ENCRYPT, 4096)
                 End If
 
             ElseIf comprimieren = True Then
                 If verschlüsselt <> 0 Then
-                    comprimieren1.BlowFishFile(path, sDestPath & "\" & cname, passwort, FileEncryptor.EncryptionMode.Try_CRYPT_ZIP_ONLY, 4096)
+                    comprimieren1.EncryptFile(path, sDestPath & "\" & cname, passwort, FileEncryptor.EncryptionMode.Try_CRYPT_ZIP_ONLY, 4096)
                 End If
 
             ElseIf verschlüsseln = True Then
                 If verschlüsselt <> 0 Then
-                    comprimieren1.BlowFishFile(path, sDestPath & "\" & cname, passwort, FileEncryptor.EncryptionMode.Try_CRYPT_ZIP_THAN_ENCRYPT, 4096)
+                    comprimieren1.EncryptFile(path, sDestPath & "\" & cname, passwort, FileEncryptor.EncryptionMode.Try_CRYPT_ZIP_THAN_ENCRYPT, 4096)
                 End If
 
             ElseIf unkompr = True Then
                 If verschlüsselt <> 0 Then
-                    comprimieren1.BlowFishFile(path, sDestPath & "\" & cname, passwort, FileEncryptor.EncryptionMode.Try_CRYPT_UNKOMP, 4096)
+                    comprimieren1.EncryptFile(path, sDestPath & "\" & cname, passwort, FileEncryptor.EncryptionMode.Try_CRYPT_UNKOMP, 4096)
                 End If
 
 
