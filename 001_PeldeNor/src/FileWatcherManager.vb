@@ -84,7 +84,11 @@ Public NotInheritable Class FileWatcherManager
     Public Sub RemoveWatchPath(ByVal Path As String)
         Try
             For Each watcher As System.IO.FileSystemWatcher In watchers
-                If watcher.Path = Path Then watchers.Remove(watcher)
+                If watcher.Path = Path Then
+                    watcher.EnableRaisingEvents = False
+                    watcher.Dispose()
+                    watchers.Remove(watcher)
+                End If
             Next
         Catch ex As Exception
         End Try
@@ -164,6 +168,7 @@ Public NotInheritable Class FileWatcherManager
             sqllcommand.ExecuteNonQuery()
             sqllconnectionstring.Close()
         Catch ex As Exception
+            sqllconnectionstring.Close()
             Form1.RichTextBox4.AppendText(ex.Message)
         End Try
         If Form1.BackupDocuments = True Then
@@ -173,6 +178,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -183,6 +189,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -193,6 +200,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -203,6 +211,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -213,6 +222,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -223,6 +233,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -233,6 +244,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -243,6 +255,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -253,6 +266,7 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
@@ -263,9 +277,11 @@ Public NotInheritable Class FileWatcherManager
                 sqllcommand.ExecuteNonQuery()
                 sqllconnectionstring.Close()
             Catch ex As Exception
+                sqllconnectionstring.Close()
                 Form1.RichTextBox4.AppendText(ex.Message)
             End Try
         End If
+        sqllconnectionstring.Dispose()
         Application.DoEvents()
     End Sub
 
@@ -288,14 +304,10 @@ Public NotInheritable Class FileWatcherManager
                     Else
 
                         HandlerCalled = True
-                        Dim r As Boolean = False
-                        While r = False
-                            Try
-                                d.DynamicInvoke(New Object() {sender, e})
-                                r = True
-                            Catch ex As Exception
-                            End Try
-                        End While
+                        Try
+                            d.DynamicInvoke(New Object() {sender, e})
+                        Catch ex As Exception
+                        End Try
 
 
                     End If
