@@ -29,8 +29,7 @@ Partial Public Class Form1
         'Hole die Verbindungs Daten aus der Datenbank
         ftpserver = String.Empty
 
-        ' If the database read fails, the defaults stay in place (empty host and user, port 21)
-        ' and the FTP connection below still runs with them.
+        ' If the database read fails, the error is logged and no FTP connection is made.
         Try
 
 
@@ -52,7 +51,11 @@ Partial Public Class Form1
             readda.Close()
             conn.Close()
         Catch ex As Exception
-
+            Me.Invoke(New UiCallback(AddressOf addlog), ex.Message & "")
+            Return
+        Finally
+            If readda IsNot Nothing Then readda.Close()
+            conn.Close()
         End Try
         Dim zgefunden As Integer = 0
         Dim myftp As FtpClient
@@ -61,6 +64,7 @@ Partial Public Class Form1
         ' open the data connection.
         myftp.FileTransferType = TransferType.Binary
         myftp.DataTransferMode = TransferMode.Passive
+        Try
         myftp.Open(ftpuser, ftppass)
         Dim dirList As New FtpItemCollection
         dirList = myftp.GetDirListDeep(pfad)
@@ -117,7 +121,9 @@ Partial Public Class Form1
             Me.Invoke(New UiCallback(AddressOf addlog), "" & ex.Message & "")
 
         End Try
-        myftp.Close()
+        Finally
+            myftp.Close()
+        End Try
     End Sub
 #End Region
 
