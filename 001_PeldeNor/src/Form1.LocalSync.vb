@@ -266,18 +266,20 @@ Partial Public Class Form1
                         ' An accessible file is staged directly; otherwise the branch below copies
                         ' it through the helper into Backup\full.
                         If PathAccessible(sourceFile) Then
-                            ' After zipping, both sourceFile and repairFile name the archive, so
-                            ' the steps below work on the archive instead of the original.
+                            ' After zipping, sourceFile names the archive in Backup\full and
+                            ' repairFile the working copy in Backup\repair, so the steps below
+                            ' work on the archive instead of the original.
                             If useZip Then
                                 Dim archive As New ZipFile()
                                 Try
                                     archive.AddFile(sourceFile)
-                                    archive.Save(repairFile & ".zip")
+                                    archive.Save(fullFile & ".zip")
                                 Finally
                                     DirectCast(archive, IDisposable).Dispose()
                                 End Try
 
-                                sourceFile = repairFile & ".zip"
+                                fullFile = fullFile & ".zip"
+                                sourceFile = fullFile
                                 repairFile = repairFile & ".zip"
                             End If
                             Application.DoEvents()
@@ -302,6 +304,7 @@ Partial Public Class Form1
                                 If useZip Then
                                     Try
                                         Rename(sourceFile, sourceFile & "PLAIN")
+                                        repairFile = sourceFile & "PLAIN"
                                     Catch ex As Exception
 
                                     End Try
@@ -328,7 +331,7 @@ Partial Public Class Form1
                             End If
 
                             LogToDatabase("//")
-                            Label_Status.ForeColor = Color.Blue
+                            Invoke(New MethodInvoker(Sub() Label_Status.ForeColor = Color.Blue))
                             ' Locked files are handed to a separate helper through files in
                             ' CommonApplicationData: Backup.info gets the source path on its first
                             ' line and the target copy path on its second, and the wait below ends
@@ -376,7 +379,7 @@ Partial Public Class Form1
 
                             End If
 
-                            Label_Status.ForeColor = Color.Black
+                            Invoke(New MethodInvoker(Sub() Label_Status.ForeColor = Color.Black))
                             LogToDatabase(">>")
                             Application.DoEvents()
 
@@ -480,9 +483,10 @@ Partial Public Class Form1
                                 updateCommand.ExecuteNonQuery()
 
                                 Try
-                                    updateQuery = "UPDATE [SourceListBackup] SET [Watcher] = @Watcher , [LastChangeDate] = @LastChange"
+                                    updateQuery = "UPDATE [SourceListBackup] SET [Watcher] = @Watcher , [LastChangeDate] = @LastChange WHERE [ID] = @ID"
                                     updateCommand = New SqlCeCommand(updateQuery, updateConnection)
                                     updateCommand.Parameters.AddWithValue("@Watcher", normalizedPath)
+                                    updateCommand.Parameters.AddWithValue("@ID", recordId)
                                     ' CStr on the DateTime uses the current culture, so the stored
                                     ' text follows the machine's date format.
                                     updateCommand.Parameters.AddWithValue("@LastChange", CStr(File.GetLastWriteTime(normalizedPath)))
@@ -629,24 +633,9 @@ Partial Public Class Form1
                         End Try
                     End If
 
-                    ' This check sits inside the row loop, so with "Yes" only the first row is
-                    ' handled before every row of SourceListBackup is deleted and the method
-                    ' returns through FinishServerBackup instead of the reset at the end.
-                    If UseServer.Text = "Yes" Then
-
-                        Try
-                            updateConnection.Open()
-                            updateQuery = "Delete FROM SourceListBackup"
-                            updateCommand = New SqlCeCommand(updateQuery, updateConnection)
-                            updateCommand.ExecuteNonQuery()
-                            updateConnection.Close()
-
-                        Catch ex As Exception
-                            Invoke(New UiCallback(AddressOf AddLogEntry), {ex.Message})
-                        End Try
-                        Invoke(New UiCallback(AddressOf FinishServerBackup), {"//"})
-                        Exit Sub
-                    Else
+                    ' With "Yes" the staging files are left in place here; the list is cleared
+                    ' after the loop.
+                    If UseServer.Text <> "Yes" Then
 
                         Invoke(New UiCallback(AddressOf ShowCurrentFile), {"//"})
 
@@ -680,6 +669,23 @@ Partial Public Class Form1
                 End While
                 reader.Close()
                 readConnection.Close()
+
+                ' With "Yes", every row of SourceListBackup is deleted once all rows are handled
+                ' and the method returns through FinishServerBackup instead of the reset at the end.
+                If UseServer.Text = "Yes" And processedCount > 0 Then
+                    Try
+                        updateConnection.Open()
+                        updateQuery = "Delete FROM SourceListBackup"
+                        updateCommand = New SqlCeCommand(updateQuery, updateConnection)
+                        updateCommand.ExecuteNonQuery()
+                        updateConnection.Close()
+
+                    Catch ex As Exception
+                        Invoke(New UiCallback(AddressOf AddLogEntry), {ex.Message})
+                    End Try
+                    Invoke(New UiCallback(AddressOf FinishServerBackup), {"//"})
+                    Exit Sub
+                End If
 
                 ' A cancel seen after the last row gets the same cleanup as a cancel inside the
                 ' loop.
@@ -718,6 +724,8 @@ Partial Public Class Form1
             Catch ex As Exception
                 ' Any error escaping the loop is shown, then execution falls through to the button
                 ' reset below.
+                reader.Close()
+                readConnection.Close()
                 MsgBox("Error at backup: " & ex.Message & ".")
             End Try
 

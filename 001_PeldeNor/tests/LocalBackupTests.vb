@@ -168,6 +168,22 @@ Public Class LocalBackupTests
         Assert.False(File.Exists(Path.Combine(gespiegelt, "alt.txt")))
         Assert.Equal("umbenannt", File.ReadAllText(Path.Combine(gespiegelt, "neu.txt")))
         Assert.Equal("1|Datei|3|", String.Join("|", Zeilen(Datenbank.Datei, "SELECT ID, SourceMode FROM SourceListBackup ORDER BY ID")))
+        ' The copied row's path goes into its own Watcher only.
+        Assert.Equal({Path.Combine(herkunft, "vorher.txt")}, Zeilen(Datenbank.Datei, "SELECT Watcher FROM SourceListBackup WHERE ID = 3"))
+    End Sub
+
+    ' With zipping on (Options.ChecksumMethod), the copy in the target is the source file's archive.
+    <Fact>
+    Public Sub SyncWithZippingCopiesTheArchive()
+        Dim herkunft As String = Quelle("quelle", "a.txt")
+        Sql(Datenbank.Datei, "INSERT INTO Options (FullBackupAtEnd, ChecksumMethod) VALUES (0, 1)")
+        Sql(Datenbank.Datei, "INSERT INTO Onlinebackup (moveall, destinationdir) VALUES (0, @p0)", ziel)
+        Sql(Datenbank.Datei, "INSERT INTO SourceListBackup (ID, Filestobackup, SourceMode) VALUES (1, @p0, 'Datei')", Path.Combine(herkunft, "a.txt"))
+        Synchronisiere(True)
+        Using archiv As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Path.Combine(ziel, herkunft.Substring(3), "a.txt")), inhalt As New MemoryStream()
+            archiv.Entries.Single().Extract(inhalt)
+            Assert.Equal("Inhalt von a.txt", Text.Encoding.UTF8.GetString(inhalt.ToArray()))
+        End Using
     End Sub
 
     ' Unarmed (the check box off), the timer's sync stops itself and leaves the list as it is.
