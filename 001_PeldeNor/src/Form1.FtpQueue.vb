@@ -91,8 +91,12 @@ Partial Public Class Form1
             r.Close()
             con.Close()
         Catch ex As Exception
-            ' On error a message is shown and the job goes on with the default settings.
+            ' On error a message is shown and the job stops instead of using default settings.
             MsgBox(ex.Message)
+            con.Close()
+            Invoke(New UiCallback(AddressOf cancelok), New Object() {backupstart})
+            Invoke(New UiCallback(AddressOf hidebanner), New Object() {String.Empty})
+            Exit Sub
         End Try
         Application.DoEvents()
         Dim BuffFTPAdress As String = String.Empty
@@ -305,7 +309,7 @@ Partial Public Class Form1
                             Loop
                         End If
                         LogToDatabase("")
-                        LblStatus.ForeColor = Color.Blue
+                        Invoke(New MethodInvoker(Sub() LblStatus.ForeColor = Color.Blue))
                         If File.Exists(zipordnerpfad) = True Then
 
                             Dim appdatapfad As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
@@ -321,7 +325,7 @@ Partial Public Class Form1
                             objWriter.Close()
 
                             Dim infopath2 As String = appdatapfad & "infoissues.akc"
-                            Dim tempreader As String = String.Empty
+                            Dim tempreader As String = " "
 
                             Try
                                 While tempreader <> ""
@@ -353,7 +357,7 @@ Partial Public Class Form1
 
                         End If
 
-                        LblStatus.ForeColor = Color.Black
+                        Invoke(New MethodInvoker(Sub() LblStatus.ForeColor = Color.Black))
                         LogToDatabase(backupstart)
 
                         If zipmode = True Then
@@ -494,7 +498,7 @@ existiert:
                             ' A folder row only creates the remote folder. The items inside it
                             ' are uploaded as their own rows.
                             If Directory.Exists(tempattr) Then
-                                If ftptemp.Exists(ftptemp.CurrentDirectory & StringResolver.ResolveString(-896958003) & quellpfad) Then
+                                If ftptemp.Exists(StringResolver.ResolveString(-896958003) & quellpfad) Then
                                     'vorhanden
                                 Else
                                     ftptemp.MakeDirectory(StringResolver.ResolveString(-896958003) & quellpfad)
@@ -511,6 +515,10 @@ existiert:
                                                                                                bbackupmessage4 & ex.Message})
                             End If
 
+                            Try
+                                ftptemp.Close()
+                            Catch ex3 As Exception
+                            End Try
                             r3.Close()
                             con.Close()
                             If useencryption = True Then
@@ -561,6 +569,7 @@ existiert:
                             con2.Close()
 
                         Catch ex As Exception
+                            con2.Close()
                             MsgBox(errormsgbox & ex.Message)
                             Invoke(New UiCallback(AddressOf bbackupmessage), New Object() {ex.Message})
                         End Try
@@ -654,6 +663,7 @@ existiert:
 
                             con2.Close()
                         Catch ex As Exception
+                            con2.Close()
                             Invoke(New UiCallback(AddressOf bbackupmessage), New Object() {ex.Message})
                         End Try
                     Catch ex As Exception
@@ -694,6 +704,8 @@ existiert:
                             End If
                         End Try
 
+                        ftptemp.Close()
+
                         ' This message is sent whether the rename succeeded or not.
                         Invoke(New StatusCallback(AddressOf bbackupmessage), New Object() {StringResolver.ResolveString(-896960461) & alterpfad & StringResolver.ResolveString(-896960508) & quellpfad})
                         Application.DoEvents()
@@ -709,6 +721,7 @@ existiert:
 
                             con2.Close()
                         Catch ex As Exception
+                            con2.Close()
                             Invoke(New UiCallback(AddressOf bbackupmessage), New Object() {ex.Message})
                         End Try
                     Catch ex As Exception

@@ -33,9 +33,8 @@ Public Class FtpQueueTests
         Directory.Delete(quelle, True)
     End Sub
 
-    ' The job runs only while cbxInitialisiere is ticked. Its first read stops at a column named by a
-    ' hidden text and leaves the connection open, so the next read reports that and the third one
-    ' ends the job, before its FTP login (whose password column is a hidden text as well).
+    ' The job runs only while cbxInitialisiere is ticked. Its settings read stops at a column named by
+    ' a hidden text: that is reported and the job ends, before its FTP login.
     <Fact>
     Public Sub ChangeQueueRunsWhenTickedAndStopsAtItsHiddenSettingsColumn()
         Schema(konfiguration, "backupconfig.sql")
@@ -49,9 +48,8 @@ Public Class FtpQueueTests
 
         programm.Auf(Sub(f) f.cbxInitialisiere.Checked = True)
         ende = programm.Lauf(Function(f) f._ftpWorker)
-        Assert.Equal(2, ende.Meldungen.Count)
-        Assert.Equal(ende.Fehler.Message, ende.Meldungen(1))
-        Assert.IsType(Of InvalidOperationException)(ende.Fehler)
+        Assert.Single(ende.Meldungen)
+        Assert.Null(ende.Fehler)
         Assert.Equal(0, programm.Auf(Function(f) f._ftpListBox.Items.Count))
         Assert.DoesNotContain("USER", server.Protokoll)
     End Sub
