@@ -35,6 +35,9 @@ Partial Public Class Form1
 
             reader = cmd_source.ExecuteReader()
             While (reader.Read())
+                temp_ordner = String.Empty
+                temp_dateiname = String.Empty
+                temp_datum = String.Empty
                 If IsDBNull(reader(StringResolver.ResolveString(-896926666))) = False Then
                     temp_größe = CType(reader(StringResolver.ResolveString(-896926666)), Int64)
                 End If
@@ -78,9 +81,10 @@ Partial Public Class Form1
                                 cmd2.ExecuteNonQuery()
                             End If
                         End If
-                        con.Close()
                     Catch ex As Exception
                         MsgBox(ex.Message)
+                    Finally
+                        con.Close()
                     End Try
 
 
@@ -101,9 +105,13 @@ Partial Public Class Form1
             Catch ex As Exception
                 Me.Invoke(New UiCallback(AddressOf MSG), ex.Message)
             End Try
-            con_source.Close()
+            con.Close()
         Catch ex As Exception
             Me.Invoke(New UiCallback(AddressOf MSG), ex.Message)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            con.Close()
+            con_source.Close()
         End Try
 
 
