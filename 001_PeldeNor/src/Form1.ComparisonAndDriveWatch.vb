@@ -82,8 +82,8 @@ Partial Public Class Form1
             command4lastinternalauto2.ExecuteNonQuery()
             tablecontentlastinternalauto2 = command4lastinternalauto2.ExecuteReader()
             While tablecontentlastinternalauto2.Read()
-                If Not (IsDBNull(tablecontentlastinternalauto2("STRING_VAR")) = True) Then
-                    queryergebniss = tablecontentlastinternalauto2("STRING_VAR")
+                If Not (IsDBNull(tablecontentlastinternalauto2(0)) = True) Then
+                    queryergebniss = tablecontentlastinternalauto2(0)
                 End If
             End While
             con2.Close()
@@ -123,7 +123,7 @@ Partial Public Class Form1
                 con2.Open()
 
                 ' Only the last matching row is kept if the key appears more than once.
-                Dim QueryRafensterst As String = "SELECT STRING_VAR FROM SETTINGS Where KEY_VAR='usern'"
+                Dim QueryRafensterst As String = "SELECT STRING_VAR, SECSTRING_VAR FROM SETTINGS Where KEY_VAR='usern'"
                 command4rafensterst2 = New SqlCeCommand(QueryRafensterst, con2)
                 command4rafensterst2.ExecuteNonQuery()
                 tablecontentrafensterst2 = command4rafensterst2.ExecuteReader()
@@ -150,7 +150,6 @@ Partial Public Class Form1
             [in].AppendChar(c)
         Next
 
-        MsgBox(Environment.UserName & " haspw:" & CStr(secpassw <> String.Empty))
 
         Try
             Dim pinfo As ProcessStartInfo
@@ -370,7 +369,13 @@ Partial Public Class Form1
             Dim jobroller As Integer = 0
             Dim conerror As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;")
 
-            conerror.Open()
+            Try
+                conerror.Open()
+            Catch ex As Exception
+                RichTextBox1.AppendText(ex.Message)
+                runvergleich = False
+                Exit Sub
+            End Try
 
             Try
 
@@ -482,7 +487,13 @@ Partial Public Class Form1
             Dim jobroller As Integer = 0
             Dim conerror As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;")
 
-            conerror.Open()
+            Try
+                conerror.Open()
+            Catch ex As Exception
+                RichTextBox1.AppendText(ex.Message)
+                runvergleich = False
+                Exit Sub
+            End Try
 
             Try
 
