@@ -64,10 +64,12 @@ Partial Public Class Form1
                         backupindex = reader(StringResolver.ResolveString(-896931852))
                     End If
                 End While
+                reader.Close()
                 ' If the profile has no row, only a status is shown and nothing in this folder is
                 ' copied.
                 If backupindex = String.Empty Then
                     Me.Invoke(New UiCallback(AddressOf ShowStatus), StringResolver.ResolveString(-896964946))
+                    sngleconn.Close()
                     Exit Sub
                 End If
             Catch afs As exception
@@ -117,6 +119,9 @@ Partial Public Class Form1
 
             Catch afe As exception
                 MsgBox(afe.Message)
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                sngleconn.Close()
             End Try
 
         If mapsyncronbool Then
@@ -253,7 +258,7 @@ Partial Public Class Form1
                     End While
                 End If
                 LogToDatabase(StringResolver.ResolveString(-896936294))
-                StatusLabel.ForeColor = Color.Blue
+                Me.Invoke(New MethodInvoker(Sub() StatusLabel.ForeColor = Color.Blue))
 
                 '################## Create Delete Entrys
                 Dim datapath As String
@@ -279,7 +284,7 @@ Partial Public Class Form1
                 Try
                     ' This polls the status file every 5 seconds until its first field matches.
                     ' There is no timeout. An exception ends the wait with a message box, and the
-                    ' file is still processed after that.
+                    ' file is skipped after that.
                     While deliner <> StringResolver.ResolveString(-896957660)
                         sr = New StreamReader(delstrings)
                         allinonestring = sr.ReadToEnd
@@ -301,12 +306,19 @@ Partial Public Class Form1
                 ' After the wait the status file is overwritten with a fixed line.
                 delfile.WriteLine(StringResolver.ResolveString(-896957649))
                 delfile.Close()
+                If deliner <> StringResolver.ResolveString(-896957660) Then
+                    Try
+                        File.Delete(destfilezip)
+                    Catch ed As Exception
+                    End Try
+                    Continue For
+                End If
 
 
                 '################ Check File lock
 
 
-                StatusLabel.ForeColor = Color.Black
+                Me.Invoke(New MethodInvoker(Sub() StatusLabel.ForeColor = Color.Black))
                 LogToDatabase(StringResolver.ResolveString(-896950122))
                 System.Windows.Forms.Application.DoEvents()
 
@@ -368,10 +380,10 @@ Partial Public Class Form1
 
                 If mapsyncronbool Then      'True = Don't copy when file date is same False=Copy
                     If My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & filename).Exists Then
-                        ' An existing destination file is replaced only when both its length and
-                        ' its creation time differ from the source. If either one matches, the
+                        ' An existing destination file is replaced when its length or its
+                        ' creation time differs from the source. Only if both match, the
                         ' copy is skipped.
-                        If Not My.Computer.FileSystem.GetFileInfo(filepaths(y)).Length = My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & filename).Length And Not My.Computer.FileSystem.GetFileInfo(filepaths(y)).CreationTimeUtc = My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & filename).CreationTimeUtc Then
+                        If Not My.Computer.FileSystem.GetFileInfo(filepaths(y)).Length = My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & filename).Length Or Not My.Computer.FileSystem.GetFileInfo(filepaths(y)).CreationTimeUtc = My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & filename).CreationTimeUtc Then
                             Try
                                 File.Copy(destfile, sDestPath & StringResolver.ResolveString(-896954364) & filename & newFileEx, True)
                                                 Me.Invoke(New UiCallback(AddressOf ShowStatus), StringResolver.ResolveString(-896957623) & filepaths(y) & StringResolver.ResolveString(-896957569) & sDestPath & StringResolver.ResolveString(-896954364) & filename & newFileEx)
@@ -431,6 +443,11 @@ Partial Public Class Form1
                     File.Delete(dst)                                   'Delete temp copy
             End If
             Catch es As exception
+            End Try
+
+            Try
+                If sha1bool AndAlso newpath <> filepaths(y) Then File.Delete(newpath) 'Delete temp zip
+            Catch ez As exception
             End Try
 
 
