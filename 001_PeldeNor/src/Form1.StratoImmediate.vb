@@ -93,8 +93,14 @@ Partial Public Class Form1
 
 
         Catch ex1 As Exception
-
-
+            database.Close()
+            Me.Invoke(New UiCallback(AddressOf AppendLog), ex1.Message)
+            Me.Invoke(New UiCallback(AddressOf UpdateProgress), "?")
+            Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), "?")
+            Me.Invoke(New UiCallback(AddressOf UpdateStatusText), "?")
+            Me.Invoke(New UiCallback(AddressOf ToggleButtons), "?")
+            BackupCounter = BackupCounter + 1
+            Exit Sub
         End Try
 
         Try
@@ -173,6 +179,7 @@ Partial Public Class Form1
         lastCreatedFolder = String.Empty
         folderSql = "SELECT * FROM tablebackupwhatstuff"
         database2.Open()
+        Try
         folderCommand = New SqlCeCommand(folderSql, database2)
         reader = folderCommand.ExecuteReader()
 
@@ -185,7 +192,7 @@ Partial Public Class Form1
             Try
                 fileCount = fileCount + My.Computer.FileSystem.GetFiles(currentBackupFolder, FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
             Catch ex3 As Exception
-
+                Continue Do
             End Try
             Me.Invoke(New UiCallback(AddressOf SetProgressMaximum), fileCount.ToString)
 
@@ -254,7 +261,7 @@ Partial Public Class Form1
                         Loop
                     End If
                     LogToDatabase("?")
-                    Form1BackupZahl.ForeColor = Color.Blue
+                    Me.Invoke(New MethodInvoker(Sub() Form1BackupZahl.ForeColor = Color.Blue))
                     Dim pfad As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not pfad.EndsWith("\") Then
                         pfad = pfad & "\"
@@ -287,7 +294,7 @@ Partial Public Class Form1
                     objWriter = New StreamWriter(mypath, False)
                     objWriter.WriteLine("?")
                     objWriter.Close()
-                    Form1BackupZahl.ForeColor = Color.Black
+                    Me.Invoke(New MethodInvoker(Sub() Form1BackupZahl.ForeColor = Color.Black))
                     LogToDatabase(0)
                     Application.DoEvents()
 
@@ -426,6 +433,11 @@ Partial Public Class Form1
 
 
         Loop
+        Catch exloop As Exception
+            database2.Close()
+            cloudhoster1.Close()
+            Throw
+        End Try
         database2.Close()
 
 
