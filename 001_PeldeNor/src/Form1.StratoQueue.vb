@@ -221,7 +221,7 @@ Partial Public Class Form1
 
             con5.Open()
 
-            Dim q13 As String = "index"
+            Dim q13 As String = "select count(*) from start"
 
             Dim cmd13 As New SqlCeCommand(q13, con5)
             cmd13.ExecuteNonQuery()
@@ -271,8 +271,7 @@ Partial Public Class Form1
 
 
                 ' This holds the path with "\" replaced by "{". For example, "C:\Data\a.txt"
-                ' becomes "C:{Data{a.txt". It is written as @hash below and used as the delete
-                ' key in the "Delete" branch.
+                ' becomes "C:{Data{a.txt". It is written as @hash below.
                 timestamp = Originalpfad
                 If Originalpfad.Contains("\") Then
 
@@ -390,7 +389,7 @@ Partial Public Class Form1
                             If compress = True Then
                                 Try
 
-                                    Rename(starter, starter & ".zip")
+                                    starterziel = starter
 
                                 Catch ex As Exception
                                     MsgBox(ex.Message)
@@ -413,7 +412,7 @@ Partial Public Class Form1
                         End If
 
                         LogToDatabase("In use")
-                        CopyStatusLabel.ForeColor = Color.Blue
+                        Me.Invoke(New MethodInvoker(Sub() CopyStatusLabel.ForeColor = Color.Blue))
 
                         If System.IO.File.Exists(starter) Then
 
@@ -447,6 +446,7 @@ Partial Public Class Form1
                                     inhalte2 = Split(inhalt2, "_", -1)
                                     unique_id = inhalte2(0)
                                     sr.Close()
+                                    If _stratoWorker.CancellationPending = True Then Exit Do
                                     Application.DoEvents()
                                     Threading.Thread.Sleep(1000)
                                 Loop
@@ -464,7 +464,7 @@ Partial Public Class Form1
                             schreiber.Close()
                         End If
 
-                        CopyStatusLabel.ForeColor = Color.Black
+                        Me.Invoke(New MethodInvoker(Sub() CopyStatusLabel.ForeColor = Color.Black))
                         LogToDatabase("Idle")
                         Application.DoEvents()
 
@@ -571,6 +571,9 @@ Partial Public Class Form1
                                     Me.Invoke(New UiCallback(AddressOf SetCurrentFile), "Network error")
                                     ' An upload failure ends the whole run. This row and all
                                     ' later rows keep their state in start for a later run.
+                                    dr.Close()
+                                    con1.Close()
+                                    storage.Close()
                                     Exit Sub
                                 End Try
                             End If
@@ -581,7 +584,7 @@ Partial Public Class Form1
                             If My.Computer.FileSystem.DirectoryExists(aktuellerpfad) Then
                                 Try
                                     data = data.Replace("\", "/")
-                                    storage.CreateFolder("Sicherung-" & ordnerfullsicherung & data)
+                                    storage.CreateFolder("/" & ordnerfullsicherung & aktuellerpfad.Remove(0, 2).Replace("\", "/"))
 
                                 Catch ex As Exception
                                     Me.Invoke(New UiCallback(AddressOf AppendLogLine), "ERROR! It seems that the selected folder or file doesn't exist!")
@@ -606,10 +609,11 @@ Partial Public Class Form1
                             cmd10.ExecuteNonQuery()
 
                             Try
-                                Dim zwi As String = "update start set hash = @hash, timestamp = @timestamp"
+                                Dim zwi As String = "update start set hash = @hash, timestamp = @timestamp where starter = @starter"
 
                                 cmd10 = New SqlCeCommand(zwi, con2)
                                 cmd10.Parameters.AddWithValue("@hash", timestamp)
+                                cmd10.Parameters.AddWithValue("@starter", Originalpfad)
                                 cmd10.Parameters.AddWithValue("@timestamp", CStr(System.IO.File.GetLastWriteTime(Originalpfad)))
                                 cmd10.ExecuteNonQuery()
                             Catch ex As Exception
@@ -639,8 +643,8 @@ Partial Public Class Form1
                         Me.Invoke(New UiCallback(AddressOf SetCurrentFile), pfad3 & data)
 
                         ' pfad3 is never assigned in this method, so it stays empty.
-                        ' "C:\Data\a.txt" becomes "Sicherung-Data/a.txt".
-                        Dim path_to_delete As String = "Sicherung-" & pfad3 & data
+                        ' "C:\Data\a.txt" becomes "Data/a.txt" under ordnerfullsicherung.
+                        Dim path_to_delete As String = (ordnerfullsicherung & "\" & pfad3 & data).TrimStart("\"c)
                         path_to_delete = path_to_delete.Replace("\", "/")
                         Application.DoEvents()
 
@@ -663,7 +667,7 @@ Partial Public Class Form1
 
                         Dim q10 As String = "delete from start where starter = @starter"
                         Dim cmd10 As New SqlCeCommand(q10, con2)
-                        cmd10.Parameters.AddWithValue("@starter", timestamp)
+                        cmd10.Parameters.AddWithValue("@starter", Originalpfad)
 
                         cmd10.ExecuteNonQuery()
                         con2.Close()
@@ -679,12 +683,12 @@ Partial Public Class Form1
 
                         ' spalte4 names the remote entry to rename. The new name is the last
                         ' segment of starter. For example, spalte4 "C:\Data\a.txt" gives
-                        ' "Sicherung-Data/a.txt", and starter "C:\Data\b.txt" gives "b.txt".
+                        ' "Data/a.txt" under ordnerfullsicherung, and starter "C:\Data\b.txt" gives "b.txt".
                         rootdirec = spalte4.Remove(0, 3)
                         data = aktuellerpfad.Remove(0, 3)
 
                         data = data.Remove(0, data.LastIndexOf("\") + 1)
-                        Dim renamepfad As String = "Sicherung-" & pfad3 & rootdirec
+                        Dim renamepfad As String = (ordnerfullsicherung & "\" & pfad3 & rootdirec).TrimStart("\"c)
                         renamepfad = renamepfad.Replace("\", "/")
                         Me.Invoke(New UiCallback(AddressOf SetCurrentFile), pfad3 & rootdirec)
                         Application.DoEvents()
@@ -757,6 +761,9 @@ Partial Public Class Form1
                         Me.Invoke(New UiCallback(AddressOf AppendLogLine), ex.Message)
                     End Try
 
+                    dr.Close()
+                    con1.Close()
+                    storage.Close()
                     Me.Invoke(New UiCallback(AddressOf ResetAfterSingleRun), "Idle")
                     Exit Sub
 
@@ -824,6 +831,7 @@ Partial Public Class Form1
             dr.Close()
             con1.Close()
         Catch ex As Exception
+            con1.Close()
             Me.Invoke(New UiCallback(AddressOf SetStatusText), "Idle")
             Me.Invoke(New UiCallback(AddressOf SetCurrentFile), "Network error")
             Me.Invoke(New UiCallback(AddressOf AppendLogLine), ex.Message)

@@ -183,16 +183,22 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' HiDrive change queue (Form1.StratoQueue RunBackup12 on _stratoWorker): it logs in and then stops at
-    ' its count statement, whose text is "index" (no SQL), logging the error; the queue stays.
+    ' HiDrive change queue (Form1.StratoQueue RunBackup12 on _stratoWorker): a changed file is uploaded
+    ' into its folder, and a removed one deleted there and dropped from the queue. The queue holds
+    ' Windows-shaped paths ("\." in the place of "C:").
     <Fact>
-    Public Sub HiDriveQueueLogsInAndStopsAtItsCountStatement()
-        Dim wolke As String = NeueWolke()
+    Public Sub HiDriveQueueUploadsAndDeletes()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
         Try
+            Dim dort As String = Path.Combine(wolke, "HiDrive", quelle.TrimStart("/"c))
+            Directory.CreateDirectory(dort)
+            File.WriteAllText(Path.Combine(dort, "alt.txt"), "old")
+            Dim windows As String = "\." & quelle.Replace("/", "\") & "\"
             Sql(Datenbank.Datei, "DELETE FROM deftable")
             Sql(Datenbank.Datei, "DELETE FROM start")
             Sql(Datenbank.Datei, "INSERT INTO deftable (ftp_user, max_io_requests) VALUES ('user', 'secret')")
-            Sql(Datenbank.Datei, "INSERT INTO start (id, starter, spalte3) VALUES (1, 'x', 'Datei')")
+            Sql(Datenbank.Datei, "INSERT INTO start (id, starter, spalte3) VALUES (1, @p0, 'Changed')", windows & "a.txt")
+            Sql(Datenbank.Datei, "INSERT INTO start (id, starter, spalte3) VALUES (2, @p0, 'Delete')", windows & "alt.txt")
             programm.Auf(Sub(f)
                              f._stratoCheckBox.Checked = True
                              f._stratoWorkerLabel.Text = "Idle"
@@ -201,11 +207,11 @@ Public Class CloudBackupTests
             Dim ende As Programm.Ende = programm.Lauf(Function(f) f._stratoWorker)
 
             Assert.Null(ende.Fehler)
-            Assert.True(Directory.Exists(Path.Combine(wolke, "HiDrive")))
-            Assert.Contains("index", Protokoll(programm))
-            Assert.Equal(1, Zahl("SELECT COUNT(*) FROM start"))
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(dort, "a.txt")))
+            Assert.False(File.Exists(Path.Combine(dort, "alt.txt")))
+            Assert.Equal(0, Zahl("SELECT COUNT(*) FROM start WHERE id = 2"))
         Finally
-            OrdnerWeg(wolke)
+            OrdnerWeg(wolke, quelle)
         End Try
     End Sub
 
