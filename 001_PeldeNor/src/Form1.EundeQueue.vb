@@ -120,9 +120,16 @@ Partial Public Class Form1
             reader.Close()
             local.Close()
         Catch ex As Exception
+            local.Close()
+            MsgBox(ex.Message)
+            Me.Invoke(New UiCallback(AddressOf setbuttontext), New Object() {StringResolver.ResolveString(-896950122)})
+            Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {StringResolver.ResolveString(-896949438)})
+            Me.Invoke(New UiCallback(AddressOf setprogress), New Object() {StringResolver.ResolveString(-896950122)})
+            Exit Sub
         End Try
         Dim Version As String = CStr(Now)
         Version = Version.Replace(":"c, "."c)
+        Version = Version.Replace("/"c, "."c)
         Version = StringResolver.ResolveString(-896958003) & Version.Replace(" "c, "-"c)
         Dim uploadbool As Boolean = False
         local2Connection.Open()
@@ -203,6 +210,7 @@ Partial Public Class Form1
                         End Try
                     End If
                     Me.Invoke(New UiCallback(AddressOf setbuttontext), New Object() {StringResolver.ResolveString(-896950122)})
+                    storage.Close()
                     Exit Sub
                 End If
                 Application.DoEvents()
@@ -364,6 +372,9 @@ Partial Public Class Form1
                                     Me.Invoke(New UiCallback(AddressOf setbuttontext), New Object() {StringResolver.ResolveString(-896950122)})
                                     Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {StringResolver.ResolveString(-896949438)})
 
+                                    reader.Close()
+                                    local.Close()
+                                    storage.Close()
                                     Exit Sub
                                 End Try
                             End If
@@ -493,6 +504,9 @@ Partial Public Class Form1
                     End Try
                     Me.Invoke(New UiCallback(AddressOf setbackupdone), New Object() {StringResolver.ResolveString(-896950122)})
 
+                    reader.Close()
+                    local.Close()
+                    storage.Close()
                     Exit Sub
                 End If
                 If _eundeWorker.CancellationPending Then
