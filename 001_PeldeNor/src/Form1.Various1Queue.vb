@@ -106,6 +106,8 @@ Partial Public Class Form1
             reader.Close()
             verbinden.Close()
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
+            verbinden.Close()
             MsgBox(ex.Message)
         End Try
 
@@ -181,8 +183,8 @@ Partial Public Class Form1
         Dim zugangsdaten As New GenericNetworkCredentials
         zugangsdaten.UserName = onlinebackupLogin
         zugangsdaten.Password = onlinebackupPasswort
-        Dim konfiguration As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(onlinebackupUrl))
         Try
+            Dim konfiguration As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(onlinebackupUrl))
             SharpBoxloop.Open(konfiguration, zugangsdaten)
         Catch ex As Exception
             Invoke(New UiCallback(AddressOf ReportStatus), onlinebackupAnbieter & StringTable.ResolveString(-896969787))
@@ -422,6 +424,9 @@ Partial Public Class Form1
                                     End If
                                     Invoke(New UiCallback(AddressOf SetScheduleStatus), StringTable.ResolveString(-896950122))
                                     Invoke(New UiCallback(AddressOf ShowCurrentFile), StringTable.ResolveString(-896949438))
+                                    reader.Close()
+                                    verbinden.Close()
+                                    SharpBoxloop.Close()
                                     Exit Sub
                                 End Try
                             End If
@@ -489,6 +494,7 @@ Partial Public Class Form1
                         lesen.ExecuteNonQuery()
                         abfragen.Close()
                     Catch ex As Exception
+                        abfragen.Close()
                         Invoke(New UiCallback(AddressOf ReportStatus), onlinebackupAnbieter & StringTable.ResolveString(-896972543) & ex.Message)
                     End Try
                 End If
@@ -553,6 +559,9 @@ Partial Public Class Form1
                         Invoke(New UiCallback(AddressOf ReportStatus), ex.Message)
                     End Try
                     Invoke(New UiCallback(AddressOf FinishStoppedRun), StringTable.ResolveString(-896950122))
+                    reader.Close()
+                    verbinden.Close()
+                    SharpBoxloop.Close()
                     Exit Sub
                 End If
 
