@@ -58,6 +58,7 @@ Partial Public Class Form1
 
         Catch ex As Exception
             cn.Close()
+            MsgBox(ex.Message)
         End Try
         cn.Close()
     End Sub

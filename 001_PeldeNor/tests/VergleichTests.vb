@@ -31,13 +31,14 @@ Public Class VergleichTests
     End Sub
 
     ' It empties Backupsätze; SQLite knows no DBCC CHECKIDENT (SQL Server's renumbering), so it
-    ' stops there and the three other tables keep their rows.
+    ' stops there, reports that, and the three other tables keep their rows.
     <Fact>
     Public Sub ClearButtonEmptiesTheBackupsUpToTheRenumbering()
         For Each tabelle As String In {"Backupsätze", "Quellverzeichnisse", "Zielverzeichnisse", "CBSD_Backupsätze"}
             Sql(Datenbank.Datei, "DELETE FROM " & tabelle & "; INSERT INTO " & tabelle & " VALUES (1)")
         Next
-        programm.Auf(Sub(f) f.Button58.PerformClick())
+        Ausloesen(programm, Sub(f) f.Button58.PerformClick())
+        Assert.Contains("DBCC", Meldung(10))
         Assert.Equal({"0|1|1|1"}, Zeilen(Datenbank.Datei, "SELECT (SELECT COUNT(*) FROM Backupsätze), (SELECT COUNT(*) FROM Quellverzeichnisse), (SELECT COUNT(*) FROM Zielverzeichnisse), (SELECT COUNT(*) FROM CBSD_Backupsätze)"))
     End Sub
 End Class
