@@ -38,6 +38,9 @@ Partial Public Class Form1
             Catch fehlermeldung As Exception
                 MsgBox(fehlermeldung.Message)
 
+            Finally
+                If filten IsNot Nothing Then filten.Dispose()
+                verbindung.Dispose()
             End Try
         Else
             tsmi_dateien_deaktivieren.Checked = True
@@ -58,6 +61,9 @@ Partial Public Class Form1
             Catch fehlermeldung As Exception
                 MsgBox(fehlermeldung.Message)
 
+            Finally
+                If filten IsNot Nothing Then filten.Dispose()
+                verbindung.Dispose()
             End Try
 
 
