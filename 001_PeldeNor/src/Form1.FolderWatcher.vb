@@ -153,6 +153,7 @@ Partial Public Class Form1
             Catch ex As Exception
 
                 Me.LogAusgabe.AppendText(ex.Message)
+                akteBEnde.Close()
 
             End Try
 
@@ -173,6 +174,7 @@ Partial Public Class Form1
             Catch ex As Exception
 
                 Me.LogAusgabe.AppendText(ex.Message)
+                akteBEnde.Close()
 
             End Try
 
@@ -194,6 +196,7 @@ Partial Public Class Form1
             Catch ex As Exception
 
                 Me.LogAusgabe.AppendText(ex.Message)
+                akteBEnde.Close()
 
             End Try
 
@@ -341,11 +344,11 @@ Partial Public Class Form1
 
             Me.FTPUploadBytesErstregler.Text = "Waiting..."
 
-            ' Leaves as soon as any one of the three workers is no longer busy. DoEvents keeps the
+            ' Leaves only once none of the three workers is busy any longer. DoEvents keeps the
             ' window painting while it spins.
             Do
 
-                If Me.Backup_VerschlüsselnBW.IsBusy = False Or Me.FS_verschlüsseln.IsBusy = False Or Me.FStoME_BW.IsBusy = False Then
+                If Me.Backup_VerschlüsselnBW.IsBusy = False And Me.FS_verschlüsseln.IsBusy = False And Me.FStoME_BW.IsBusy = False Then
 
                     Exit Do
 
@@ -517,6 +520,7 @@ Partial Public Class Form1
                 Catch ex As Exception
 
                     Me.LogAusgabe.AppendText(ex.Message)
+                    akteBEnde.Close()
 
                 End Try
 
