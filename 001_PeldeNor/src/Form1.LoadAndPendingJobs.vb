@@ -62,6 +62,8 @@ Partial Public Class Form1
             rd.Close()
             sqlConnection1.Close()
         Catch ertp As Exception
+            If rd IsNot Nothing Then rd.Close()
+            sqlConnection1.Close()
             ' A failed list read blocks the UI thread for five seconds. Load then carries on.
             System.Threading.Thread.Sleep(5000)
             v = v + 1
