@@ -64,11 +64,11 @@ Public Class Form10
         Dim befehla As SqlCeCommand
         ' sprache stays 0 when the read fails or returns no rows, which selects German.
         sprache = 0
+        Dim reader As SqlCeDataReader = Nothing
         Try
             ver1.Open()
-            Dim reader As SqlCeDataReader
 
-            Dim befehl As String = "create table sprache(deutsch INT) "
+            Dim befehl As String = "select deutsch from sprache"
             befehla = New SqlCeCommand(befehl, ver1)
             befehla.ExecuteNonQuery()
             reader = befehla.ExecuteReader()
@@ -84,6 +84,9 @@ Public Class Form10
             ver1.Close()
         Catch fehlermeldung As Exception
             MsgBox(fehlermeldung.Message)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            ver1.Close()
         End Try
 
         If sprache = 0 Then

@@ -164,8 +164,6 @@ Public Class OptionsDialogTests
             Ausloesen(programm, Sub(f) form2._button4.PerformClick())
             Assert.Equal("Please choose a folder.", WaehleOrdner(quelle, 10))
             Assert.Equal("Please choose the target path.", WaehleOrdner(ziel, 10))
-            ' Form10's Load runs "create table sprache" as its read: the table is there, so it reports that.
-            Assert.Contains("table sprache already exists", Meldung(10))
             Dim form10 = Offen(Of PeldeNor.Form10)(10)
             Threading.Thread.Sleep(1000)
             ' The copy shows its progress window on the worker's thread: the windows of this thread
@@ -206,7 +204,6 @@ Public Class OptionsDialogTests
             Ausloesen(programm, Sub(f) form2.OpenBackupButton.PerformClick())
             WaehleOrdner(quelle, 10)
             WaehleOrdner(ziel, 10)
-            Meldung(10)
             Dim form10 = Offen(Of PeldeNor.Form10)(10)
             Threading.Thread.Sleep(1000)
             form10.Invoke(Sub() form10.CancelButton.PerformClick())
