@@ -4,9 +4,10 @@ Public Class Form11
 
         ' On .NET Framework UseShellExecute defaults to True, so the shell opens this URL in the
         ' default browser.
-        Dim oProcess As New Process()
-        oProcess.StartInfo.FileName = "https://backup-help.example/FAQ.php"
-        oProcess.Start()
+        Using oProcess As New Process()
+            oProcess.StartInfo.FileName = "https://backup-help.example/FAQ.php"
+            oProcess.Start()
+        End Using
 
     End Sub
 End Class
