@@ -300,8 +300,9 @@ Partial Public Class Form2
         End Try
 
         ' From this section on, each section opens the connection at its start and closes it at
-        ' its end. Each one therefore expects the connection to be closed when it begins.
+        ' its end. Each one first closes the connection in case an earlier section left it open.
         Try
+            ssl.Close()
             ssl.Open()
             sql = StringResolver.ResolveString(-896955882)
             sco = New SqlCeCommand(sql, ssl)
@@ -329,6 +330,7 @@ Partial Public Class Form2
         End Try
 
         Try
+            ssl.Close()
             ssl.Open()
             sql = StringResolver.ResolveString(-896955864)
             sco = New SqlCeCommand(sql, ssl)
@@ -357,6 +359,7 @@ Partial Public Class Form2
 
         Try
 
+            ssl.Close()
             ssl.Open()
             sql = StringResolver.ResolveString(-896955802)
             sco = New SqlCeCommand(sql, ssl)
@@ -384,6 +387,7 @@ Partial Public Class Form2
         ' assigned after it keep their earlier values.
         Try
 
+            ssl.Close()
             ssl.Open()
             sql = StringResolver.ResolveString(-896955460)
             sco = New SqlCeCommand(sql, ssl)
@@ -486,6 +490,7 @@ Partial Public Class Form2
         ' Each query here reads the same column into a different check box, so no query depends on
         ' another. A failure in one query skips every query after it in this section.
         Try
+            ssl.Close()
             ssl.Open()
             sql = StringResolver.ResolveString(-896957963)
             sco = New SqlCeCommand(sql, ssl)
@@ -604,6 +609,7 @@ Partial Public Class Form2
         End Try
 
         Try
+            ssl.Close()
             ssl.Open()
             sql = StringResolver.ResolveString(-896992298)
             sco = New SqlCeCommand(sql, ssl)
@@ -627,6 +633,7 @@ Partial Public Class Form2
         End Try
 
         Try
+            ssl.Close()
             ssl.Open()
             sql = StringResolver.ResolveString(-896958446)
             sco = New SqlCeCommand(sql, ssl)
@@ -675,6 +682,7 @@ Partial Public Class Form2
         ' rows or returns NULL.
         Dim code As Integer = 0
         Try
+            ssl.Close()
             ssl.Open()
             sql = StringResolver.ResolveString(-896988143)
             sco = New SqlCeCommand(sql, ssl)
@@ -855,6 +863,7 @@ Partial Public Class Form2
             cbverschiedene2.Text = StringResolver.ResolveString(-896981051)
             cbeigener.Text = StringResolver.ResolveString(-896949628)
         End If
+        ssl.Dispose()
 
     End Sub
 
