@@ -254,6 +254,8 @@ Partial Public Class Form2
                 ' closes even after a database error. The validation exits above are different:
                 ' they keep it open.
                 Form1.BdsNachricht.AppendText(SQL + StringResolver.ResolveString(-896957886) + ex.Message)
+            Finally
+                accessConnection.Dispose()
             End Try
         Catch ex As Exception
             ' Only the connection setup at the top can land here, because the inner Try catches
