@@ -37,22 +37,26 @@ Public Class Form5
 
         Try
             cnConnection.Open()
-            ' Only the first row's Per value is used. If the table is empty or Per is NULL, the
+            ' Only the last non-NULL Per value read is used. If the table is empty or Per is NULL, the
             ' checkbox keeps its unchecked designer state.
-            strSQL = "SELECT TOP 1 * FROM tpointer"
+            strSQL = "SELECT * FROM tpointer"
+            Dim objPer As Object = Nothing
 
             cmd = New SqlServerCe.SqlCeCommand(strSQL, cnConnection)
             cmd.ExecuteNonQuery()
             rsData = cmd.ExecuteReader
             Do While rsData.Read
                 If Not IsDBNull(rsData("Per")) Then
-                    ' Setting Checked raises AutoCleanupCheckBox_CheckedChanged. When the stored
-                    ' value is True, that handler inserts another tpointer row during load.
-                    Me.AutoCleanupCheckBox.Checked = CBool(rsData("Per"))
+                    objPer = rsData("Per")
                 End If
             Loop
             rsData.Close()
             cnConnection.Close()
+            If objPer IsNot Nothing Then
+                ' Setting Checked raises AutoCleanupCheckBox_CheckedChanged. When the stored
+                ' value is True, that handler inserts another tpointer row during load.
+                Me.AutoCleanupCheckBox.Checked = CBool(objPer)
+            End If
 
         Catch excError As Exception
             MsgBox(excError.Message)

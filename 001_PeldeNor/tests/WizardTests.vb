@@ -23,11 +23,10 @@ Public Class WizardTests
         Return Offen(Of T)(10)
     End Function
 
-    ' Form5 reads its start box with SELECT TOP 1, which SQLite (the stand-in) does not know, and then
-    ' finds its connection still open; both are reported and the first-run texts stay.
+    ' Form5 reads its start box from tpointer and counts tdatasources (empty: the first-run texts).
     Private Function Wahl() As PeldeNor.Form5
         Dim form5 = Oeffne(Of PeldeNor.Form5)(Sub() PeldeNor.My.MyProject.Forms.Form5.Show())
-        Assert.Equal(2, Meldungen(3).Count)
+        Assert.Empty(Meldungen(3))
         Return form5
     End Function
 
@@ -66,12 +65,16 @@ Public Class WizardTests
         Aufraeumen()
     End Sub
 
+    ' Opened again, the window shows the latest stored choice, not the first.
     <Fact>
     Public Sub StartBoxAddsARowToTpointerEachTime()
         Dim form5 = Wahl()
         programm.Auf(Sub(f) form5.AutoCleanupCheckBox.Checked = True)
         programm.Auf(Sub(f) form5.AutoCleanupCheckBox.Checked = False)
         Assert.Equal({"True", "False"}, Zeilen(backupgui, "SELECT Per FROM tpointer"))
+        Aufraeumen()
+        form5 = Wahl()
+        Assert.False(programm.Auf(Function(f) form5.AutoCleanupCheckBox.Checked))
         Aufraeumen()
     End Sub
 
