@@ -220,7 +220,7 @@ Public Class Form6
             MsgBox(StringResolver.ResolveString(-896995197))
             Exit Sub
         End If
-        If SecondEntryPanel.CheckBox7.Checked = True AndAlso (SecondEntryPanel.TextBox11.Text = String.Empty Or SecondEntryPanel.TextBox12.Text = String.Empty) Then
+        If SecondEntryPanel.CheckBox7.Checked = True AndAlso (SecondEntryPanel.TextBox13.Text = String.Empty Or SecondEntryPanel.TextBox14.Text = String.Empty) Then
             SecondListPanel.Visible = False
             SecondEntryPanel.Visible = True
             ThirdOptionsPanel.Visible = False
@@ -230,7 +230,7 @@ Public Class Form6
             BackButton.Visible = True
             NextButton.Visible = True
             StartBackupButton.Visible = False
-            SecondEntryPanel.TabControl1.SelectedTab = SecondEntryPanel.TabPage6
+            SecondEntryPanel.TabControl1.SelectedTab = SecondEntryPanel.TabPage7
             MsgBox(StringResolver.ResolveString(-896995124))
             Exit Sub
         End If
@@ -457,6 +457,7 @@ Public Class Form6
                 ' in a message box.
                 Form1.RichTextBox1.AppendText(sqlcmd & " " & ex.Message)
                 MsgBox(sqlcmd & " " & ex.Message)
+                SDRConnection.Close()
             End Try
 
         Catch ex As Exception
@@ -663,7 +664,7 @@ Public Class Form6
             SecondEntryPanel.CheckBox3.Text = StringResolver.ResolveString(-896984758)
             SecondEntryPanel.CheckBox8.Text = StringResolver.ResolveString(-896981073)
             SecondEntryPanel.CheckBox9.Text = StringResolver.ResolveString(-896981051)
-            SecondEntryPanel.CheckBox9.Text = StringResolver.ResolveString(-896949628)
+            SecondEntryPanel.CheckBox10.Text = StringResolver.ResolveString(-896949628)
             SecondEntryPanel.Label3.Text = StringResolver.ResolveString(-896981143)
             SecondEntryPanel.Label4.Text = StringResolver.ResolveString(-896981883)
             SecondEntryPanel.Label9.Text = StringResolver.ResolveString(-896985414)
@@ -729,7 +730,7 @@ Public Class Form6
             SecondEntryPanel.CheckBox3.Text = StringResolver.ResolveString(-896979236)
             SecondEntryPanel.CheckBox8.Text = StringResolver.ResolveString(-896974852)
             SecondEntryPanel.CheckBox9.Text = StringResolver.ResolveString(-896974865)
-            SecondEntryPanel.CheckBox9.Text = StringResolver.ResolveString(-896975074)
+            SecondEntryPanel.CheckBox10.Text = StringResolver.ResolveString(-896975074)
             SecondEntryPanel.Label3.Text = StringResolver.ResolveString(-896976202)
             SecondEntryPanel.Label4.Text = StringResolver.ResolveString(-896976218)
             SecondEntryPanel.Label9.Text = StringResolver.ResolveString(-896979436)
