@@ -475,6 +475,8 @@ Public Class Form7
             Catch ex As Exception
                 My.Forms.Form1.logtext.AppendText(ex.Message)
                 MsgBox(saveSQL & " " & ex.Message)
+                connection.Close()
+                Exit Sub
             End Try
 
         Catch ex As Exception
