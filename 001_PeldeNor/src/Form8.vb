@@ -72,6 +72,8 @@ Public Class Form8
             cmd.ExecuteNonQuery()
             verbindung.Close()
         Catch ex As Exception : MsgBox(ex.Message)
+        Finally
+            verbindung.Close()
         End Try
         'Datei speichern.
         key = "CHANGEME"
@@ -80,14 +82,17 @@ Public Class Form8
         ver.Key = System.Text.ASCIIEncoding.ASCII.GetBytes(key)
         ver.IV = System.Text.ASCIIEncoding.ASCII.GetBytes("mgmmvne=")
         Try
-            Dim stream As FileStream = New FileStream(Path, FileMode.Create)
-            Dim arc As CryptoStream = New CryptoStream(stream, ver.CreateEncryptor, CryptoStreamMode.Write)
-            Dim writer As New StreamWriter(arc)
+            Using stream As FileStream = New FileStream(Path, FileMode.Create)
+            Using arc As CryptoStream = New CryptoStream(stream, ver.CreateEncryptor, CryptoStreamMode.Write)
+            Using writer As New StreamWriter(arc)
             writer.WriteLine(datum)
             For cc As Integer = 0 To PathListBox.Items.Count - 1
                 writer.WriteLine(PathListBox.Items(cc).ToString)
             Next
             writer.Close()
+            End Using
+            End Using
+            End Using
             Me.Close()
         Catch ex As Exception : MsgBox("Fehler beim speichern der Datei von " & Path & "")
         End Try
@@ -113,13 +118,17 @@ Public Class Form8
             cmd.ExecuteNonQuery()
             Dim dr As SqlCeDataReader
             dr = cmd.ExecuteReader
+            Using dr
             While dr.Read
                 If Not IsDBNull(dr.Item("id")) Then : anzeige = CInt(dr.Item("id")) : End If
             End While
             dr.Close()
+            End Using
             verbindung.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            verbindung.Close()
         End Try
         If anzeige = 0 Then
             'Formularbeschriftung ändern
