@@ -656,7 +656,7 @@ Partial Class SettingsPanel
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(39, 20)
         Me.TextBox4.TabIndex = 3
-        Me.TextBox4.Text = "Ort"
+        Me.TextBox4.Text = "21"
         '
         'TextBox5
         '
