@@ -161,6 +161,7 @@ Public Class SettingsPanel
                     TextBox5.Text = CType(reader(StringResolver.ResolveString(-896935089)), String)
                 End If
             End While
+            reader.Close()
 
 
         Catch ex As Exception
@@ -238,6 +239,8 @@ Public Class SettingsPanel
             MsgBox(StringResolver.ResolveString(-896936262) & ex.Message)
         End Try
 
+        verbindung.Close()
+
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -274,9 +277,13 @@ Public Class SettingsPanel
         Dim server As String = TextBox1.Text
         Dim user As String = TextBox2.Text
         Dim pass As String = TextBox3.Text
-        ' The port text must be a whole number. Empty or non-numeric text makes the implicit
-        ' conversion throw here, before the Try below is reached.
-        Dim port As Integer = TextBox4.Text
+        ' The port text must be a whole number. Empty or non-numeric text is reported as a failed
+        ' connection.
+        Dim port As Integer
+        If Not Integer.TryParse(TextBox4.Text, port) Then
+            MsgBox("Verbindung Fehlgeschlagen")
+            Exit Sub
+        End If
 
         Dim ftp As Starksoft.Net.Ftp.FtpClient = New Starksoft.Net.Ftp.FtpClient(server, port)
 
@@ -294,6 +301,7 @@ Public Class SettingsPanel
         End Try
 
         MsgBox("Verbindung Hergestellt")
+        ftp.Close()
 
     End Sub
 
