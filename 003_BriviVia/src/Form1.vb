@@ -8,6 +8,7 @@ Public Class Form1
 
     Public versuch As Integer
     Public verzgroesse As Double = 0
+    Private Shared ReadOnly logSperre As New Object
 
     Private Declare Auto Function CopyFileEx Lib "kernel32.dll" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal lpProgressRoutine As CopyProgressHandler, ByVal lpData As Integer, ByVal pbCancel As Integer, ByVal dwCopyFlags As Integer) As Integer
 
@@ -28,34 +29,34 @@ Public Class Form1
         log(Chr(34) & "Daten verzeichnis:" & applicationdatadir & Chr(34))
 
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\fswLOKAL.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\fswLOKAL.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\fswLOKAL.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\fswFTP.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\fswFTP.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\fswFTP.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\fswDROPBOX.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\fswDROPBOX.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\fswDROPBOX.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\errfswLOKAL.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\errfswLOKAL.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\errfswLOKAL.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\errfswFTP.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\errfswFTP.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\errfswFTP.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\errfswDROPBOX.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\errfswDROPBOX.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\errfswDROPBOX.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\log.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\log.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\log.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\fswverz2db.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\fswverz2db.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\fswverz2db.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\fswverz2db2.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\fswverz2db2.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\fswverz2db2.txt").Close()
         End If
         If Not File.Exists(applicationdatadir & "\OnlinebackupD\fswordnergroesse.txt") Then
-            File.Create(applicationdatadir & "\OnlinebackupD\fswordnergroesse.txt")
+            File.Create(applicationdatadir & "\OnlinebackupD\fswordnergroesse.txt").Close()
         End If
 
         fswdropbox.Path = applicationdatadir & "\OnlinebackupD\"
@@ -112,6 +113,7 @@ Public Class Form1
                 Thread.Sleep(250)
                 If My.Computer.FileSystem.GetFileInfo(DATEIQUELLE).Length <> a Then
                     log(Chr(34) & "Warte Datei wird noch kopiert:" & DATEIQUELLE & Chr(34))
+                    a = My.Computer.FileSystem.GetFileInfo(DATEIQUELLE).Length
                 Else
                     Exit While
                 End If
@@ -153,9 +155,13 @@ Public Class Form1
                 Dim snapshotProps As Vss.VssSnapshotProperties = vssBackup.GetSnapshotProperties(newSnapshotId)
 
                 Dim snapshotFile As String = DATEIQUELLE.Replace(fileRoot, snapshotProps.SnapshotDeviceObject + "\")
-                CopyFileEx(snapshotFile, DATEIZIEL, cph, 0, 0, 0)
+                Dim kopiert As Integer = CopyFileEx(snapshotFile, DATEIZIEL, cph, 0, 0, 0)
                 vssBackup.DeleteSnapshotSet(newSnapshotSetIds, True)
-                log(Chr(34) & "Sicherung per VSS Kopie erfogreich:" & Chr(34) & snapshotFile.ToString)
+                If kopiert <> 0 Then
+                    log(Chr(34) & "Sicherung per VSS Kopie erfogreich:" & Chr(34) & snapshotFile.ToString)
+                Else
+                    log(Chr(34) & "Fehler im Snapshot Copy:" & Chr(34) & DATEIQUELLE.ToString)
+                End If
             Catch fehler As Exception
                 log(Chr(34) & "Fehler im Snapshot Copy:" & Chr(34) & DATEIQUELLE.ToString & fehler.Message & Chr(34) & fehler.StackTrace)
 
@@ -256,15 +262,16 @@ Public Class Form1
         End If
         Dim Logpfad As String = applicationdatadir & "\OnlinebackupD\log.txt"
 
-        Dim swLogfile As New StreamWriter(Logpfad, True)
+        SyncLock logSperre
+            Try
+                Using swLogfile As New StreamWriter(Logpfad, True)
+                    swLogfile.WriteLine(Now & "::" & text)
+                End Using
 
-        Try
-            swLogfile.WriteLine(Now & "::" & text)
+            Catch fehler As Exception
+            End Try
+        End SyncLock
 
-        Catch fehler As Exception
-        End Try
-
-        swLogfile.Close()
         Return String.Empty
     End Function
 
@@ -424,7 +431,7 @@ Public Class Form1
 
 
     Private Function sqlabfrage(ByVal Dateispfad As String, ByVal Art As String) As String
-        Dim reader As SqlCeDataReader
+        Dim reader As SqlCeDataReader = Nothing
         Dim lesen As SqlCeCommand
         Dim Sql As String = String.Empty
         Dim verb As SqlCeConnection
@@ -464,6 +471,9 @@ Public Class Form1
             verb.Close()
         Catch fehler As Exception
             log("Sql Fehler in sqlabfrage abruf" & fehler.Message)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            verb.Close()
         End Try
         Return Ergebnis
     End Function
@@ -501,6 +511,9 @@ Public Class Form1
         Dim neuername As String = String.Empty
         Try
             verb.Open()
+            Sql2 = "DELETE FROM Datenbankexport"
+            lesen = New SqlCeCommand(Sql2, verb)
+            lesen.ExecuteNonQuery()
             Sql2 = "SELECT path FROM verz2db "
             lesen = New SqlCeCommand(Sql2, verb)
             lesen.ExecuteNonQuery()
@@ -553,20 +566,17 @@ Public Class Form1
             verb.Close()
         Catch fehler As Exception
             log(Chr(34) & "Fehler Eintrag:" & Chr(34) & datenbankanzahl & " :""" & pfad & """:" & fehler.Message)
-            Sql2 = "DELETE FROM Datenbankexport"
-            lesen = New SqlCeCommand(Sql2, verb)
-            lesen.ExecuteNonQuery()
-            log(Chr(34) & "Lösche Datenbank Datei!" & Chr(34))
+            If verb.State = System.Data.ConnectionState.Open Then
+                Sql2 = "DELETE FROM Datenbankexport"
+                lesen = New SqlCeCommand(Sql2, verb)
+                lesen.ExecuteNonQuery()
+                log(Chr(34) & "Lösche Datenbank Datei!" & Chr(34))
+            End If
             verb.Close()
             verb2.Close()
         End Try
-        verb.Open()
-        Sql2 = "DELETE FROM Datenbankexport"
-        lesen = New SqlCeCommand(Sql2, verb)
-        lesen.ExecuteNonQuery()
 
         log(datenbankanzahl & """ Datensätze erfolgreich in die Datenbank eingetragen")
-        verb.Close()
     End Sub
 
     Private Sub fswverz2db_Changed(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs) Handles fswverz2db.Changed
@@ -690,6 +700,8 @@ Public Class Form1
                 verzgroesse = CDbl(CStr(groesse))
             Catch f As Exception
                 log("Fehler beim SQL Abfragen der Ordnergrößen" & f.Message)
+            Finally
+                verb.Close()
             End Try
             Application.DoEvents()
             System.Threading.Thread.Sleep(10000)
@@ -740,6 +752,9 @@ Public Class Form1
         Dim neuername As String = String.Empty
         Try
             verb.Open()
+            Sql2 = "DELETE FROM Datenbankexport2"
+            lesen = New SqlCeCommand(Sql2, verb)
+            lesen.ExecuteNonQuery()
             Sql2 = "SELECT path FROM verz2db "
             lesen = New SqlCeCommand(Sql2, verb)
             lesen.ExecuteNonQuery()
@@ -792,20 +807,16 @@ Public Class Form1
             verb.Close()
         Catch fehler As Exception
             log(Chr(34) & "Fehler Eintrag:" & Chr(34) & datenbankanzahl & " :""" & pfad & """:" & fehler.Message)
-            Sql2 = "DELETE FROM Datenbankexport2"
-            lesen = New SqlCeCommand(Sql2, verb)
-            lesen.ExecuteNonQuery()
-            log(Chr(34) & "Lösche Datenbank Datei!" & Chr(34))
+            If verb.State = System.Data.ConnectionState.Open Then
+                Sql2 = "DELETE FROM Datenbankexport2"
+                lesen = New SqlCeCommand(Sql2, verb)
+                lesen.ExecuteNonQuery()
+                log(Chr(34) & "Lösche Datenbank Datei!" & Chr(34))
+            End If
             verb.Close()
             verb2.Close()
         End Try
-        verb.Open()
-        Sql2 = "DELETE FROM Datenbankexport2"
-        lesen = New SqlCeCommand(Sql2, verb)
-        lesen.ExecuteNonQuery()
-
         log(datenbankanzahl & """ Datensätze erfolgreich in die Datenbank 2 eingetragen")
-        verb.Close()
     End Sub
 
     Private Sub fswverz2db2_Changed(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs) Handles fswverz2db2.Changed

@@ -54,8 +54,6 @@ Public Class WatchdogTests
         Using verbindung As New SqlCeConnection("Data Source=" & datei)
             verbindung.Open()
             Call New SqlCeCommand(File.ReadAllText(Path.Combine(AppContext.BaseDirectory, "schema.sql")), verbindung).ExecuteNonQuery()
-            ' Keeps a copy of every indexed row: the worker empties Datenbankexport when it ends.
-            Call New SqlCeCommand("CREATE TABLE gesehen (path nvarchar(4000)); CREATE TRIGGER merken AFTER INSERT ON Datenbankexport BEGIN INSERT INTO gesehen VALUES (new.path); END", verbindung).ExecuteNonQuery()
             For Each pfad As String In pfade
                 Dim eintrag As New SqlCeCommand("INSERT INTO verz2db (path) VALUES (@path)", verbindung)
                 eintrag.Parameters.AddWithValue("@path", pfad)
@@ -108,7 +106,7 @@ Public Class WatchdogTests
         Dim gesehen As New List(Of String)
         Using verbindung As New SqlCeConnection("Data Source=" & datei)
             verbindung.Open()
-            Dim leser As SqlCeDataReader = New SqlCeCommand("SELECT path FROM gesehen", verbindung).ExecuteReader()
+            Dim leser As SqlCeDataReader = New SqlCeCommand("SELECT path FROM Datenbankexport", verbindung).ExecuteReader()
             While leser.Read()
                 gesehen.Add(CStr(leser("path")))
             End While
