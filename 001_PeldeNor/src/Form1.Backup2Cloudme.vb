@@ -256,7 +256,7 @@ Partial Public Class Form1
                     End If
 
                     LogToDatabase("Sichern")
-                    _cloudmeInfoLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _cloudmeInfoLabel.ForeColor = Color.Blue))
                     Dim pfad As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
                     If Not pfad.EndsWith("\") Then pfad += "\"
                     Dim pfad1 As String = pfad + "singleswitchbackup.txt"
@@ -292,7 +292,7 @@ Partial Public Class Form1
                     _writer.WriteLine("")
 
                     _writer.Close()
-                    _cloudmeInfoLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _cloudmeInfoLabel.ForeColor = Color.Black))
                     LogToDatabase(0)
 
                     Application.DoEvents()

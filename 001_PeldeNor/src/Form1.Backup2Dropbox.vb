@@ -191,7 +191,7 @@ Partial Public Class Form1
                         End While
                     End If
                     LogToDatabase("Txtpy")
-                    _eundeProgress.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _eundeProgress.ForeColor = Color.Blue))
 
                     Dim pfad_speicher_temp_win_player As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If pfad_speicher_temp_win_player.EndsWith("\") = False Then
@@ -226,7 +226,7 @@ Partial Public Class Form1
                     writer = New StreamWriter(cloud_player_temp_win, False)
                     writer.WriteLine("download")
                     writer.Close()
-                    _eundeProgress.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _eundeProgress.ForeColor = Color.Black))
                     LogToDatabase(0) 'Fortschritt loeschen
                     Application.DoEvents()
                     If sql_kompremieren = True Then

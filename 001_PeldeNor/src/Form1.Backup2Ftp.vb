@@ -356,7 +356,7 @@ Partial Public Class Form1
                     LogToDatabase("BackupProtokollschreiben")
 
 
-                    labelBackupRunning.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() labelBackupRunning.ForeColor = Color.Blue))
 
                     Dim directoryn As String
                     Dim filenames As String
@@ -407,7 +407,7 @@ Partial Public Class Form1
                     sw.WriteLine("Fertig")
                     sw.Close()
 
-                    labelBackupRunning.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() labelBackupRunning.ForeColor = Color.Black))
 
                     LogToDatabase(0)
                     Application.DoEvents()

@@ -446,7 +446,7 @@ Partial Public Class Form1
 
                 End If
                 LogToDatabase(StringResolver.ResolveString(-896936294))
-                StatusLabel.ForeColor = Color.Blue
+                Invoke(New MethodInvoker(Sub() StatusLabel.ForeColor = Color.Blue))
 
                 outputpath = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                 If Not outputpath.EndsWith(StringResolver.ResolveString(-896954364)) Then
@@ -495,7 +495,7 @@ Partial Public Class Form1
                 writer4.WriteLine(StringResolver.ResolveString(-896957649))
                 writer4.Close()
 
-                StatusLabel.ForeColor = Color.Black
+                Invoke(New MethodInvoker(Sub() StatusLabel.ForeColor = Color.Black))
 
                 LogToDatabase(StringResolver.ResolveString(-896950122))
                 Application.DoEvents()

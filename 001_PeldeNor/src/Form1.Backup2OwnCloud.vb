@@ -235,7 +235,7 @@ Partial Public Class Form1
                         End While
                     End If
                     LogToDatabase(StringResolver.ResolveString(-896936294))
-                    _statusInfoLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _statusInfoLabel.ForeColor = Color.Blue))
                     dataFolder = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not dataFolder.EndsWith(StringResolver.ResolveString(-896954364)) Then
                         dataFolder &= StringResolver.ResolveString(-896954364)
@@ -264,7 +264,7 @@ Partial Public Class Form1
                     writer = New StreamWriter(exchangeFile, False)
                     writer.WriteLine(StringResolver.ResolveString(-896957649))
                     writer.Close()
-                    _statusInfoLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _statusInfoLabel.ForeColor = Color.Black))
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
                     If compress Then

@@ -322,7 +322,7 @@ Partial Public Class Form1
                     End If
 
                     LogToDatabase(StringTable.ResolveString(-896936294))
-                    _progressInfoLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Color.Blue))
 
                     Dim commonappdata As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
 
@@ -379,7 +379,7 @@ Partial Public Class Form1
                     sw = New StreamWriter(file, False)
                     sw.WriteLine(StringTable.ResolveString(-896957649))
                     sw.Close()
-                    _progressInfoLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Color.Black))
 
                     LogToDatabase(0)
                     Application.DoEvents()

@@ -324,7 +324,7 @@ Partial Public Class Form1
                     End If
 
                     LogToDatabase("Initialize")
-                    _speedLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _speedLabel.ForeColor = Color.Blue))
 
                     commonDataFolder = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not commonDataFolder.EndsWith("\") Then
@@ -368,7 +368,7 @@ Partial Public Class Form1
                     writer.WriteLine(StringTable.ResolveString(-896957649))
                     writer.Close()
 
-                    _speedLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _speedLabel.ForeColor = Color.Black))
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
 

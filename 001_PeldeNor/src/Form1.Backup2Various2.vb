@@ -313,7 +313,7 @@ Partial Public Class Form1
 
                     LogToDatabase("Sicherungslauf wird vorbereitet")
 
-                    _statusInfoLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _statusInfoLabel.ForeColor = Color.Blue))
 
                     Dim strdateipfad_ordner As String
                     Dim strdateipfad As String
@@ -362,7 +362,7 @@ Partial Public Class Form1
                     dateischreibmodus.WriteLine("0")
                     dateischreibmodus.Close()
 
-                    _statusInfoLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _statusInfoLabel.ForeColor = Color.Black))
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
 

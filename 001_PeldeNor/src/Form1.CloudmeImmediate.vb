@@ -248,7 +248,7 @@ Partial Public Class Form1
                     End If
 
                     Me.LogToDatabase("User deaktiviert")
-                    Me._cloudmeInfoLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() Me._cloudmeInfoLabel.ForeColor = Color.Blue))
                     Dim cwd As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not cwd.EndsWith("\") Then
                         cwd += "\"
@@ -281,7 +281,7 @@ Partial Public Class Form1
                     MyFile2 = New System.IO.StreamWriter(MyFile3, False)
                     MyFile2.WriteLine("geladen")
                     MyFile2.Close()
-                    Me._cloudmeInfoLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() Me._cloudmeInfoLabel.ForeColor = Color.Black))
                     Me.LogToDatabase(0)
 
                     Application.DoEvents()

@@ -233,7 +233,7 @@ Partial Public Class Form1
                                 Loop
                             End If
                             LogToDatabase(StringResolver.ResolveString(-896936294))
-                            _cloudmeInfoLabel.ForeColor = Color.Blue
+                            Invoke(New MethodInvoker(Sub() _cloudmeInfoLabel.ForeColor = Color.Blue))
 
                             If File.Exists(Shared_Folder) Then
 
@@ -266,7 +266,7 @@ Partial Public Class Form1
                                 OnlineBackupStartWriter.Close()
                             End If
 
-                            _cloudmeInfoLabel.ForeColor = Color.Black
+                            Invoke(New MethodInvoker(Sub() _cloudmeInfoLabel.ForeColor = Color.Black))
                             LogToDatabase(StringResolver.ResolveString(-896950122))
                             Application.DoEvents()
                             If boolCompression = True Then

@@ -217,7 +217,7 @@ Partial Public Class Form1
                         Loop
                     End If
                     LogToDatabase(StringResolver.ResolveString(-896936294))
-                    _eundeProgress.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _eundeProgress.ForeColor = Color.Blue))
                     Dim appPath2 As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not appPath2.EndsWith(StringResolver.ResolveString(-896954364)) Then appPath2 = appPath2 + StringResolver.ResolveString(-896954364)
 
@@ -260,7 +260,7 @@ Partial Public Class Form1
                     bmfile = New StreamWriter(bmname, False)
                     bmfile.WriteLine(StringResolver.ResolveString(-896957649))
                     bmfile.Close()
-                    _eundeProgress.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _eundeProgress.ForeColor = Color.Black))
                     LogToDatabase(0)
                     Application.DoEvents()
                     If usezip = True Then

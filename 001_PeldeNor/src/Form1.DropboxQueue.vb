@@ -298,7 +298,7 @@ Partial Public Class Form1
 
                         LogToDatabase("processing")
 
-                        TextBox1.ForeColor = Color.Blue
+                        Invoke(New MethodInvoker(Sub() TextBox1.ForeColor = Color.Blue))
 
                         If File.Exists(dateiname) Then
 
@@ -353,7 +353,7 @@ Partial Public Class Form1
                             sw.Close()
                         End If
 
-                        TextBox1.ForeColor = Color.Black
+                        Invoke(New MethodInvoker(Sub() TextBox1.ForeColor = Color.Black))
                         LogToDatabase("processing")
 
                         Application.DoEvents()

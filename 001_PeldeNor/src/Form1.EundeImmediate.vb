@@ -278,7 +278,7 @@ Partial Public Class Form1
 
                     LogToDatabase(StringResolver.ResolveString(-896936294))
 
-                    _cloudmeInfoLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _cloudmeInfoLabel.ForeColor = Color.Blue))
 
                     Dim path1 As String
                     path1 = System.Environment.GetFolderPath(SpecialFolder.CommonApplicationData)
@@ -319,7 +319,7 @@ Partial Public Class Form1
                     sw = New System.IO.StreamWriter(filename2, False)
                     sw.WriteLine("Finished")
                     sw.Close()
-                    _cloudmeInfoLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _cloudmeInfoLabel.ForeColor = Color.Black))
 
                     LogToDatabase(CStr(0))
                     Application.DoEvents()

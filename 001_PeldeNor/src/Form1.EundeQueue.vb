@@ -275,7 +275,7 @@ Partial Public Class Form1
                             End While
                         End If
                         LogToDatabase(StringResolver.ResolveString(-896936294))
-                        _cloudmeInfoLabel.ForeColor = Color.Blue
+                        Invoke(New MethodInvoker(Sub() _cloudmeInfoLabel.ForeColor = Color.Blue))
                         If System.IO.File.Exists(ftpdateienname) = True Then
                             Dim iopath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                             ' Append a trailing slash if necessary. 
@@ -309,7 +309,7 @@ Partial Public Class Form1
                             file.Close()
                         End If
 
-                        _cloudmeInfoLabel.ForeColor = Color.Black
+                        Invoke(New MethodInvoker(Sub() _cloudmeInfoLabel.ForeColor = Color.Black))
                         LogToDatabase(StringResolver.ResolveString(-896950122))
                         Application.DoEvents()
                         If compress_it = True Then

@@ -493,7 +493,7 @@ Partial Public Class Form1
 
 
                             LogToDatabase("Being...")
-                            Label9.ForeColor = Color.Blue
+                            Invoke(New MethodInvoker(Sub() Label9.ForeColor = Color.Blue))
 
                             Dim vz1 As String
                             vz1 = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
@@ -533,7 +533,7 @@ Partial Public Class Form1
                             swin.WriteLine("Processing")
                             swin.Close()
 
-                            Label9.ForeColor = Color.Black
+                            Invoke(New MethodInvoker(Sub() Label9.ForeColor = Color.Black))
                             LogToDatabase(0)
                             Application.DoEvents()
 

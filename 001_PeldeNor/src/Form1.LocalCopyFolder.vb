@@ -212,7 +212,7 @@ Partial Public Class Form1
                     LogToDatabase("Update meta-data")
 
 
-                    lblstatusGroesse.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() lblstatusGroesse.ForeColor = Color.Blue))
 
 
                     Dim verzeichnis2 As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
@@ -263,7 +263,7 @@ Partial Public Class Form1
                     sw = New StreamWriter(datei, False)
                     sw.WriteLine("nicht frei")
                     sw.Close()
-                    lblstatusGroesse.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() lblstatusGroesse.ForeColor = Color.Black))
                     LogToDatabase("false")
 
                     Application.DoEvents()

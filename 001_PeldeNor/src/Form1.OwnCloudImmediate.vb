@@ -308,7 +308,7 @@ Partial Public Class Form1
 
                     '*******************************
                     ' VSS 
-                    Me._versionLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() Me._versionLabel.ForeColor = Color.Blue))
                     Dim dcspfad As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If dcspfad.EndsWith("\") = False Then dcspfad = dcspfad & "\"
                     ' Handshake for a locked file: this file gets the source path on the first
@@ -355,7 +355,7 @@ Partial Public Class Form1
                     skript.Close()
 
                     'ENDE
-                    Me._versionLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() Me._versionLabel.ForeColor = Color.Black))
                     LogToDatabase(0)
                     System.Windows.Forms.Application.DoEvents()
                     'Falls zip, nun fertige VSS mit Zip verpacken und temp Datei löschen

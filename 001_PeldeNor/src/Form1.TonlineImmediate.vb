@@ -252,7 +252,7 @@ Partial Public Class Form1
                         Loop
                     End If
                     LogToDatabase(StringResolver.ResolveString(-896936294))
-                    _progressInfoLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Color.Blue))
                     'Hier werden die Pfadinformationen in ein File Geschrieben!
                     Dim daten_verzeichnis As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not daten_verzeichnis.EndsWith(StringResolver.ResolveString(-896954364)) Then
@@ -283,7 +283,7 @@ Partial Public Class Form1
                     Dim Writer__temp As New StreamWriter(austausch_datei, False)
                     Writer__temp.WriteLine(StringResolver.ResolveString(-896957649))
                     Writer__temp.Close()
-                    _progressInfoLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Color.Black))
                     LogToDatabase(CStr(0))
                     Application.DoEvents()
                     'Hier wird die Datei compresiert!

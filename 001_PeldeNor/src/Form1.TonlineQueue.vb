@@ -374,7 +374,7 @@ Partial Public Class Form1
                             Loop
                         End If
                         Call LogToDatabase(StringResolver.ResolveString(-896936294))
-                        _progressInfoLabel.ForeColor = Color.Blue
+                        Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Color.Blue))
 
 
                         ' Handoff through two files under CommonApplicationData. The first file is
@@ -423,7 +423,7 @@ Partial Public Class Form1
                             writer.Close()
                         End If
 
-                        _progressInfoLabel.ForeColor = Color.Black
+                        Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Color.Black))
 
                         Call LogToDatabase(StringResolver.ResolveString(-896950122))
 

@@ -365,7 +365,7 @@ Partial Public Class Form1
                     End If
 
                     LogToDatabase(StringTable.ResolveString(-896936294))
-                    _speedLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _speedLabel.ForeColor = Color.Blue))
 
                     appPath = Environment.GetFolderPath( _
                     Environment.SpecialFolder.CommonApplicationData)
@@ -417,7 +417,7 @@ Partial Public Class Form1
 
                     sWriter.Close()
 
-                    _speedLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _speedLabel.ForeColor = Color.Black))
 
                     LogToDatabase(CStr(0))
 

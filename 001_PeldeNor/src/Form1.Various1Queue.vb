@@ -320,7 +320,7 @@ Partial Public Class Form1
                         End If
 
                         LogToDatabase(StringTable.ResolveString(-896936294))
-                        _progressInfoLabel.ForeColor = Color.Blue
+                        Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Color.Blue))
 
                         If System.IO.File.Exists(Originalordner) = True Then
                             Dim rootfolder As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
@@ -359,7 +359,7 @@ Partial Public Class Form1
                             sw.Close()
                         End If
 
-                        _progressInfoLabel.ForeColor = Color.Black
+                        Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Color.Black))
                         LogToDatabase(StringTable.ResolveString(-896950122))
                         Application.DoEvents()
 

@@ -365,7 +365,7 @@ Partial Public Class Form1
                     'Uebertragung melden und blau schreiben
                     LogToDatabase("1")
 
-                    _statusInfoLabel.ForeColor = Color.Blue
+                    Invoke(New MethodInvoker(Sub() _statusInfoLabel.ForeColor = Color.Blue))
 
 
                     Dim pfad1 As String = String.Empty
@@ -419,7 +419,7 @@ Partial Public Class Form1
                     fw1.WriteLine("false")
                     fw1.Close()
 
-                    _statusInfoLabel.ForeColor = Color.Black
+                    Invoke(New MethodInvoker(Sub() _statusInfoLabel.ForeColor = Color.Black))
                     LogToDatabase(0)
                     Application.DoEvents()
 
