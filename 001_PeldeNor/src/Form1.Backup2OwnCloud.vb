@@ -136,6 +136,7 @@ Partial Public Class Form1
         End Try
         dateFolder = CStr(Now)
         dateFolder = dateFolder.Replace(":"c, "."c)
+        dateFolder = dateFolder.Replace("/"c, "."c)
         dateFolder = StringResolver.ResolveString(-896958003) & dateFolder.Replace(" "c, "-"c)
         useDateFolder = False
         connection.Open()

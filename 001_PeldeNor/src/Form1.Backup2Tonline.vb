@@ -137,6 +137,7 @@ Partial Public Class Form1
         ' serve as a folder name.
         Dim maxdatumtag As String = CStr(Now)
         maxdatumtag = maxdatumtag.Replace(":", ".")
+        maxdatumtag = maxdatumtag.Replace("/", ".")
         maxdatumtag = StringTable.ResolveString(-896958003) & maxdatumtag.Replace(" ", "-")
 
         Dim dateiladen As Boolean = False

@@ -173,6 +173,7 @@ Partial Public Class Form1
         backupFolder = CStr(Now)
 
         backupFolder = backupFolder.Replace(":"c, "."c)
+        backupFolder = backupFolder.Replace("/"c, "."c)
         backupFolder = StringTable.ResolveString(-896958003) & backupFolder.Replace(" "c, "-"c)
 
         useSharpBox = False

@@ -93,6 +93,7 @@ Partial Public Class Form1
 
             Dim Temp_Curr_Date As String = CStr(Now)
             Temp_Curr_Date = Temp_Curr_Date.Replace(":"c, "."c)
+            Temp_Curr_Date = Temp_Curr_Date.Replace("/"c, "."c)
             Temp_Curr_Date = StringResolver.ResolveString(-896958003) & Temp_Curr_Date.Replace(" "c, "-"c)
 
 

@@ -135,6 +135,7 @@ Partial Public Class Form1
         ' separators the culture uses stay as they are.
         Dim timestampname As String = CStr(Now)
         timestampname = timestampname.Replace(":"c, "."c)
+        timestampname = timestampname.Replace("/"c, "."c)
         timestampname = "\" & timestampname.Replace(" "c, "-"c)
 
         Dim timechecker As Boolean = False

@@ -64,6 +64,7 @@ Partial Public Class Form1
         'Aktuelles Datum ermitteln
         Dim dateczzz As String = CStr(Now)
         dateczzz = dateczzz.Replace(":"c, "."c)
+        dateczzz = dateczzz.Replace("/"c, "."c)
         dateczzz = "_DateTimeZzZ" & dateczzz.Replace(" "c, "-"c)
 
         'Ermitteln, ob ZZz-Backup aktiv

@@ -112,6 +112,7 @@ Partial Public Class Form1
             ' becomes "-".
             Dim dateFolder As String = CStr(Now)
             dateFolder = dateFolder.Replace(":", ".")
+            dateFolder = dateFolder.Replace("/", ".")
             dateFolder = dateFolder.Replace(" ", "-") & "\"
             query = "SELECT moveall FROM [Onlinebackup]"
             command = New SqlCeCommand(query, readConnection)

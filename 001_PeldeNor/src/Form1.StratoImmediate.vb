@@ -132,6 +132,7 @@ Partial Public Class Form1
         Dim dateFolder As String
         dateFolder = CStr(Now)
         dateFolder = dateFolder.Replace(":"c, "."c)
+        dateFolder = dateFolder.Replace("/"c, "."c)
         dateFolder = "/" & dateFolder.Replace(" "c, "-"c)
         Dim useDateFolders As Boolean = False
 

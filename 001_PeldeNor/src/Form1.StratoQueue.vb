@@ -164,6 +164,7 @@ Partial Public Class Form1
         ' format.
         Dim ordnerfullsicherung As String = CStr(Now)
         ordnerfullsicherung = ordnerfullsicherung.Replace(":", ".")
+        ordnerfullsicherung = ordnerfullsicherung.Replace("/", ".")
         ordnerfullsicherung = "Sicherung-" & ordnerfullsicherung.Replace(" ", "-")
 
 

@@ -120,6 +120,7 @@ Partial Public Class Form1
         Dim pfad_wert_datenbank_kopie As String
         pfad_wert_datenbank_kopie = CStr(Now)
         pfad_wert_datenbank_kopie = pfad_wert_datenbank_kopie.Replace(":"c, "."c)
+        pfad_wert_datenbank_kopie = pfad_wert_datenbank_kopie.Replace("/"c, "."c)
         pfad_wert_datenbank_kopie = StringResolver.ResolveString(-896958003) & pfad_wert_datenbank_kopie.Replace(" "c, "-"c)
 
         Dim Eigenschaft_Bool_Datenbank_Table As Boolean = False

@@ -215,6 +215,7 @@ Partial Public Class Form1
         ' A prefix string is put in front.
         aktuelle_datnummer = CStr(Now)
         aktuelle_datnummer = aktuelle_datnummer.Replace(":"c, "."c)
+        aktuelle_datnummer = aktuelle_datnummer.Replace("/"c, "."c)
         aktuelle_datnummer = StringTable.ResolveString(-896958003) & aktuelle_datnummer.Replace(" "c, "-"c)
 
         ' This query is not wrapped in Try. A failure here ends the worker without resetting

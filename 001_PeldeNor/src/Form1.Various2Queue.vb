@@ -139,6 +139,7 @@ Partial Public Class Form1
 
             Dim autsave_zeit As String = CStr(Now)
             autsave_zeit = autsave_zeit.Replace(":"c, "."c)
+            autsave_zeit = autsave_zeit.Replace("/"c, "."c)
             autsave_zeit = StringTable.ResolveString(-896958003) & autsave_zeit.Replace(" "c, "-"c)
 
             Dim neueversion As Boolean = False
