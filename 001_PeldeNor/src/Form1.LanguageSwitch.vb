@@ -203,7 +203,7 @@ Partial Public Class Form1
             My.Forms.Form6.SecondEntryPanel.CheckBox3.Text = StringResolver.ResolveString(-896979236)
             My.Forms.Form6.SecondEntryPanel.CheckBox8.Text = StringResolver.ResolveString(-896974852)
             My.Forms.Form6.SecondEntryPanel.CheckBox9.Text = StringResolver.ResolveString(-896974865)
-            My.Forms.Form6.SecondEntryPanel.CheckBox9.Text = StringResolver.ResolveString(-896975074)
+            My.Forms.Form6.SecondEntryPanel.CheckBox10.Text = StringResolver.ResolveString(-896975074)
             My.Forms.Form6.SecondEntryPanel.Label3.Text = StringResolver.ResolveString(-896976202)
             My.Forms.Form6.SecondEntryPanel.Label4.Text = StringResolver.ResolveString(-896976218)
             ' Label9 and Label23 share an id in both branches, so they always read alike. The
@@ -539,7 +539,7 @@ Partial Public Class Form1
             My.Forms.Form6.SecondEntryPanel.CheckBox3.Text = StringResolver.ResolveString(-896984758)
             My.Forms.Form6.SecondEntryPanel.CheckBox8.Text = StringResolver.ResolveString(-896981073)
             My.Forms.Form6.SecondEntryPanel.CheckBox9.Text = StringResolver.ResolveString(-896981051)
-            My.Forms.Form6.SecondEntryPanel.CheckBox9.Text = StringResolver.ResolveString(-896949628)
+            My.Forms.Form6.SecondEntryPanel.CheckBox10.Text = StringResolver.ResolveString(-896949628)
             My.Forms.Form6.SecondEntryPanel.Label3.Text = StringResolver.ResolveString(-896981143)
             My.Forms.Form6.SecondEntryPanel.Label4.Text = StringResolver.ResolveString(-896981883)
             My.Forms.Form6.SecondEntryPanel.Label9.Text = StringResolver.ResolveString(-896985414)
