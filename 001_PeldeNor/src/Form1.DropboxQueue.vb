@@ -460,17 +460,19 @@ Partial Public Class Form1
 
                         Try
                             verb2.Open()
-                            BackupAbfrage = "UPDATE uebersicht SET On_Server = @verzeichnis;"
+                            BackupAbfrage = "UPDATE uebersicht SET On_Server = @verzeichnis WHERE ID = @id;"
 
                             command = New SqlCeCommand(BackupAbfrage, verb2)
                             command.Parameters.AddWithValue("@verzeichnis", originalverzeichnis)
+                            command.Parameters.AddWithValue("@id", dbFilelength)
                             command.ExecuteNonQuery()
 
                             Try
-                                BackupAbfrage = "UPDATE uebersicht SET Last_Write = @verzeichnis, LW_Path = @zeit;"
+                                BackupAbfrage = "UPDATE uebersicht SET Last_Write = @verzeichnis, LW_Path = @zeit WHERE ID = @id;"
 
                                 command = New SqlCeCommand(BackupAbfrage, verb2)
                                 command.Parameters.AddWithValue("@verzeichnis", verzeichnisname)
+                                command.Parameters.AddWithValue("@id", dbFilelength)
                                 ' Last_Write receives the sanitized path and LW_Path the last
                                 ' write time as text. A failure here is ignored and leaves the
                                 ' On_Server update in place.
