@@ -104,7 +104,11 @@ Partial Public Class Form1
                 reader.Close()
                 readConnection.Close()
             Catch ex As Exception
-
+                ' Without its settings the sync would copy unencrypted, so it stops.
+                readConnection.Close()
+                Invoke(New UiCallback(AddressOf AddLogEntry), {ex.Message})
+                Invoke(New UiCallback(AddressOf SetStartButtonState), {">>"})
+                Exit Sub
             End Try
             readConnection.Open()
             ' CStr(Now) follows the current culture. ":" is not allowed in Windows folder names,

@@ -91,8 +91,7 @@ Partial Public Class Form1
             con1.Open()
 
             ' These are settings from deftable. If there are several rows, the last non-NULL
-            ' value of each column wins. A failure shows a message and continues with the
-            ' defaults above.
+            ' value of each column wins. A failure shows a message and ends the run.
             Dim q As String = "select aes_encryption, max_io_requests, aes_mode1, aes_mode2, aes_mode3, aes_mode4, sql_compression_status from deftable"
 
             Dim cmd1 As New SqlCeCommand(q, con1)
@@ -129,6 +128,10 @@ Partial Public Class Form1
             con1.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            con1.Close()
+            Me.Invoke(New UiCallback(AddressOf SetStatusText), "Idle")
+            Me.Invoke(New UiCallback(AddressOf SetItemStatus), "Idle")
+            Exit Sub
         End Try
 
         ' A failure here is swallowed and leaves ftpuser and ftppassword empty for the storage
