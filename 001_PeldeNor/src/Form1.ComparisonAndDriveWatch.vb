@@ -25,21 +25,21 @@ Partial Public Class Form1
     ''' </summary>
     Private Function ReadCounter() As Integer
 
-        Dim lrafensterst As Integer
+        Dim counter As Integer
 
         Dim con2 As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;")
-        Dim tablecontentrafensterst2 As SqlCeDataReader
-        Dim command4rafensterst2 As SqlCeCommand
+        Dim reader As SqlCeDataReader
+        Dim command As SqlCeCommand
 
         Try
             con2.Open()
-            Dim QueryRafensterst As String = "SELECT STRING_VAR FROM SETTINGS Where KEY_VAR='letzteinaktivitaet'"
-            command4rafensterst2 = New SqlCeCommand(QueryRafensterst, con2)
-            command4rafensterst2.ExecuteNonQuery()
-            tablecontentrafensterst2 = command4rafensterst2.ExecuteReader()
-            While tablecontentrafensterst2.Read()
-                If Not (IsDBNull(tablecontentrafensterst2("STRING_VAR")) = True) Then
-                    lrafensterst = tablecontentrafensterst2("STRING_VAR")
+            Dim query As String = "SELECT STRING_VAR FROM SETTINGS Where KEY_VAR='letzteinaktivitaet'"
+            command = New SqlCeCommand(query, con2)
+            command.ExecuteNonQuery()
+            reader = command.ExecuteReader()
+            While reader.Read()
+                If Not (IsDBNull(reader("STRING_VAR")) = True) Then
+                    counter = reader("STRING_VAR")
                 End If
             End While
             con2.Close()
@@ -47,7 +47,7 @@ Partial Public Class Form1
             MsgBox(ex.Message)
         End Try
 
-        Return lrafensterst
+        Return counter
 
     End Function
 
@@ -57,33 +57,33 @@ Partial Public Class Form1
     ''' string is returned.
     ''' </summary>
     Private Function QueryStatusValue(ByVal key As String, ByVal Suchfeld As String) As String
-        Dim QueryLastinternalauto As String = String.Empty
+        Dim query As String = String.Empty
         Dim con2 As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;")
-        Dim tablecontentlastinternalauto2 As SqlCeDataReader
-        Dim command4lastinternalauto2 As SqlCeCommand
+        Dim reader As SqlCeDataReader
+        Dim command As SqlCeCommand
 
-        Dim queryergebniss As String = String.Empty
+        Dim result As String = String.Empty
 
 
         Try
             con2.Open()
 
             If Suchfeld = "int" Then
-                QueryLastinternalauto = "SELECT STRING_VAR FROM SETTINGS where KEY_VAR=@key"
+                query = "SELECT STRING_VAR FROM SETTINGS where KEY_VAR=@key"
             ElseIf Suchfeld = "long" Then
-                QueryLastinternalauto = "SELECT LONG_VAR FROM SETTINGS where KEY_VAR=@key"
+                query = "SELECT LONG_VAR FROM SETTINGS where KEY_VAR=@key"
             ElseIf Suchfeld = "text" Then
-                QueryLastinternalauto = "SELECT TEXT_VAR FROM SETTINGS where KEY_VAR=@key"
+                query = "SELECT TEXT_VAR FROM SETTINGS where KEY_VAR=@key"
             End If
 
-            command4lastinternalauto2 = New SqlCeCommand(QueryLastinternalauto, con2)
+            command = New SqlCeCommand(query, con2)
             ' A null key is sent as an empty string so the parameter always has a value.
-            command4lastinternalauto2.Parameters.AddWithValue("@key", If(key, String.Empty))
-            command4lastinternalauto2.ExecuteNonQuery()
-            tablecontentlastinternalauto2 = command4lastinternalauto2.ExecuteReader()
-            While tablecontentlastinternalauto2.Read()
-                If Not (IsDBNull(tablecontentlastinternalauto2(0)) = True) Then
-                    queryergebniss = tablecontentlastinternalauto2(0)
+            command.Parameters.AddWithValue("@key", If(key, String.Empty))
+            command.ExecuteNonQuery()
+            reader = command.ExecuteReader()
+            While reader.Read()
+                If Not (IsDBNull(reader(0)) = True) Then
+                    result = reader(0)
                 End If
             End While
             con2.Close()
@@ -91,7 +91,7 @@ Partial Public Class Form1
             MsgBox(ex.Message)
 
         End Try
-        Return queryergebniss
+        Return result
 
     End Function
 
@@ -106,15 +106,13 @@ Partial Public Class Form1
         Dim secpassw As String = String.Empty
         Dim usernamea As String = String.Empty
 
-        Dim rafensterst As Boolean = False
+        Dim privilegeChecker As New ProcessPrivilegeChecker
 
-        Dim cad6rafensterst As New ProcessPrivilegeChecker
-
-        Dim isadmin As Boolean = cad6rafensterst.userisadmin
+        Dim isadmin As Boolean = privilegeChecker.userisadmin
 
         Dim con2 As New SqlCeConnection("Data Source=" & datenbankpfad & ";Persist Security Info=False;")
-        Dim tablecontentrafensterst2 As SqlCeDataReader
-        Dim command4rafensterst2 As SqlCeCommand
+        Dim reader As SqlCeDataReader
+        Dim command As SqlCeCommand
 
         If isadmin = True Then
 
@@ -123,17 +121,17 @@ Partial Public Class Form1
                 con2.Open()
 
                 ' Only the last matching row is kept if the key appears more than once.
-                Dim QueryRafensterst As String = "SELECT STRING_VAR, SECSTRING_VAR FROM SETTINGS Where KEY_VAR='usern'"
-                command4rafensterst2 = New SqlCeCommand(QueryRafensterst, con2)
-                command4rafensterst2.ExecuteNonQuery()
-                tablecontentrafensterst2 = command4rafensterst2.ExecuteReader()
+                Dim query As String = "SELECT STRING_VAR, SECSTRING_VAR FROM SETTINGS Where KEY_VAR='usern'"
+                command = New SqlCeCommand(query, con2)
+                command.ExecuteNonQuery()
+                reader = command.ExecuteReader()
 
-                While tablecontentrafensterst2.Read()
-                    usernamea = tablecontentrafensterst2("STRING_VAR")
-                    secpassw = tablecontentrafensterst2("SECSTRING_VAR")
+                While reader.Read()
+                    usernamea = reader("STRING_VAR")
+                    secpassw = reader("SECSTRING_VAR")
                 End While
 
-                tablecontentrafensterst2.Close()
+                reader.Close()
                 con2.Close()
 
             Catch ex As Exception
