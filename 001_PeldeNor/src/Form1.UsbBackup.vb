@@ -17,19 +17,19 @@ Partial Public Class Form1
     Sub CopyFolder3(ByVal sSrcPath As String, ByVal sDestPath As String, Optional ByVal bSubFolder As Boolean = True, Optional ByVal bOverWrite As Boolean = True)
         ' Every call, including every nested call, builds and opens its own connection.
         Dim sngleconn As New SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956376))
-        Dim writelogint As String = String.Empty
-        Dim writelogbool As Boolean = False
-        Dim verschlbool As Boolean = False
-        Dim zipbool As Boolean = False
-        Dim sha512bool As Boolean = False
-        Dim sha1bool As Boolean = False
-        Dim mapsyncronbool As Boolean = False
+        Dim password As String = String.Empty
+        Dim useCrypt As Boolean = False
+        Dim useAes As Boolean = False
+        Dim useZipProtected As Boolean = False
+        Dim useSha As Boolean = False
+        Dim zipFiles As Boolean = False
+        Dim syncMode As Boolean = False
         Dim dst As String
         Dim filename As String
         Dim newFileEx As String
         Dim mycmd As SqlCeCommand
         Dim reader As SqlCeDataReader
-        Dim verschlcheckedbool As Boolean = False
+        Dim encryptFiles As Boolean = False
 
 
         '######################################
@@ -87,28 +87,28 @@ Partial Public Class Form1
                 reader = mycmd.ExecuteReader()
                 While reader.Read()
                     If Not IsDBNull(reader(StringResolver.ResolveString(-896927987))) Then
-                        writelogint = reader(StringResolver.ResolveString(-896927987))
+                        password = reader(StringResolver.ResolveString(-896927987))
                     End If
                     If Not IsDBNull(reader(StringResolver.ResolveString(-896927950))) Then
-                        writelogbool = reader(StringResolver.ResolveString(-896927950))
+                        useCrypt = reader(StringResolver.ResolveString(-896927950))
                     End If
 
                     If Not IsDBNull(reader(StringResolver.ResolveString(-896927964))) Then
-                        verschlbool = reader(StringResolver.ResolveString(-896927964))
+                        useAes = reader(StringResolver.ResolveString(-896927964))
                     End If
 
                     If Not IsDBNull(reader(StringResolver.ResolveString(-896928537))) Then
-                        zipbool = reader(StringResolver.ResolveString(-896928537))
+                        useZipProtected = reader(StringResolver.ResolveString(-896928537))
                     End If
 
                     If Not IsDBNull(reader(StringResolver.ResolveString(-896927954))) Then
-                        sha512bool = reader(StringResolver.ResolveString(-896927954))
+                        useSha = reader(StringResolver.ResolveString(-896927954))
                     End If
                     If Not IsDBNull(reader(StringResolver.ResolveString(-896927920))) Then
-                        sha1bool = reader(StringResolver.ResolveString(-896927920))
+                        zipFiles = reader(StringResolver.ResolveString(-896927920))
                     End If
                     If Not IsDBNull(reader(StringResolver.ResolveString(-896928536))) Then
-                        mapsyncronbool = reader(StringResolver.ResolveString(-896928536))
+                        syncMode = reader(StringResolver.ResolveString(-896928536))
                     End If
 
                 End While
@@ -124,7 +124,7 @@ Partial Public Class Form1
                 sngleconn.Close()
             End Try
 
-        If mapsyncronbool Then
+        If syncMode Then
             Me.Invoke(New UiCallback(AddressOf ShowSyncMode), StringResolver.ResolveString(-896965091))
         Else
             Me.Invoke(New UiCallback(AddressOf ShowSyncMode), StringResolver.ResolveString(-896965071))
@@ -133,23 +133,23 @@ Partial Public Class Form1
         '################### Settings holen
 
 
-        If writelogbool Then
-            ' verschlcheckedbool is True when any of the four EncryptFile modes is on. It decides
+        If useCrypt Then
+            ' encryptFiles is True when any of the four EncryptFile modes is on. It decides
             ' whether destfile is an encrypted temp file, and whether it is deleted at the end of
             ' each file.
-            verschlcheckedbool = True
+            encryptFiles = True
         End If
 
-        If verschlbool Then
-            verschlcheckedbool = True
+        If useAes Then
+            encryptFiles = True
         End If
 
-        If zipbool Then
-            verschlcheckedbool = True
+        If useZipProtected Then
+            encryptFiles = True
         End If
 
-        If sha512bool Then
-            verschlcheckedbool = True
+        If useSha Then
+            encryptFiles = True
         End If
 
         ' This is the temp folder under the executable folder that encrypted output is written to.
@@ -212,7 +212,7 @@ Partial Public Class Form1
                 Try
                 ' The zip replaces newpath, so encryption and the copy work on the zip. If saving
                 ' fails, only a status is shown and newpath still points to the source file.
-                If sha1bool Then
+                If zipFiles Then
                     Using zip As New ZipFile
                         zip.AddFile(newpath)
                         zip.Save(destfile & StringResolver.ResolveString(-896957476))
@@ -224,28 +224,28 @@ Partial Public Class Form1
                 End Try
                 '###################### configstuff
 
-                If verschlcheckedbool Then
+                If encryptFiles Then
                         Dim AESC As New FileEncryptor()
                  
                     ' Every enabled mode reads newpath and writes to the same destfile, in this
                     ' order.
-                    If writelogbool Then
-                            AESC.EncryptFile(newpath, destfile, writelogint, FileEncryptor.EncryptionMode.Crypt, 4096)
+                    If useCrypt Then
+                            AESC.EncryptFile(newpath, destfile, password, FileEncryptor.EncryptionMode.Crypt, 4096)
                     End If
                     '##################
-                    If verschlbool Then
-                            AESC.EncryptFile(newpath, destfile, writelogint, FileEncryptor.EncryptionMode.Aes, 4096)
+                    If useAes Then
+                            AESC.EncryptFile(newpath, destfile, password, FileEncryptor.EncryptionMode.Aes, 4096)
                     End If
-                    If zipbool Then
-                            AESC.EncryptFile(newpath, destfile, writelogint, FileEncryptor.EncryptionMode.ZipProtected, 4096)
+                    If useZipProtected Then
+                            AESC.EncryptFile(newpath, destfile, password, FileEncryptor.EncryptionMode.ZipProtected, 4096)
                     End If
-                    If sha512bool Then
-                            AESC.EncryptFile(newpath, destfile, writelogint, FileEncryptor.EncryptionMode.Sha, 4096)
+                    If useSha Then
+                            AESC.EncryptFile(newpath, destfile, password, FileEncryptor.EncryptionMode.Sha, 4096)
                     End If
                     System.Windows.Forms.Application.DoEvents()
                 Else
                     ' Without encryption, destfile points to the source file or its zip. That is
-                    ' why the delete at the end is guarded by verschlcheckedbool.
+                    ' why the delete at the end is guarded by encryptFiles.
                     destfile = newpath
                 End If
             Else
@@ -324,7 +324,7 @@ Partial Public Class Form1
 
 
                 Try
-                If sha1bool Then
+                If zipFiles Then
                     Using zip As New ZipFile
                         ' The entry is named after the full original path, not after the temp
                         ' copy.
@@ -341,21 +341,21 @@ Partial Public Class Form1
                 End Try
 
 
-                If verschlcheckedbool Then
+                If encryptFiles Then
                         Dim AESC As New FileEncryptor()
 
-                    If writelogbool Then
-                            AESC.EncryptFile(destfilezip, destfile, writelogint, FileEncryptor.EncryptionMode.Crypt, 4096)
+                    If useCrypt Then
+                            AESC.EncryptFile(destfilezip, destfile, password, FileEncryptor.EncryptionMode.Crypt, 4096)
                     End If
                     '##################
-                    If verschlbool Then
-                            AESC.EncryptFile(destfilezip, destfile, writelogint, FileEncryptor.EncryptionMode.Aes, 4096)
+                    If useAes Then
+                            AESC.EncryptFile(destfilezip, destfile, password, FileEncryptor.EncryptionMode.Aes, 4096)
                     End If
-                    If zipbool Then
-                            AESC.EncryptFile(destfilezip, destfile, writelogint, FileEncryptor.EncryptionMode.ZipProtected, 4096)
+                    If useZipProtected Then
+                            AESC.EncryptFile(destfilezip, destfile, password, FileEncryptor.EncryptionMode.ZipProtected, 4096)
                     End If
-                    If sha512bool Then
-                            AESC.EncryptFile(destfilezip, destfile, writelogint, FileEncryptor.EncryptionMode.Sha, 4096)
+                    If useSha Then
+                            AESC.EncryptFile(destfilezip, destfile, password, FileEncryptor.EncryptionMode.Sha, 4096)
                     End If
 
                     System.Windows.Forms.Application.DoEvents()
@@ -368,7 +368,7 @@ Partial Public Class Form1
 
             ' The zip extension is added to the destination name only when zipping is on.
             newFileEx = String.Empty
-            If sha1bool Then
+            If zipFiles Then
                 newFileEx = StringResolver.ResolveString(-896957476)
             End If
             ' When bOverWrite is False, files that already exist are skipped. Every call shown
@@ -378,7 +378,7 @@ Partial Public Class Form1
                 System.Windows.Forms.Application.DoEvents()
 
 
-                If mapsyncronbool Then      'True = Don't copy when file date is same False=Copy
+                If syncMode Then      'True = Don't copy when file date is same False=Copy
                     If My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & filename).Exists Then
                         ' An existing destination file is replaced when its length or its
                         ' creation time differs from the source. Only if both match, the
@@ -421,7 +421,7 @@ Partial Public Class Form1
 
             End If
             '############### delete tempfile
-            If verschlcheckedbool Then                                 '##### Wenn checked
+            If encryptFiles Then                                 '##### Wenn checked
                 Try
                     ' This runs only when destfile is encrypted output. Otherwise destfile is the
                     ' source file itself.
@@ -437,7 +437,7 @@ Partial Public Class Form1
             End Try
 
             Try
-            If sha1bool Then
+            If zipFiles Then
                     ' dst is set only for locked files. Otherwise it is empty or left from an
                     ' earlier file, and any error is ignored.
                     File.Delete(dst)                                   'Delete temp copy
@@ -446,7 +446,7 @@ Partial Public Class Form1
             End Try
 
             Try
-                If sha1bool AndAlso newpath <> filepaths(y) Then File.Delete(newpath) 'Delete temp zip
+                If zipFiles AndAlso newpath <> filepaths(y) Then File.Delete(newpath) 'Delete temp zip
             Catch ez As exception
             End Try
 
