@@ -30,21 +30,21 @@ Partial Public Class Form1
         Me.Invoke(New UiCallback(AddressOf setbuttonstate), New Object() {StringResolver.ResolveString(-896936294)})
         Dim local As New System.Data.SqlServerCe.SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956456))
         Dim local2Connection As New System.Data.SqlServerCe.SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956456))
-        Dim localdelteConnection As New System.Data.SqlServerCe.SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956456))
+        Dim countConnection As New System.Data.SqlServerCe.SqlCeConnection(StringResolver.ResolveString(-896954356) & datenbankpfad & StringResolver.ResolveString(-896956456))
         applicationdata = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
         ' Append a trailing slash if necessary. 
         If Not applicationdata.EndsWith(StringResolver.ResolveString(-896954364)) Then
             applicationdata = applicationdata & StringResolver.ResolveString(-896954364)
         End If
         Dim encryptedlistfile As String = applicationdata & StringResolver.ResolveString(-896957049)
-        Dim newfilefirefox As String = String.Empty
+        Dim sourcepath As String = String.Empty
         Dim newfile As String = String.Empty
         Dim dateienname As String = String.Empty
-        Dim renamename As String = String.Empty
+        Dim previouspath As String = String.Empty
         Dim pathto As String = String.Empty
         Dim datesize As Long = 0
-        Dim subware As String = String.Empty
-        Dim dropboxpath As String = String.Empty
+        Dim action As String = String.Empty
+        Dim remotepath As String = String.Empty
         Dim insertsql As String
         Dim oldpath As String = String.Empty
         Dim do7zip As Integer = CInt(Std_Progressbarcount_var.Text)
@@ -53,13 +53,13 @@ Partial Public Class Form1
         Dim do_file_aes As Boolean = False
         Dim do_file_des As Boolean = False
         Dim password As String = String.Empty
-        Dim dropboxpassword As String = String.Empty
-        Dim dropboxuserstring As String = String.Empty
+        Dim cloudpassword As String = String.Empty
+        Dim clouduser As String = String.Empty
         Dim encryptfile As Boolean = False
         Dim ftpdateienname As String = String.Empty
         Dim newdir As String = String.Empty
         Dim encryptedlistpath As String = String.Empty
-        Dim renameswx As String = String.Empty
+        Dim sqlpath As String = String.Empty
 
         If _eundeWorker.CancellationPending Then
             System.Threading.Thread.Sleep(1000)
@@ -111,10 +111,10 @@ Partial Public Class Form1
             reader = cmd.ExecuteReader
             While reader.Read = True
                 If Not IsDBNull(reader.Item(StringResolver.ResolveString(-896927987))) Then
-                    dropboxpassword = CStr(reader.Item(StringResolver.ResolveString(-896927987)))
+                    cloudpassword = CStr(reader.Item(StringResolver.ResolveString(-896927987)))
                 End If
                 If Not IsDBNull(reader.Item(StringResolver.ResolveString(-896935130))) Then
-                    dropboxuserstring = CStr(reader.Item(StringResolver.ResolveString(-896935130)))
+                    clouduser = CStr(reader.Item(StringResolver.ResolveString(-896935130)))
                 End If
             End While
             reader.Close()
@@ -148,8 +148,8 @@ Partial Public Class Form1
         local2Connection.Close()
         Dim storage As CloudStorage = New CloudStorage()
         Dim netCredentials As StorageProvider.GenericNetworkCredentials = New StorageProvider.GenericNetworkCredentials()
-        netCredentials.UserName = dropboxuserstring
-        netCredentials.Password = dropboxpassword
+        netCredentials.UserName = clouduser
+        netCredentials.Password = cloudpassword
         Dim configuration As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.CloudMe, netCredentials)
         Try
             storage.Open(configuration, netCredentials)
@@ -163,12 +163,12 @@ Partial Public Class Form1
         Dim count As Integer = 0
         Dim fullcount As Integer = 0
         Try
-            localdelteConnection.Open()
+            countConnection.Open()
             Dim insertsql2 As String = StringResolver.ResolveString(-896971775)
-            Dim cmd3 As SqlCeCommand = New SqlCeCommand(insertsql2, localdelteConnection)
+            Dim cmd3 As SqlCeCommand = New SqlCeCommand(insertsql2, countConnection)
             cmd3.ExecuteNonQuery()
             fullcount = CInt(cmd3.ExecuteScalar())
-            localdelteConnection.Close()
+            countConnection.Close()
             Me.Invoke(New UiCallback(AddressOf setlabelcount), New Object() {fullcount.ToString})
             Me.Invoke(New UiCallback(AddressOf setlabeltextday), New Object() {StringResolver.ResolveString(-896950122)})
             local.Open()
@@ -182,21 +182,21 @@ Partial Public Class Form1
                 End If
                 If Not IsDBNull(reader.Item(StringResolver.ResolveString(-896933047))) Then
                     dateienname = CStr(reader.Item(StringResolver.ResolveString(-896933047)))
-                    newfilefirefox = CStr(reader.Item(StringResolver.ResolveString(-896933047)))
+                    sourcepath = CStr(reader.Item(StringResolver.ResolveString(-896933047)))
                 End If
                 If Not IsDBNull(reader.Item(StringResolver.ResolveString(-896932993))) Then
-                    renamename = CStr(reader.Item(StringResolver.ResolveString(-896932993)))
+                    previouspath = CStr(reader.Item(StringResolver.ResolveString(-896932993)))
                 End If
                 If Not IsDBNull(reader.Item(StringResolver.ResolveString(-896933011))) Then
-                    subware = CStr(reader.Item(StringResolver.ResolveString(-896933011)))
+                    action = CStr(reader.Item(StringResolver.ResolveString(-896933011)))
                 End If
-                If newfilefirefox <> String.Empty Then
-                    Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {newfilefirefox})
+                If sourcepath <> String.Empty Then
+                    Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {sourcepath})
                     Me.Invoke(New UiCallback(AddressOf setprogress), New Object() {StringResolver.ResolveString(-896936294)})
                 End If
-                renameswx = newfilefirefox
-                If newfilefirefox.Contains(StringResolver.ResolveString(-896958521)) Then
-                    renameswx = newfilefirefox.Replace(StringResolver.ResolveString(-896958521), StringResolver.ResolveString(-896958513))
+                sqlpath = sourcepath
+                If sourcepath.Contains(StringResolver.ResolveString(-896958521)) Then
+                    sqlpath = sourcepath.Replace(StringResolver.ResolveString(-896958521), StringResolver.ResolveString(-896958513))
                 End If
                 If _eundeWorker.CancellationPending Then
                     System.Threading.Thread.Sleep(1000)
@@ -220,7 +220,7 @@ Partial Public Class Form1
                 End Try
                 count += 1
                 getpath = dateienname
-                If subware = StringResolver.ResolveString(-896958474) Or subware = StringResolver.ResolveString(-896958472) Then
+                If action = StringResolver.ResolveString(-896958474) Or action = StringResolver.ResolveString(-896958472) Then
                     ftpdateienname = dateienname
                     newdir = applicationdata & StringResolver.ResolveString(-896969277) & Path.GetFileName(ftpdateienname)
                     encryptedlistpath = applicationdata & StringResolver.ResolveString(-896969229) & Path.GetFileName(ftpdateienname)
@@ -347,9 +347,9 @@ Partial Public Class Form1
                         End If
                     End If
                     Try
-                        dropboxpath = dateienname.Remove(0, 3)
-                        dropboxpath = dropboxpath.Replace("\"c, "/"c)
-                        Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {pathto & dropboxpath})
+                        remotepath = dateienname.Remove(0, 3)
+                        remotepath = remotepath.Replace("\"c, "/"c)
+                        Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {pathto & remotepath})
                         Try
                             Application.DoEvents()
                             If My.Computer.FileSystem.FileExists(newdir) = True Then
@@ -380,8 +380,8 @@ Partial Public Class Form1
                             End If
                             If My.Computer.FileSystem.DirectoryExists(dateienname) = True Then
                                 Try
-                                    dropboxpath = dropboxpath.Replace("\"c, "/"c)
-                                    storage.CreateFolder(StringResolver.ResolveString(-896958003) & Version & dropboxpath)
+                                    remotepath = remotepath.Replace("\"c, "/"c)
+                                    storage.CreateFolder(StringResolver.ResolveString(-896958003) & Version & remotepath)
                                 Catch ex As Exception
                                     Me.Invoke(New UiCallback(AddressOf setlabeltext), New Object() {StringResolver.ResolveString(-896971312)})
                                 End Try
@@ -393,11 +393,11 @@ Partial Public Class Form1
                         Application.DoEvents()
                         Try
                             local2Connection.Open()
-                            Dim updatestatement As String = StringResolver.ResolveString(-896971448) & newfilefirefox & StringResolver.ResolveString(-896959489)
+                            Dim updatestatement As String = StringResolver.ResolveString(-896971448) & sourcepath & StringResolver.ResolveString(-896959489)
                             Dim cmdx As SqlCeCommand = New SqlCeCommand(updatestatement, local2Connection)
                             cmdx.ExecuteNonQuery()
                             Try
-                                Dim insertstatement As String = StringResolver.ResolveString(-896959335) & renameswx & StringResolver.ResolveString(-896959276) & CStr(System.IO.File.GetLastWriteTime(newfilefirefox)) & StringResolver.ResolveString(-896959271)
+                                Dim insertstatement As String = StringResolver.ResolveString(-896959335) & sqlpath & StringResolver.ResolveString(-896959276) & CStr(System.IO.File.GetLastWriteTime(sourcepath)) & StringResolver.ResolveString(-896959271)
                                 cmdx = New SqlCeCommand(insertstatement, local2Connection)
                                 cmdx.ExecuteNonQuery()
                             Catch ex As Exception
@@ -412,11 +412,11 @@ Partial Public Class Form1
                     End Try
                 End If
 
-                If subware = StringResolver.ResolveString(-896959240) Then
+                If action = StringResolver.ResolveString(-896959240) Then
                     Try
-                        dropboxpath = dateienname.Remove(0, 3)
-                        Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {pathto & dropboxpath})
-                        Dim deletefile As String = StringResolver.ResolveString(-896958003) & pathto & dropboxpath
+                        remotepath = dateienname.Remove(0, 3)
+                        Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {pathto & remotepath})
+                        Dim deletefile As String = StringResolver.ResolveString(-896958003) & pathto & remotepath
                         deletefile = deletefile.Replace("\"c, "/"c)
                         Application.DoEvents()
 
@@ -433,7 +433,7 @@ Partial Public Class Form1
                     End Try
                     Try
                         local2Connection.Open()
-                        Dim delete As String = StringResolver.ResolveString(-896972045) & renameswx & StringResolver.ResolveString(-896959052)
+                        Dim delete As String = StringResolver.ResolveString(-896972045) & sqlpath & StringResolver.ResolveString(-896959052)
                         Dim cmdx As SqlCeCommand = New SqlCeCommand(delete, local2Connection)
                         cmdx.ExecuteNonQuery()
                         local2Connection.Close()
@@ -441,19 +441,19 @@ Partial Public Class Form1
                         Me.Invoke(New UiCallback(AddressOf setlabeltext), New Object() {StringResolver.ResolveString(-896972276) & ex.Message})
                     End Try
                 End If
-                If subware = StringResolver.ResolveString(-896959013) Then
+                If action = StringResolver.ResolveString(-896959013) Then
                     Try
-                        oldpath = renamename.Remove(0, 3)
-                        dropboxpath = dateienname.Remove(0, 3)
-                        dropboxpath = dropboxpath.Remove(0, dropboxpath.LastIndexOf(StringResolver.ResolveString(-896954364)) + 1)
+                        oldpath = previouspath.Remove(0, 3)
+                        remotepath = dateienname.Remove(0, 3)
+                        remotepath = remotepath.Remove(0, remotepath.LastIndexOf(StringResolver.ResolveString(-896954364)) + 1)
                         Dim newfileremotefile As String = StringResolver.ResolveString(-896958003) & pathto & oldpath
                         newfileremotefile = newfileremotefile.Replace("\"c, "/"c)
                         Me.Invoke(New UiCallback(AddressOf setlabelfile), New Object() {pathto & oldpath})
                         Application.DoEvents()
                         If My.Computer.FileSystem.FileExists(pathto & oldpath) = True Then
                             Try
-                                storage.RenameFileSystemEntry(StringResolver.ResolveString(-896964746) & newfileremotefile, dropboxpath)
-                                Me.Invoke(New UiCallback(AddressOf setlabeltext), New Object() {StringResolver.ResolveString(-896972229) & dropboxpath})
+                                storage.RenameFileSystemEntry(StringResolver.ResolveString(-896964746) & newfileremotefile, remotepath)
+                                Me.Invoke(New UiCallback(AddressOf setlabeltext), New Object() {StringResolver.ResolveString(-896972229) & remotepath})
                             Catch ex As Exception
                                 If uploadbool = False Then
                                     Me.Invoke(New UiCallback(AddressOf setlabeltext), New Object() {StringResolver.ResolveString(-896972194) & ex.Message})
@@ -461,8 +461,8 @@ Partial Public Class Form1
                             End Try
                         Else
                             Try
-                                storage.RenameFileSystemEntry(StringResolver.ResolveString(-896964746) & newfileremotefile, dropboxpath)
-                                Me.Invoke(New UiCallback(AddressOf setlabeltext), New Object() {StringResolver.ResolveString(-896972229) & dropboxpath})
+                                storage.RenameFileSystemEntry(StringResolver.ResolveString(-896964746) & newfileremotefile, remotepath)
+                                Me.Invoke(New UiCallback(AddressOf setlabeltext), New Object() {StringResolver.ResolveString(-896972229) & remotepath})
                             Catch ex As Exception
                                 If uploadbool = False Then
                                     Me.Invoke(New UiCallback(AddressOf setlabeltext), New Object() {StringResolver.ResolveString(-896972180) & ex.Message})
