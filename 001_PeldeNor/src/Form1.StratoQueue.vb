@@ -63,10 +63,10 @@ Partial Public Class Form1
 
         Dim versioncount As Integer = CInt(NumericUpDown13.Text)
 
-        Dim algy1 As Boolean = False
-        Dim algy2 As Boolean = False
-        Dim algy3 As Boolean = False
-        Dim algy4 As Boolean = False
+        Dim useAes As Boolean = False
+        Dim useRijndael As Boolean = False
+        Dim useTripleDes As Boolean = False
+        Dim useRc2 As Boolean = False
 
         Dim aescrypt_password As String = String.Empty
         Dim ftppassword As String = String.Empty
@@ -108,16 +108,16 @@ Partial Public Class Form1
                     aescrypt_password = CStr(dr1("max_io_requests"))
                 End If
                 If Not IsDBNull(dr1("aes_mode1")) Then
-                    algy1 = CBool(dr1("aes_mode1"))
+                    useAes = CBool(dr1("aes_mode1"))
                 End If
                 If Not IsDBNull(dr1("aes_mode2")) Then
-                    algy2 = CBool(dr1("aes_mode2"))
+                    useRijndael = CBool(dr1("aes_mode2"))
                 End If
                 If Not IsDBNull(dr1("aes_mode3")) Then
-                    algy3 = CBool(dr1("aes_mode3"))
+                    useTripleDes = CBool(dr1("aes_mode3"))
                 End If
                 If Not IsDBNull(dr1("aes_mode4")) Then
-                    algy4 = CBool(dr1("aes_mode4"))
+                    useRc2 = CBool(dr1("aes_mode4"))
                 End If
                 If Not IsDBNull(dr1("sql_compression_status")) Then
                     compress = CBool(dr1("sql_compression_status"))
@@ -367,24 +367,24 @@ Partial Public Class Form1
 
 
                         If aesenc = True Then
-                            Dim caesar As New FileEncryptor
+                            Dim encryptor As New FileEncryptor
                             ' The four mode flags are checked independently. When several are
                             ' set, EncryptFile runs once per set flag on the same input and
                             ' output paths.
-                            If algy1 = True Then
-                                caesar.EncryptFile(starter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Aes, 4096)
+                            If useAes = True Then
+                                encryptor.EncryptFile(starter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Aes, 4096)
                             End If
 
-                            If algy2 = True Then
-                                caesar.EncryptFile(starter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Rijndael, 4096)
+                            If useRijndael = True Then
+                                encryptor.EncryptFile(starter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Rijndael, 4096)
                             End If
 
-                            If algy3 = True Then
-                                caesar.EncryptFile(starter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.TripleDes, 4096)
+                            If useTripleDes = True Then
+                                encryptor.EncryptFile(starter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.TripleDes, 4096)
                             End If
 
-                            If algy4 = True Then
-                                caesar.EncryptFile(starter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Rc2, 4096)
+                            If useRc2 = True Then
+                                encryptor.EncryptFile(starter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Rc2, 4096)
                             End If
                             Application.DoEvents()
 
@@ -420,9 +420,9 @@ Partial Public Class Form1
 
                         If System.IO.File.Exists(starter) Then
 
-                            Dim z1 As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
-                            If Not z1.EndsWith("\") Then
-                                z1 = z1 & "\"
+                            Dim dataDirectory As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
+                            If Not dataDirectory.EndsWith("\") Then
+                                dataDirectory = dataDirectory & "\"
                             End If
 
                             ' This is a handshake with a separate copy process. The source and
@@ -430,7 +430,7 @@ Partial Public Class Form1
                             ' once a second until the text before its first "_" reads "This is
                             ' true". There is no timeout. A read error, such as a missing
                             ' file, ends the wait through the message box and carries on.
-                            Dim zwischencode As String = z1 & "code.txt"
+                            Dim zwischencode As String = dataDirectory & "code.txt"
                             Dim schreiber As System.IO.StreamWriter
                             schreiber = New System.IO.StreamWriter(zwischencode, False)
                             schreiber.WriteLine(starter)
@@ -439,7 +439,7 @@ Partial Public Class Form1
                             schreiber.WriteLine(Deststarter)
                             schreiber.Close()
 
-                            Dim abrufzwischencode As String = z1 & "nomatter5.txt"
+                            Dim abrufzwischencode As String = dataDirectory & "nomatter5.txt"
                             Dim unique_id As String = String.Empty
 
                             Try
@@ -498,21 +498,21 @@ Partial Public Class Form1
 
                         If aesenc = True Then
 
-                            Dim caesar As New FileEncryptor
-                            If algy1 = True Then
-                                caesar.EncryptFile(Deststarter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Aes, 4096)
+                            Dim encryptor As New FileEncryptor
+                            If useAes = True Then
+                                encryptor.EncryptFile(Deststarter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Aes, 4096)
                             End If
 
-                            If algy2 = True Then
-                                caesar.EncryptFile(Deststarter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Rijndael, 4096)
+                            If useRijndael = True Then
+                                encryptor.EncryptFile(Deststarter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Rijndael, 4096)
                             End If
 
-                            If algy3 = True Then
-                                caesar.EncryptFile(Deststarter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.TripleDes, 4096)
+                            If useTripleDes = True Then
+                                encryptor.EncryptFile(Deststarter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.TripleDes, 4096)
                             End If
 
-                            If algy4 = True Then
-                                caesar.EncryptFile(Deststarter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Rc2, 4096)
+                            If useRc2 = True Then
+                                encryptor.EncryptFile(Deststarter, starterziel, aescrypt_password, FileEncryptor.EncryptionMode.Rc2, 4096)
                             End If
 
 
@@ -613,9 +613,9 @@ Partial Public Class Form1
                             cmd10.ExecuteNonQuery()
 
                             Try
-                                Dim zwi As String = "update start set hash = @hash, timestamp = @timestamp where starter = @starter"
+                                Dim updateQuery As String = "update start set hash = @hash, timestamp = @timestamp where starter = @starter"
 
-                                cmd10 = New SqlCeCommand(zwi, con2)
+                                cmd10 = New SqlCeCommand(updateQuery, con2)
                                 cmd10.Parameters.AddWithValue("@hash", timestamp)
                                 cmd10.Parameters.AddWithValue("@starter", Originalpfad)
                                 cmd10.Parameters.AddWithValue("@timestamp", CStr(System.IO.File.GetLastWriteTime(Originalpfad)))
