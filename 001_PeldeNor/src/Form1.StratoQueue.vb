@@ -78,7 +78,7 @@ Partial Public Class Form1
         Dim starterziel As String = String.Empty
         Dim Deststarter As String = String.Empty
 
-        Dim timestamp As String = String.Empty
+        Dim hashpfad As String = String.Empty
 
         If _stratoWorker.CancellationPending = True Then
             Thread.Sleep(1000)
@@ -276,10 +276,10 @@ Partial Public Class Form1
 
                 ' This holds the path with "\" replaced by "{". For example, "C:\Data\a.txt"
                 ' becomes "C:{Data{a.txt". It is written as @hash below.
-                timestamp = Originalpfad
+                hashpfad = Originalpfad
                 If Originalpfad.Contains("\") Then
 
-                    timestamp = Originalpfad.Replace("\", "{")
+                    hashpfad = Originalpfad.Replace("\", "{")
                 End If
 
 
@@ -616,7 +616,7 @@ Partial Public Class Form1
                                 Dim updateQuery As String = "update start set hash = @hash, timestamp = @timestamp where starter = @starter"
 
                                 cmd10 = New SqlCeCommand(updateQuery, con2)
-                                cmd10.Parameters.AddWithValue("@hash", timestamp)
+                                cmd10.Parameters.AddWithValue("@hash", hashpfad)
                                 cmd10.Parameters.AddWithValue("@starter", Originalpfad)
                                 cmd10.Parameters.AddWithValue("@timestamp", CStr(System.IO.File.GetLastWriteTime(Originalpfad)))
                                 cmd10.ExecuteNonQuery()
