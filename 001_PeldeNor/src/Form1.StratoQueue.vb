@@ -390,17 +390,7 @@ Partial Public Class Form1
 
 
                         Else
-                            If compress = True Then
-                                Try
-
-                                    starterziel = starter
-
-                                Catch ex As Exception
-                                    MsgBox(ex.Message)
-                                End Try
-                            Else
-                                starterziel = starter
-                            End If
+                            starterziel = starter
                         End If
 
                     Else
