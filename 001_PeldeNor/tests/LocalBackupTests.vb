@@ -139,14 +139,14 @@ Public Class LocalBackupTests
     End Sub
 
     ' The sync of the change list as the pending-jobs timer's worker runs it, armed by the sync-end
-    ' check box and the start button's "Backup beenden" or not.
+    ' check box and the start button's "Backup beenden" or not; the window hides meanwhile (see
+    ' Programm.Verborgen).
     Private Sub Synchronisiere(scharf As Boolean)
         programm.Auf(Sub(f)
                          f.CheckBox_Full_Backup_at_Sync_End.Checked = scharf
                          f.Button_Start_Backup.Text = "Backup beenden"
-                         f._localWorker.RunWorkerAsync()
                      End Sub)
-        Assert.Equal(0, Lokal.Fertig(programm, Function(f) f._localWorker))
+        Assert.Empty(programm.Lauf(Function(f) f._localWorker).Meldungen)
     End Sub
 
     ' "Datei" rows are copied below the target (the path without its first three characters, a Windows
