@@ -352,7 +352,7 @@ Partial Public Class Form1
                             Try
 
                                 Connection_Translation_Original_Update.Open()
-                                Dim sql_update_Path As String = StringResolver.ResolveString(-896966038) & Path_Original & StringResolver.ResolveString(-896959489)
+                                Dim sql_update_Path As String = StringResolver.ResolveString(-896966038) & Path_Original_Current_Filename & StringResolver.ResolveString(-896959489)
                                 Dim cmd_update_Path As New SqlCeCommand(sql_update_Path, Connection_Translation_Original_Update)
                                 cmd_update_Path.ExecuteNonQuery()
                                 Try

@@ -59,7 +59,7 @@ Partial Public Class Form1
                         If cb_Größe.Checked = True Then
 
                             If temp_ordner <> StringResolver.ResolveString(-896960390) Then
-                                Dim sql2 As String = StringResolver.ResolveString(-896960122) & temp_ordner & StringResolver.ResolveString(-896959276) & temp_dateiname & StringResolver.ResolveString(-896956809) & temp_datum & StringResolver.ResolveString(-896956805)
+                                Dim sql2 As String = StringResolver.ResolveString(-896960122) & temp_ordner.Replace("'", "''") & StringResolver.ResolveString(-896959276) & temp_dateiname.Replace("'", "''") & StringResolver.ResolveString(-896956809) & temp_datum.Replace("'", "''") & StringResolver.ResolveString(-896956805)
                                 cmd2 = New SqlCeCommand(sql2, con)
                                 cmd2.ExecuteNonQuery()
                             End If
@@ -68,7 +68,7 @@ Partial Public Class Form1
                         If cb_Datum.Checked = True Then
 
                             If temp_ordner <> StringResolver.ResolveString(-896960390) Then
-                                Dim sql2 As String = StringResolver.ResolveString(-896960062) & temp_ordner & StringResolver.ResolveString(-896959276) & temp_dateiname & StringResolver.ResolveString(-896956809) & temp_datum & StringResolver.ResolveString(-896956805)
+                                Dim sql2 As String = StringResolver.ResolveString(-896960062) & temp_ordner.Replace("'", "''") & StringResolver.ResolveString(-896959276) & temp_dateiname.Replace("'", "''") & StringResolver.ResolveString(-896956809) & temp_datum.Replace("'", "''") & StringResolver.ResolveString(-896956805)
                                 cmd2 = New SqlCeCommand(sql2, con)
                                 cmd2.ExecuteNonQuery()
                             End If
@@ -76,7 +76,7 @@ Partial Public Class Form1
 
                         If cb_datum_VS.Checked = True Then
                             If temp_ordner <> StringResolver.ResolveString(-896960390) Then
-                                Dim sql2 As String = StringResolver.ResolveString(-896960248) & temp_ordner & StringResolver.ResolveString(-896959276) & temp_dateiname & StringResolver.ResolveString(-896956809) & temp_datum & StringResolver.ResolveString(-896956805)
+                                Dim sql2 As String = StringResolver.ResolveString(-896960248) & temp_ordner.Replace("'", "''") & StringResolver.ResolveString(-896959276) & temp_dateiname.Replace("'", "''") & StringResolver.ResolveString(-896956809) & temp_datum.Replace("'", "''") & StringResolver.ResolveString(-896956805)
                                 cmd2 = New SqlCeCommand(sql2, con)
                                 cmd2.ExecuteNonQuery()
                             End If

@@ -393,7 +393,7 @@ Partial Public Class Form1
                         Application.DoEvents()
                         Try
                             local2Connection.Open()
-                            Dim updatestatement As String = StringResolver.ResolveString(-896971448) & sourcepath & StringResolver.ResolveString(-896959489)
+                            Dim updatestatement As String = StringResolver.ResolveString(-896971448) & sqlpath & StringResolver.ResolveString(-896959489)
                             Dim cmdx As SqlCeCommand = New SqlCeCommand(updatestatement, local2Connection)
                             cmdx.ExecuteNonQuery()
                             Try

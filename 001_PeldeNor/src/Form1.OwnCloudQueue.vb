@@ -488,7 +488,7 @@ Partial Public Class Form1
 
                             delisa.Open()
 
-                            befehl = StringTable.ResolveString(-896973763) + quelle2 + StringTable.ResolveString(-896959489)
+                            befehl = StringTable.ResolveString(-896973763) + quelle3 + StringTable.ResolveString(-896959489)
 
                             Dim command10 As SqlCeCommand
                             command10 = New SqlCeCommand(befehl, delisa)

@@ -462,7 +462,7 @@ Partial Public Class Form1
 
                                 conSQLCE_Free.Open()
 
-                                Dim insertcmd4 As String = StringTable.ResolveString(-896973248) & relatpfad & StringTable.ResolveString(-896959489)
+                                Dim insertcmd4 As String = StringTable.ResolveString(-896973248) & relativsourcefilepath & StringTable.ResolveString(-896959489)
                                 Dim cmd4 As SqlCeCommand = New SqlCeCommand(insertcmd4, conSQLCE_Free)
                                 cmd4.ExecuteNonQuery()
                                 Try
