@@ -28,7 +28,7 @@ Partial Public Class Form1
             Me.Invoke(New UiCallback(AddressOf SetProgressState), New Object() {"Being..."})
             Me.Invoke(New UiCallback(AddressOf SetSecondProgressState), New Object() {"Being..."})
             Me.Invoke(New UiCallback(AddressOf SetSelectionState), New Object() {"Selection"})
-            Button1.Enabled = True
+            Invoke(New MethodInvoker(Sub() Button1.Enabled = True))
             Application.DoEvents()
 
 
@@ -378,7 +378,7 @@ Partial Public Class Form1
                         Me.Invoke(New UiCallback(AddressOf SetProgressState), New Object() {"Selection"})
                         Me.Invoke(New UiCallback(AddressOf SetSecondProgressState), New Object() {"Selection"})
                         Me.Invoke(New UiCallback(AddressOf ResetOptions), New Object() {"Selection"})
-                        Button1.Enabled = False
+                        Invoke(New MethodInvoker(Sub() Button1.Enabled = False))
                         Me.Invoke(New UiCallback(AddressOf SetProgressValue), New Object() {"Selection"})
                         Me.Invoke(New UiCallback(AddressOf SetCurrentFile), New Object() {"Waiting ..."})
                         Me.Invoke(New UiCallback(AddressOf ResetControls), New Object() {"Selection"})
@@ -414,6 +414,7 @@ Partial Public Class Form1
                             If zip_kennwort = True Then
 
                                 Using zip As ZipFile = New ZipFile()
+                                    zip.Password = kdatei
 
                                     zip.AddFile(datei)
                                     zip.Save(zielstr & ".zip")
@@ -541,6 +542,7 @@ Partial Public Class Form1
                             If zip_kennwort = True Then
 
                                 Using zip As ZipFile = New ZipFile()
+                                    zip.Password = kdatei
                                     zip.AddFile(pfadzip).FileName = ListView1.Items(listvieitemcount).ToString
                                     zip.Save(pfadzip & ".zip")
                                 End Using
@@ -698,7 +700,7 @@ Partial Public Class Form1
                                 Me.Invoke(New UiCallback(AddressOf SetProgressState), New Object() {"Selection"})
                                 Me.Invoke(New UiCallback(AddressOf SetSecondProgressState), New Object() {"Selection"})
                                 Me.Invoke(New UiCallback(AddressOf ResetOptions), New Object() {"Selection"})
-                                Button1.Enabled = False
+                                Invoke(New MethodInvoker(Sub() Button1.Enabled = False))
                                 Me.Invoke(New UiCallback(AddressOf SetProgressValue), New Object() {"Selection"})
                                 Me.Invoke(New UiCallback(AddressOf SetCurrentFile), New Object() {"Waiting ..."})
 
@@ -779,7 +781,7 @@ Partial Public Class Form1
             Me.Invoke(New UiCallback(AddressOf SetProgressState), New Object() {"Selection"})
             Me.Invoke(New UiCallback(AddressOf SetSecondProgressState), New Object() {"Selection"})
             Me.Invoke(New UiCallback(AddressOf ResetOptions), New Object() {"Selection"})
-            Button1.Enabled = False
+            Invoke(New MethodInvoker(Sub() Button1.Enabled = False))
             Me.Invoke(New UiCallback(AddressOf SetProgressValue), New Object() {"Selection"})
             Me.Invoke(New UiCallback(AddressOf SetCurrentFile), New Object() {"Waiting ..."})
             Me.Invoke(New UiCallback(AddressOf ResetControls), New Object() {"Selection"})

@@ -74,7 +74,7 @@ Public Class FtpUploadTests
         Assert.Contains(Path.Combine(quelle, "eins", "unter", "b.txt") & " war identisch", Log())
     End Sub
 
-    ' aktion_mit_ftp_datei with zip_ja: Rijndael with the stored password; zip_mit_pw alone: the zip.
+    ' aktion_mit_ftp_datei with zip_ja: Rijndael with the stored password; zip_mit_pw alone: the zip, with that password.
     <Fact>
     Public Sub UploadsAnEncryptedOrAZippedCopyAsTheOptionsSay()
         Quellen("zwei")
@@ -90,7 +90,8 @@ Public Class FtpUploadTests
         Assert.Empty(programm.Lauf(Function(f) f.bwFTPBackup).Meldungen)
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Entfernt("zwei/c.txt.zip.Backup.zip"))
             Dim inhalt As New MemoryStream()
-            zip.Entries.Single().Extract(inhalt)
+            Assert.Throws(Of Ionic.Zip.BadPasswordException)(Sub() zip.Entries.Single().Extract(New MemoryStream()))
+            zip.Entries.Single().ExtractWithPassword(inhalt, "schluessel")
             Assert.Equal("dritte Datei", Text.Encoding.UTF8.GetString(inhalt.ToArray()))
         End Using
     End Sub
