@@ -571,11 +571,11 @@ Partial Public Class Form1
                 If backup2inkrementell = True Then
                     If My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & mailbodystring2).Exists = True Then
 
-                        ' On an incremental run an existing target is replaced only when both its
-                        ' size and its UTC creation time differ from the source file; a file that
-                        ' differs in just one of them is skipped. The source is compared with the
+                        ' On an incremental run an existing target is replaced when its size or its
+                        ' UTC creation time differs from the source file; only a file that matches
+                        ' in both is skipped. The source is compared with the
                         ' plain target name, without the zip suffix.
-                        If Not (My.Computer.FileSystem.GetFileInfo(aFileName(Index)).Length = My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & mailbodystring2).Length) And Not (DateTime.Compare(My.Computer.FileSystem.GetFileInfo(aFileName(Index)).CreationTimeUtc, My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & mailbodystring2).CreationTimeUtc) = 0) Then
+                        If Not (My.Computer.FileSystem.GetFileInfo(aFileName(Index)).Length = My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & mailbodystring2).Length) Or Not (DateTime.Compare(My.Computer.FileSystem.GetFileInfo(aFileName(Index)).CreationTimeUtc, My.Computer.FileSystem.GetFileInfo(sDestPath & StringResolver.ResolveString(-896954364) & mailbodystring2).CreationTimeUtc) = 0) Then
 
 
                             Invoke(New UiCallback(AddressOf ShowCurrentFile), New Object() {aFileName(Index)})
