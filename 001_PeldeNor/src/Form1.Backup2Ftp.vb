@@ -322,7 +322,7 @@ Partial Public Class Form1
                         Application.DoEvents()
 
                         Try
-                            System.IO.File.Delete(sourcePath)
+                            If provebackupmitOutlookSync Then System.IO.File.Delete(sourcePath)
                         Catch myerror As Exception
 
                         End Try
