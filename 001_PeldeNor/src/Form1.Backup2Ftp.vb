@@ -330,6 +330,7 @@ Partial Public Class Form1
                     ElseIf provebackupmitOutlookSync Then
                         Try
                             FileSystem.Rename(sourcePath, sourcePath & ".bak")
+                            backuparchivfile = sourcePath & ".bak"
                         Catch myerror As Exception
 
                         End Try

@@ -341,6 +341,7 @@ Partial Public Class Form1
                     ElseIf zipdateien = True Then
                         Try
                             Rename(eintrag, eintrag & ".zip")
+                            ordnername = eintrag & ".zip"
                         Catch ex As Exception
 
                         End Try

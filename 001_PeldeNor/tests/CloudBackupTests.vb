@@ -274,6 +274,25 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
+    ' With the zip option alone the upload is the file's archive, under the name it was renamed to.
+    <Fact>
+    Public Sub WebDavImmediateWithZipUploadsTheArchive()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            WebDavEinstellungen("user", quelle)
+            Sql(Datenbank.Datei, "INSERT INTO Optionen (verschluesselung, zip) VALUES (0, 1)")
+            programm.Auf(Sub(f) f._various2CheckBox.Checked = True)
+
+            Assert.Null(programm.Lauf(Function(f) f._worker10).Fehler)
+            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Path.Combine(Ordner(wolke, Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup"), "", quelle), "a.txt.zip.zip"))
+                Assert.Single(zip.Entries)
+            End Using
+        Finally
+            Sql(Datenbank.Datei, "DELETE FROM Optionen")
+            OrdnerWeg(wolke, quelle)
+        End Try
+    End Sub
+
     ' Without a user the WebDAV server refuses; the job ends its run before storing anything.
     <Fact>
     Public Sub WebDavImmediateWithoutUserIsRefused()
