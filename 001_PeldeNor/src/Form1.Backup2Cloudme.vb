@@ -199,11 +199,12 @@ Partial Public Class Form1
 
                             zip.AddFile(selected)
 
-                            zip.Save(selectedzielpfad & ".zip")
+                            zip.Save(zielarchiv & ".zip")
                         End Using
 
 
-                        selected = selectedzielpfad & ".zip"
+                        zielarchiv += ".zip"
+                        selected = zielarchiv
                         selectedzielpfad = selectedzielpfad + ".zip"
 
                     End If
@@ -233,6 +234,7 @@ Partial Public Class Form1
                         If komprimieren = True Then
                             Try
                                 Rename(selected, selected + ".bak")
+                                selectedzielpfad = selected + ".bak"
                             Catch ex As Exception
 
                             End Try
