@@ -171,10 +171,13 @@ Partial Public Class Form1
             End Try
 
 
+            Try
             For Each datei As String In My.Computer.FileSystem.GetFiles(googledata, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*")
                 Invoke(New UiCallback(AddressOf AddFileLine), datei)
 
             Next
+            Catch ex As Exception
+            End Try
 
             For wert = 0 To _backup2CloudmeListBox.Items.Count - 1 Step +1
 

@@ -122,9 +122,12 @@ Partial Public Class Form1
 
             End Try
 
+            Try
             For Each founde2 As String In My.Computer.FileSystem.GetFiles(sql_directory, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*.*")
                 Invoke(New UiCallback(AddressOf AddBackup2DropboxFile), New Object() {founde2})
             Next
+            Catch ex As Exception
+            End Try
 
             'backup durchführung 
             For index As Integer = 0 To _backup2DropboxListBox.Items.Count - 1

@@ -184,6 +184,7 @@ Partial Public Class Form1
             Catch ex As Exception
             End Try
 
+            Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(
                                       sourcedirectory,
                                       FileIO.SearchOption.SearchAllSubDirectories,
@@ -193,6 +194,8 @@ Partial Public Class Form1
                 Me.Invoke(New UiCallback(AddressOf FileProgressLabelSetText), foundFile)
 
             Next
+            Catch ex As Exception
+            End Try
 
             For j3 = 0 To Me._backup2EundeListBox.Items.Count - 1 Step 1
 

@@ -181,9 +181,12 @@ Partial Public Class Form1
                 fileCount += My.Computer.FileSystem.GetFiles(backupSource, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327)).Count
             Catch ex As Exception
             End Try
+            Try
             For Each fileName In My.Computer.FileSystem.GetFiles(backupSource, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327))
                 Me.Invoke(New UiCallback(AddressOf AddBackup2OwnFile), fileName)
             Next
+            Catch ex As Exception
+            End Try
             For i = 0 To _backup2OwnListBox.Items.Count - 1
                 sourcePath = _backup2OwnListBox.Items(i).ToString()
                 targetPath = appFolder & StringResolver.ResolveString(-896971067) & Path.GetFileName(sourcePath)

@@ -172,9 +172,12 @@ Partial Public Class Form1
                 Gesamtd2 += My.Computer.FileSystem.GetFiles(pfadergebniss8, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327)).Count
             Catch ex As Exception
             End Try
+            Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(pfadergebniss8, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327))
                 Me.Invoke(New UiCallback(AddressOf AddBackup2StratoFile), New Object() {foundFile})
             Next
+            Catch ex As Exception
+            End Try
             Dim lvi As Integer
             For lvi = 0 To _backup2StratoListBox.Items.Count - 1
                 Dateifinal = _backup2StratoListBox.Items(lvi).ToString

@@ -228,9 +228,12 @@ Partial Public Class Form1
 
             Me.Invoke(New UiCallback(AddressOf DisplayFileCount), New Object() {dateienanzahl.ToString})
 
+            Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(quellpfad, FileIO.SearchOption.SearchAllSubDirectories, StringTable.ResolveString(-896958327))
                 Me.Invoke(New UiCallback(AddressOf AddBackup2TonlineFile), New Object() {foundFile})
             Next
+            Catch ex As Exception
+            End Try
             ' Covers every entry _backup2TonlineListBox holds at this point, not only those found for the
             ' current quellpfad.
             For z As Integer = 0 To _backup2TonlineListBox.Items.Count - 1 Step 1

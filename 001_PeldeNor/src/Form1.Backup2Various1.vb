@@ -247,9 +247,12 @@ Partial Public Class Form1
 
             End Try
 
+            Try
             For Each foundFile In My.Computer.FileSystem.GetFiles(sourcePath, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*.*")
                 Invoke(New UiCallback(AddressOf AddBackup2Various1File), foundFile)
             Next
+            Catch ex As Exception
+            End Try
 
             ' Invoke blocks until the UI thread has run the callback, so any list changes made
             ' there are complete before this loop reads the list.

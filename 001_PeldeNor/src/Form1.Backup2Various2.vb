@@ -226,11 +226,14 @@ Partial Public Class Form1
 
             End Try
 
+            Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(ziel_ordner_az, FileIO.SearchOption.SearchAllSubDirectories, New String() {"*.*"})
 
                 Me.Invoke(New UiCallback(AddressOf file_anhaengen_bearbeitung), foundFile)
 
             Next
+            Catch ex As Exception
+            End Try
 
             Dim i As Integer
 

@@ -179,9 +179,12 @@ Partial Public Class Form1
 
             Me.Invoke(New UiCallback(AddressOf Me.SetProgressMaximum), New Object() {size.ToString})
 
+            Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles((letzterziel), FileIO.SearchOption.SearchAllSubDirectories, "*")
                 Me.Invoke(New UiCallback(AddressOf Me.AddCloudmeFile), New Object() {foundFile})
             Next
+            Catch ex As Exception
+            End Try
 
             For check2 As Integer = 0 To Me._cloudmeListBox.Items.Count - 1
                 Me.Invoke(New UiCallback(AddressOf Me.SetCurrentItem), New Object() {Me._cloudmeListBox.Items.Item(check2)})

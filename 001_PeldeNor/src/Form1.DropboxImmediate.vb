@@ -142,9 +142,12 @@ Partial Public Class Form1
 
             End Try
             Me.Invoke(New UiCallback(AddressOf SetFileCount), anzahl.ToString)
+            Try
             For Each foldername In My.Computer.FileSystem.GetFiles(quellordner, FileIO.SearchOption.SearchAllSubDirectories, {StringResolver.ResolveString(-896958327)})
                 Me.Invoke(New UiCallback(AddressOf AddDropboxFile), foldername)
             Next
+            Catch ex As Exception
+            End Try
             For o = 0 To _dropboxListBox.Items.Count - 1
                 Me.Invoke(New UiCallback(AddressOf SetCurrentFileText), _dropboxListBox.Items.Item(o))
                 quellpfad = _dropboxListBox.Items.Item(o).ToString

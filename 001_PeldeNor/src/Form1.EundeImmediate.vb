@@ -196,12 +196,15 @@ Partial Public Class Form1
 
             '--------- zähle Dateien ---------------------
 
+            Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(
                    verzeichnis,
                    FileIO.SearchOption.SearchAllSubDirectories, "*.*")
                 Me.Invoke(New UiCallback(AddressOf AddEundeFile), {foundFile})
 
             Next
+            Catch ex As Exception
+            End Try
 
             '----- ende // zähle dateien    // starte upload --------------------------
             For i = 0 To _eundeListBox.Items.Count - 1

@@ -214,6 +214,7 @@ Partial Public Class Form1
 
             Me.Invoke(New UiCallback(AddressOf SetProgressMaximum), X_Groesse.ToString)
 
+            Try
             For Each datei As String In My.Computer.FileSystem.GetFiles(
                 laufwerksbuchstabe, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories,
                 "*.*")
@@ -221,6 +222,8 @@ Partial Public Class Form1
                 Me.Invoke(New UiCallback(AddressOf AddOwnFile), datei)
 
             Next
+            Catch ex As Exception
+            End Try
 
 
             For l As Integer = 0 To _ownListBox.Items.Count - 1

@@ -179,11 +179,14 @@ Partial Public Class Form1
             End Try
 
             Invoke(New UiCallback(AddressOf DisplayFileCount), anzahl_dateien.ToString)
+            Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(absolute_pfad,
                                                          FileIO.SearchOption.
                                                          SearchAllSubDirectories, StringResolver.ResolveString(-896958327))
                 Invoke(New UiCallback(AddressOf ShowCurrentFile), foundFile)
             Next
+            Catch ex As Exception
+            End Try
 
             For zaehler As Integer = 0 To lsv_exclude.Items.Count - 1
 

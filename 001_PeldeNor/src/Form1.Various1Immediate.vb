@@ -282,11 +282,13 @@ Partial Public Class Form1
             End Try
             Me.Invoke(New UiCallback(AddressOf SetProgressMaximum), totalcount.ToString)
 
-            ' Unlike the count above, this GetFiles is not in a Try, so a missing folder
-            ' throws out of the worker.
+            ' Like the count above, a missing folder lists no file.
+            Try
             For Each filename In My.Computer.FileSystem.GetFiles(zipdelete, FileIO.SearchOption.SearchAllSubDirectories, StringTable.ResolveString(-896958327))
                 Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), filename)
             Next
+            Catch ex As Exception
+            End Try
 
             ' The whole list is processed again for each row of the outer query.
             For i = 0 To _various1ListBox.Items.Count - 1

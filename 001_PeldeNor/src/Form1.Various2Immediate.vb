@@ -277,9 +277,12 @@ Partial Public Class Form1
 
             Me.Invoke(New UiCallback(AddressOf dateianzahl2), gesamtdateien.ToString)
 
+            Try
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(quelle, FileIO.SearchOption.SearchAllSubDirectories, "*")
                 Me.Invoke(New UiCallback(AddressOf dateinamenlistbox2), foundFile)
             Next
+            Catch ex As Exception
+            End Try
 
             For zaehler = 0 To _various2ListBox.Items.Count - 1
                 Me.Invoke(New UiCallback(AddressOf aktuelledateiausliste2), _various2ListBox.Items.Item(zaehler))

@@ -274,6 +274,22 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
+    ' A source folder that is gone lists no file; the folders after it are still uploaded.
+    <Fact>
+    Public Sub WebDavImmediateGoesOnPastAMissingSourceFolder()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Try
+            WebDavEinstellungen("user", quelle & "-fehlt")
+            Sql(Datenbank.Datei, "INSERT INTO pfad (pfad) VALUES (@p0)", quelle)
+            programm.Auf(Sub(f) f._various2CheckBox.Checked = True)
+
+            Assert.Null(programm.Lauf(Function(f) f._worker10).Fehler)
+            Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup"), "", quelle), "a.txt")))
+        Finally
+            OrdnerWeg(wolke, quelle)
+        End Try
+    End Sub
+
     ' With the zip option alone the upload is the file's archive, under the name it was renamed to.
     <Fact>
     Public Sub WebDavImmediateWithZipUploadsTheArchive()
