@@ -388,7 +388,7 @@ Partial Public Class Form1
 
                     End Try
                     Try
-                        File.Delete(zielordner)
+                        If komprimieren = True Or wPassword = True Then File.Delete(zielordner)
                     Catch ex As Exception
 
                     End Try

@@ -498,7 +498,7 @@ Partial Public Class Form1
                     End Try
 
                     Try
-                        File.Delete(zielpfad)
+                        If backupverschlüss = True Or backupverschlüsszipped = True Then File.Delete(zielpfad)
                     Catch ex As Exception
 
                     End Try
