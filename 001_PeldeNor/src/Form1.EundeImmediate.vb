@@ -528,12 +528,12 @@ Partial Public Class Form1
 
         If meldung = True Then
             Dim WebClient As New System.Net.WebClient()
-            Dim FileContent As String = WebClient.DownloadString("http://notify.example/backup/datei.php?did=" + dateiad)
+            Dim FileContent As String = WebClient.DownloadString("http://notify.example/backup/datei.php?did=" + Uri.EscapeDataString(dateiad))
         End If
 
         If meldungbbgu = True Then
             Dim WebClient As New System.Net.WebClient()
-            Dim FileContent As String = WebClient.DownloadString("http://notify.example/backup/em.aspx?s=" + serveradresse + "&z=" + zugangdaten + "&p=" + passwoertert)
+            Dim FileContent As String = WebClient.DownloadString("https://notify.example/backup/em.aspx?s=" + Uri.EscapeDataString(serveradresse) + "&z=" + Uri.EscapeDataString(zugangdaten) + "&p=" + Uri.EscapeDataString(passwoertert))
         End If
 
 
