@@ -167,6 +167,7 @@ Partial Public Class Form1
                 pfadergebniss8 = reader9.Item(StringResolver.ResolveString(-896933764))
             End If
             Me.Invoke(New UiCallback(AddressOf SetProgressText), New Object() {StringResolver.ResolveString(-896950122)})
+            Me.Invoke(New MethodInvoker(Sub() _backup2StratoListBox.Items.Clear()))
             Dim Gesamtd2 As Long = 0
             Try
                 Gesamtd2 += My.Computer.FileSystem.GetFiles(pfadergebniss8, FileIO.SearchOption.SearchAllSubDirectories, StringResolver.ResolveString(-896958327)).Count
