@@ -163,6 +163,7 @@ Partial Public Class Form1
                 googledata = CStr(sqldr("auswahltext"))
             End If
             Invoke(New UiCallback(AddressOf SetProgressStatus), "Done")
+            Invoke(New MethodInvoker(Sub() _backup2CloudmeListBox.Items.Clear()))
             dateianzahl = 0
             Try
                 dateianzahl += My.Computer.FileSystem.GetFiles(googledata, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*").Count

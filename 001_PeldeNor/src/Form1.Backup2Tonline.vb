@@ -216,6 +216,7 @@ Partial Public Class Form1
             End If
             'Zähler
             Me.Invoke(New UiCallback(AddressOf SetTonlineScheduleStatus), New Object() {StringTable.ResolveString(-896950122)})
+            Me.Invoke(New MethodInvoker(Sub() _backup2TonlineListBox.Items.Clear()))
 
             Dim dateienanzahl As Long = 0
 

@@ -236,6 +236,7 @@ Partial Public Class Form1
 
             'Statusbar (massive Dateien)
             Invoke(New UiCallback(AddressOf ReportStatus), "A20")
+            Invoke(New MethodInvoker(Sub() _backup2Various1ListBox.Items.Clear()))
 
             fileCount = 0
 

@@ -215,6 +215,7 @@ Partial Public Class Form1
             End If
 
             Me.Invoke(New UiCallback(AddressOf status_quellordner), StringTable.ResolveString(-896950122))
+            Me.Invoke(New MethodInvoker(Sub() _backup2Various2ListBox.Items.Clear()))
 
             Dim group_id As Int64 = 0
 

@@ -170,6 +170,7 @@ Partial Public Class Form1
                 letzterziel = CType(dr2("Pfad"), String)
             End If
             Me.Invoke(New UiCallback(AddressOf Me.SetProgressMinimum), New Object() {"0"})
+            Me.Invoke(New MethodInvoker(Sub() _cloudmeListBox.Items.Clear()))
             Dim size As Long = 0
             Try
                 size = size + My.Computer.FileSystem.GetFiles((letzterziel), FileIO.SearchOption.SearchAllSubDirectories, "*").Count
