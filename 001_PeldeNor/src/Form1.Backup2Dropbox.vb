@@ -280,7 +280,7 @@ Partial Public Class Form1
 
                     End Try
                     Try
-                        IO.File.Delete(dateiname_cloud)
+                        If sql_zeit = True Or sql_kompremieren = True Then IO.File.Delete(dateiname_cloud)
                     Catch ex As Exception
 
                     End Try

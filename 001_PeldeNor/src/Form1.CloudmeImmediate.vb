@@ -343,7 +343,7 @@ Partial Public Class Form1
 
                     End Try
                     Try
-                        System.IO.File.Delete(zwischen)
+                        If verschluesseln = True Or zipfiles = True Then System.IO.File.Delete(zwischen)
                     Catch ex As Exception
 
                     End Try

@@ -320,7 +320,7 @@ Partial Public Class Form1
                     Catch ex As Exception
                     End Try
                     Try
-                        System.IO.File.Delete(teil)
+                        If compress = True Or usezip = True Then System.IO.File.Delete(teil)
                     Catch ex As Exception
                     End Try
                     serviceprovider.Close()

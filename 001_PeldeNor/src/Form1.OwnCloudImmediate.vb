@@ -423,7 +423,7 @@ Partial Public Class Form1
                     End Try
 
                     Try
-                        System.IO.File.Delete(dateiname1)
+                        If verschluesseln = True Or zip1 = True Then System.IO.File.Delete(dateiname1)
                     Catch
                     End Try
 

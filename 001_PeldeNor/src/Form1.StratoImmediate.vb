@@ -356,7 +356,7 @@ Partial Public Class Form1
                     Catch ex8 As Exception
                     End Try
                     Try
-                        File.Delete(targetfilename)
+                        If encryptFiles = True Or packZip = True Then File.Delete(targetfilename)
                     Catch ex9 As Exception
                     End Try
                     cloudhoster1.Close()

@@ -348,7 +348,7 @@ Partial Public Class Form1
 
                     End Try
                     Try
-                        File.Delete(export_datei)
+                        If checkbox_verschluesselung = True Or checkbox_Status_Zip = True Then File.Delete(export_datei)
                     Catch ex___ As Exception
 
                     End Try
