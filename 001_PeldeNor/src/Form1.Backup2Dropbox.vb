@@ -175,6 +175,7 @@ Partial Public Class Form1
                         If sql_kompremieren = True Then
                             Try
                                 Rename(ding_s, ding_s & ".vereinsv2")
+                                dateiname_cloud = ding_s & ".vereinsv2"
                             Catch ex As Exception
 
                             End Try

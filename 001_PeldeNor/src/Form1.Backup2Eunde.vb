@@ -248,6 +248,7 @@ Partial Public Class Form1
                         If cb_use_compresseddirectory_value Then
                             Try
                                 Rename(filename, filename & ".BAKUPX")
+                                flocal = filename & ".BAKUPX"
                             Catch ex As Exception
 
                             End Try

@@ -233,6 +233,7 @@ Partial Public Class Form1
                         If zipfiles = True Then
                             Try
                                 Rename(dateiname, dateiname + ".vorberechnet")
+                                zwischen = dateiname + ".vorberechnet"
                             Catch ex2 As Exception
 
                             End Try

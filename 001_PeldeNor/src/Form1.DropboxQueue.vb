@@ -275,6 +275,7 @@ Partial Public Class Form1
                             If zipt = True Then
                                 Try
                                     Rename(dateiname, dateiname & ".tmp")
+                                    zielname = dateiname & ".tmp"
                                 Catch ex5 As Exception
                                     MsgBox(ex5.Message)
                                 End Try

@@ -280,6 +280,7 @@ Partial Public Class Form1
                         If zip1 = True Then
                             Try
                                 Rename(laufwerkopfad, laufwerkopfad & (".cfgbackup"))
+                                dateiname1 = laufwerkopfad & (".cfgbackup")
                             Catch ex As Exception
 
                             End Try
