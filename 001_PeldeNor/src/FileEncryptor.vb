@@ -100,7 +100,11 @@ Public Class FileEncryptor
     Private Shared Sub Transform(sourceFile As String, targetFile As String, password As String, mode As EncryptionMode, bufferSize As Integer, encrypt As Boolean)
         Dim key As Byte() = PasswordBytes(password, mode)
         Dim names As String() = Layers(mode)
-        Using input As IO.Stream = IO.File.OpenRead(sourceFile), output As IO.Stream = IO.File.Create(targetFile)
+        ' Many callers encrypt a file onto itself (source and target both name the staged zip):
+        ' the result is written beside it first and then takes its place.
+        Dim inPlace As Boolean = String.Equals(IO.Path.GetFullPath(sourceFile), IO.Path.GetFullPath(targetFile), StringComparison.OrdinalIgnoreCase)
+        Dim writtenFile As String = If(inPlace, targetFile & ".part", targetFile)
+        Using input As IO.Stream = IO.File.OpenRead(sourceFile), output As IO.Stream = IO.File.Create(writtenFile)
             Dim reader As IO.Stream = input
             Dim writer As IO.Stream = output
             ' The layer next to the file is wrapped first: the writer on encryption, the reader on
@@ -121,6 +125,10 @@ Public Class FileEncryptor
             ' Writes the last blocks of the layers and closes the file.
             writer.Dispose()
         End Using
+        If inPlace Then
+            IO.File.Delete(targetFile)
+            IO.File.Move(writtenFile, targetFile)
+        End If
     End Sub
 
     ' The layers of each mode, in the order they are applied on encryption. Modes that name a

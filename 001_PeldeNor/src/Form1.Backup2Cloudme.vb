@@ -203,12 +203,11 @@ Partial Public Class Form1
 
                             zip.AddFile(selected)
 
-                            zip.Save(zielarchiv & ".zip")
+                            zip.Save(selectedzielpfad & ".zip")
                         End Using
 
 
-                        zielarchiv += ".zip"
-                        selected = zielarchiv
+                        selected = selectedzielpfad & ".zip"
                         selectedzielpfad = selectedzielpfad + ".zip"
 
                     End If
