@@ -290,37 +290,26 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
-    ' With the zip option alone the upload is the file's archive, under the name it was renamed to.
+    ' With the zip option alone the upload is the file's archive, under the name it was renamed to;
+    ' with encryption too, the archive encrypted in its own place.
     <Fact>
-    Public Sub WebDavImmediateWithZipUploadsTheArchive()
+    Public Sub WebDavImmediateUploadsTheZipOrTheEncryptedZipAsTheOptionsSay()
         Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
         Try
             WebDavEinstellungen("user", quelle)
-            Sql(Datenbank.Datei, "INSERT INTO Optionen (verschluesselung, zip) VALUES (0, 1)")
+            Sql(Datenbank.Datei, "INSERT INTO Optionen (verschluesselung, passwort, AES128, zip) VALUES (0, 'schluessel', 1, 1)")
             programm.Auf(Sub(f) f._various2CheckBox.Checked = True)
+            Dim oben As String = Ordner(wolke, Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup"), "", quelle)
 
             Assert.Null(programm.Lauf(Function(f) f._worker10).Fehler)
-            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Path.Combine(Ordner(wolke, Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup"), "", quelle), "a.txt.zip.zip"))
+            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Path.Combine(oben, "a.txt.zip.zip"))
                 Assert.Single(zip.Entries)
             End Using
-        Finally
-            Sql(Datenbank.Datei, "DELETE FROM Optionen")
-            OrdnerWeg(wolke, quelle)
-        End Try
-    End Sub
 
-    ' With zip and encryption the archive is encrypted in its own place and that is uploaded.
-    <Fact>
-    Public Sub WebDavImmediateWithZipAndEncryptionUploadsTheEncryptedArchive()
-        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
-        Try
-            WebDavEinstellungen("user", quelle)
-            Sql(Datenbank.Datei, "INSERT INTO Optionen (verschluesselung, passwort, AES128, zip) VALUES (1, 'schluessel', 1, 1)")
-            programm.Auf(Sub(f) f._various2CheckBox.Checked = True)
-
+            Sql(Datenbank.Datei, "UPDATE Optionen SET verschluesselung = 1")
             Assert.Null(programm.Lauf(Function(f) f._worker10).Fehler)
             Dim entschluesselt As String = Path.Combine(quelle, "a.zip")
-            GetType(FileEncryptor).GetMethod("Transform", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, New Object() {Path.Combine(Ordner(wolke, Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup"), "", quelle), "a.txt.zip"), entschluesselt, "schluessel", FileEncryptor.EncryptionMode.Aes128, 4096, False})
+            GetType(FileEncryptor).GetMethod("Transform", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, New Object() {Path.Combine(oben, "a.txt.zip"), entschluesselt, "schluessel", FileEncryptor.EncryptionMode.Aes128, 4096, False})
             Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(entschluesselt)
                 Assert.Single(zip.Entries)
             End Using
