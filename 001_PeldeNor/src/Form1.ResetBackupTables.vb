@@ -26,32 +26,32 @@ Partial Public Class Form1
             cmd = New SqlCeCommand(strQuery, cn)
             cmd.ExecuteNonQuery()
 
-            ' Each reseed runs only after its table's delete, so numbering starts over on an empty
-            ' table.
-            strQuery = "DBCC CHECKIDENT (Backupsätze, RESEED, 0)"
-            cmd = New SqlCeCommand(strQuery, cn)
-            cmd.ExecuteNonQuery()
             strQuery = "delete from Quellverzeichnisse"
 
             cmd = New SqlCeCommand(strQuery, cn)
             cmd.ExecuteNonQuery()
 
-            strQuery = "DBCC CHECKIDENT (Quellverzeichnisse, RESEED, 0)"
-            cmd = New SqlCeCommand(strQuery, cn)
-            cmd.ExecuteNonQuery()
             strQuery = "delete from Zielverzeichnisse"
 
             cmd = New SqlCeCommand(strQuery, cn)
             cmd.ExecuteNonQuery()
 
-            strQuery = "DBCC CHECKIDENT (Zielverzeichnisse, RESEED, 0)"
-            cmd = New SqlCeCommand(strQuery, cn)
-            cmd.ExecuteNonQuery()
             strQuery = "delete from CBSD_Backupsätze"
 
             cmd = New SqlCeCommand(strQuery, cn)
             cmd.ExecuteNonQuery()
 
+            ' All four tables are emptied before the first reseed, so a reseed that the engine
+            ' rejects leaves no table unemptied; numbering then starts over on empty tables.
+            strQuery = "DBCC CHECKIDENT (Backupsätze, RESEED, 0)"
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+            strQuery = "DBCC CHECKIDENT (Quellverzeichnisse, RESEED, 0)"
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
+            strQuery = "DBCC CHECKIDENT (Zielverzeichnisse, RESEED, 0)"
+            cmd = New SqlCeCommand(strQuery, cn)
+            cmd.ExecuteNonQuery()
             strQuery = "DBCC CHECKIDENT (CBSD_Backupsätze, RESEED, 0)"
             cmd = New SqlCeCommand(strQuery, cn)
             cmd.ExecuteNonQuery()

@@ -30,8 +30,8 @@ Public Class VergleichTests
         End Try
     End Sub
 
-    ' It empties Backupsätze; SQLite knows no DBCC CHECKIDENT (SQL Server's renumbering), so it
-    ' stops there, reports that, and the three other tables keep their rows.
+    ' It empties the four tables first; SQLite, like SQL Server Compact, knows no DBCC CHECKIDENT
+    ' (SQL Server's renumbering), so it stops there and reports that.
     <Fact>
     Public Sub ClearButtonEmptiesTheBackupsUpToTheRenumbering()
         For Each tabelle As String In {"Backupsätze", "Quellverzeichnisse", "Zielverzeichnisse", "CBSD_Backupsätze"}
@@ -39,6 +39,6 @@ Public Class VergleichTests
         Next
         Ausloesen(programm, Sub(f) f.Button58.PerformClick())
         Assert.Contains("DBCC", Meldung(10))
-        Assert.Equal({"0|1|1|1"}, Zeilen(Datenbank.Datei, "SELECT (SELECT COUNT(*) FROM Backupsätze), (SELECT COUNT(*) FROM Quellverzeichnisse), (SELECT COUNT(*) FROM Zielverzeichnisse), (SELECT COUNT(*) FROM CBSD_Backupsätze)"))
+        Assert.Equal({"0|0|0|0"}, Zeilen(Datenbank.Datei, "SELECT (SELECT COUNT(*) FROM Backupsätze), (SELECT COUNT(*) FROM Quellverzeichnisse), (SELECT COUNT(*) FROM Zielverzeichnisse), (SELECT COUNT(*) FROM CBSD_Backupsätze)"))
     End Sub
 End Class
