@@ -392,9 +392,6 @@ Partial Public Class Form1
         ' before the busy work that follows.
         Invoke(New UiCallback(AddressOf zeige_aktivieren), New Object() {"Backup läuft. Bitte warten."})
         System.Windows.Forms.Application.DoEvents()
-        ' Counts jobs that are finished. The wait loop at the end ends only when this equals
-        ' runnerzaehler, so it must start at zero before any worker is started.
-        BackupCounter = 0
         Dim runnerzaehler As Integer = 0
         Try
             ' CancelAsync throws if a worker does not support cancellation, and one throw skips
@@ -413,17 +410,24 @@ Partial Public Class Form1
             MsgBox(ex.Message)
         End Try
 
-        ' The loop keeps going only while all ten workers are busy together; as soon as any one is
-        ' idle it falls through.
-        While MysqlWorker.IsBusy And MssqlWorker.IsBusy And MaxdbWorker.IsBusy And _worker4.IsBusy And _worker6.IsBusy And _worker7.IsBusy And _worker8.IsBusy And _worker9.IsBusy And _worker10.IsBusy And _worker11.IsBusy
-            ' Wait here for the BackgroundWorker to finish the operation.
-        End While
-
-        ' Cancel, quit and settings are disabled while the run lasts and enabled again after the
-        ' wait loop.
+        ' Cancel, quit, settings and this start button are disabled while the run lasts and
+        ' enabled again after the wait loop.
+        Button15.Enabled = False
         abbrechen_button.Enabled = False
         beenden_button2.Enabled = False
         einstellungen_button2.Enabled = False
+
+        ' The loop keeps going while any of the ten workers is still busy. DoEvents lets their
+        ' completion, which runs on this thread, end it.
+        While MysqlWorker.IsBusy Or MssqlWorker.IsBusy Or MaxdbWorker.IsBusy Or _worker4.IsBusy Or _worker6.IsBusy Or _worker7.IsBusy Or _worker8.IsBusy Or _worker9.IsBusy Or _worker10.IsBusy Or _worker11.IsBusy
+            ' Wait here for the BackgroundWorker to finish the operation.
+            Application.DoEvents()
+        End While
+
+        ' Counts jobs that are finished. The wait loop at the end ends only when this equals
+        ' runnerzaehler, so it must start at zero after the earlier workers have ended and before
+        ' any worker is started.
+        BackupCounter = 0
 
         ' The order of starts is free, but each selected job must add one to runnerzaehler, or the
         ' wait loop never matches.
@@ -535,6 +539,7 @@ Partial Public Class Form1
             Application.DoEvents()
         Loop
         ' Enabled again only after every started job is counted.
+        Button15.Enabled = True
         abbrechen_button.Enabled = True
         beenden_button2.Enabled = True
         einstellungen_button2.Enabled = True

@@ -433,9 +433,6 @@ Partial Public Class Form1
         ' needed.
         conn.Close()
 
-        ' BackupCounter counts the jobs of this run that are done or failed to start. It is reset
-        ' so a value left from an earlier run cannot end or stall the wait below.
-        BackupCounter = 0
         ' testzaehler counts the jobs selected for this run. The wait below ends when
         ' BackupCounter reaches it.
         Dim testzaehler As Integer = 0
@@ -459,17 +456,22 @@ Partial Public Class Form1
             MsgBox(ex.Message())
         End Try
 
-        While Me.bwFTPBackup.IsBusy And Me._worker1.IsBusy And Me._worker3.IsBusy And Me._worker4.IsBusy And Me._worker6.IsBusy And Me._worker7.IsBusy And Me._worker8.IsBusy And Me._worker9.IsBusy And Me._worker10.IsBusy And Me._worker11.IsBusy
-            ' DoEvents keeps the form processing messages, so worker completion events, which
-            ' BackgroundWorker raises on the UI thread, can still run while this handler waits.
-            Application.DoEvents()
-        End While
-
         ' DoEvents in the waits lets the form handle clicks, so these controls are disabled to
         ' keep them from being used until the run is over.
         BackupStarten.Enabled = False
         BackupBeenden.Enabled = False
         LB_Prozessanzeige.Enabled = False
+
+        While Me.bwFTPBackup.IsBusy Or Me._worker1.IsBusy Or Me._worker3.IsBusy Or Me._worker4.IsBusy Or Me._worker6.IsBusy Or Me._worker7.IsBusy Or Me._worker8.IsBusy Or Me._worker9.IsBusy Or Me._worker10.IsBusy Or Me._worker11.IsBusy
+            ' DoEvents keeps the form processing messages, so worker completion events, which
+            ' BackgroundWorker raises on the UI thread, can still run while this handler waits.
+            Application.DoEvents()
+        End While
+
+        ' BackupCounter counts the jobs of this run that are done or failed to start. It is reset
+        ' once the earlier run's workers have ended, so a value left from that run cannot end or
+        ' stall the wait below.
+        BackupCounter = 0
 
         If Backup_FTP.Checked = True Then
             testzaehler = testzaehler + 1

@@ -384,6 +384,38 @@ Public Class CloudBackupTests
         End Try
     End Sub
 
+    ' Started while the ticked job's worker is still busy, the run waits for that worker to end, then
+    ' runs the job once more, and only then reports the run done.
+    <Fact>
+    Public Sub ServerRunWaitsForAWorkerStillBusyAndRunsItsJobAgain()
+        Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
+        Dim laeufe As Integer = 0
+        Dim gezaehlt As System.ComponentModel.RunWorkerCompletedEventHandler = Sub(s, e) laeufe += 1
+        Try
+            WebDavEinstellungen("user", quelle)
+            programm.Auf(Sub(f)
+                             AddHandler f._worker10.RunWorkerCompleted, gezaehlt
+                             f._mainStatusLabel.Text = ""
+                         End Sub)
+            Klicke(programm, Sub(f)
+                                 For Each schalter As CheckBox In {f.mssql_checkbox, f.mysql_checkbox, f.maxdb_checkbox, f._cloudmeCheckBox, f._tonlineCheckBox, f._stratoCheckBox, f.exchange_checkbox, f.outlook_checkbox, f._ownCheckBox}
+                                     schalter.Checked = False
+                                 Next
+                                 f._various2CheckBox.Checked = True
+                                 f.lvwJobs.Items.Add("Job")
+                                 f._worker10.RunWorkerAsync()
+                                 f.Button15.PerformClick()
+                             End Sub)
+            Assert.True(programm.Verborgen(Function() Programm.Warte(Function() Programm.SchliesseDialoge() IsNot Nothing AndAlso laeufe = 2 AndAlso programm.Auf(Function(f) f._mainStatusLabel.Text) = "Backup beendet. Bereit", 60)))
+        Finally
+            programm.Auf(Sub(f)
+                             RemoveHandler f._worker10.RunWorkerCompleted, gezaehlt
+                             f.lvwJobs.Items.Clear()
+                         End Sub)
+            OrdnerWeg(wolke, quelle)
+        End Try
+    End Sub
+
     ' SmartDrive backup2 (Form1.Backup2Eunde RunBackup18 on _backup2EundeWorker): logs in with the account of
     ' einstellungen and uploads the files of its list, each into its folder. Its closing notice reads columns
     ' the settings table lacks (reported), then it sleeps a minute: the test waits for that report.
