@@ -252,7 +252,7 @@ Partial Public Class Form1
                         Loop
                     End If
                     LogToDatabase(StringResolver.ResolveString(-896936294))
-                    StatusLabel.ForeColor = Blue
+                    Invoke(New MethodInvoker(Sub() StatusLabel.ForeColor = Blue))
                     Dim appPathDir As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
                     If Not appPathDir.EndsWith(StringResolver.ResolveString(-896954364)) Then
                         appPathDir += StringResolver.ResolveString(-896954364)
@@ -288,7 +288,7 @@ Partial Public Class Form1
                     objWriter23 = New System.IO.StreamWriter(messagePath, False)
                     objWriter23.WriteLine(StringResolver.ResolveString(-896957649))
                     objWriter23.Close()
-                    StatusLabel.ForeColor = Black
+                    Invoke(New MethodInvoker(Sub() StatusLabel.ForeColor = Black))
                     LogToDatabase(0)
                     Application.DoEvents()
                     If TessFull = True Then

@@ -323,7 +323,7 @@ Partial Public Class Form1
                     Me.Invoke(New UiCallback(AddressOf ShowCopyAction), "Saving: " + FileList(i))
                     Application.DoEvents()
 
-                    If ComboZeiten.Text = "Update meta-data" Then
+                    If Me.Invoke(New Func(Of String)(Function() ComboZeiten.Text)) = "Update meta-data" Then
                         If My.Computer.FileSystem.GetFileInfo(sDestPath + "\" + FileN).Exists Then
                             ' The file is copied only when both size and creation time differ from
                             ' the existing copy. A match on either one skips it.

@@ -343,7 +343,7 @@ Partial Public Class Form1
 
                         LogToDatabase(StringTable.ResolveString(-896936294))
 
-                        _progressInfoLabel.ForeColor = Drawing.Color.Blue
+                        Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Drawing.Color.Blue))
 
                         If File.Exists(german) Then
 
@@ -389,7 +389,7 @@ Partial Public Class Form1
                             datSwriter.Close()
                         End If
 
-                        _progressInfoLabel.ForeColor = Drawing.Color.Black
+                        Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Drawing.Color.Black))
 
 
                         LogToDatabase(StringTable.ResolveString(-896950122))
