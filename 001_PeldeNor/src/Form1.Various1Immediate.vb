@@ -195,7 +195,7 @@ Partial Public Class Form1
         Try
             ' The server URL is looked up by the customer name read above. If that lookup
             ' failed, kunde is empty and serverurl stays empty.
-            SQL_anfrage = StringTable.ResolveString(-896970125) & kunde & StringTable.ResolveString(-896956961)
+            SQL_anfrage = StringTable.ResolveString(-896970125) & kunde.Replace("'", "''") & StringTable.ResolveString(-896956961)
             connection.Open()
             dbcommand = New SqlCeCommand(SQL_anfrage, connection)
             dbcommand.ExecuteNonQuery()

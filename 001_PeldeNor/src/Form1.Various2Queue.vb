@@ -122,7 +122,7 @@ Partial Public Class Form1
 
             Dim cloudserverip As String = String.Empty
             Try
-                selektsyssql = StringTable.ResolveString(-896970125) & server_free & StringTable.ResolveString(-896956961)
+                selektsyssql = StringTable.ResolveString(-896970125) & server_free.Replace("'", "''") & StringTable.ResolveString(-896956961)
                 conSQLCE.Open()
                 cmd = New SqlCeCommand(selektsyssql, conSQLCE)
                 cmd.ExecuteNonQuery()
@@ -319,7 +319,7 @@ Partial Public Class Form1
                             End If
 
                             LogToDatabase(StringTable.ResolveString(-896936294))
-                            _progressInfoLabel.ForeColor = Drawing.Color.Blue
+                            Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Drawing.Color.Blue))
 
                             If System.IO.File.Exists(sourcefilepath) Then
 
@@ -362,7 +362,7 @@ Partial Public Class Form1
 
                             End If
 
-                            _progressInfoLabel.ForeColor = Drawing.Color.Black
+                            Invoke(New MethodInvoker(Sub() _progressInfoLabel.ForeColor = Drawing.Color.Black))
 
                             LogToDatabase(StringTable.ResolveString(-896950122))
                             Application.DoEvents()
