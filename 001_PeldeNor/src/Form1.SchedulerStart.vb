@@ -659,6 +659,7 @@ Partial Public Class Form1
                         Thread.Sleep(500)
                         txtSystemout.AppendText(StringTable.ResolveString(-896955905))
                     Catch ex As Exception
+                        dbupdate.Close()
                         txtSystemout.AppendText(ex.Message)
                     End Try
                     Application.DoEvents()
