@@ -352,10 +352,10 @@ Partial Public Class Form1
                     End Try
                     System.Windows.Forms.Application.DoEvents()
 
-                    ' Resets the status file to "Feddisch" after the wait. Both the wait condition
-                    ' and this reset use that same literal, so they must be changed together.
+                    ' Empties the status file after the wait, so the next locked file waits for its
+                    ' own copy to report "Feddisch".
                     skript = New StreamWriter(skriptpfad, False)
-                    skript.WriteLine("Feddisch")
+                    skript.WriteLine("")
                     skript.Close()
 
                     'ENDE
