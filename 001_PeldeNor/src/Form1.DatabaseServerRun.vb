@@ -410,9 +410,10 @@ Partial Public Class Form1
             MsgBox(ex.Message)
         End Try
 
-        ' Cancel, quit, settings and this start button are disabled while the run lasts and
-        ' enabled again after the wait loop.
+        ' Cancel, quit, settings and the starts of this run (this button and its tray item) are
+        ' disabled while the run lasts and enabled again after the wait loop.
         Button15.Enabled = False
+        _incrementalBackupMenuItem.Enabled = False
         abbrechen_button.Enabled = False
         beenden_button2.Enabled = False
         einstellungen_button2.Enabled = False
@@ -540,6 +541,7 @@ Partial Public Class Form1
         Loop
         ' Enabled again only after every started job is counted.
         Button15.Enabled = True
+        _incrementalBackupMenuItem.Enabled = True
         abbrechen_button.Enabled = True
         beenden_button2.Enabled = True
         einstellungen_button2.Enabled = True

@@ -459,6 +459,7 @@ Partial Public Class Form1
         ' DoEvents in the waits lets the form handle clicks, so these controls are disabled to
         ' keep them from being used until the run is over.
         BackupStarten.Enabled = False
+        _fullBackupMenuItem.Enabled = False
         BackupBeenden.Enabled = False
         LB_Prozessanzeige.Enabled = False
 
@@ -577,6 +578,7 @@ Partial Public Class Form1
         ' The controls come back only after the wait has ended, that is once every selected job is
         ' counted.
         BackupStarten.Enabled = True
+        _fullBackupMenuItem.Enabled = True
         BackupBeenden.Enabled = True
         LB_Prozessanzeige.Enabled = True
 
