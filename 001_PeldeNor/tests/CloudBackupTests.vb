@@ -367,14 +367,7 @@ Public Class CloudBackupTests
         Dim wolke As String = NeueWolke(), quelle As String = NeueQuelle()
         Try
             WebDavEinstellungen("user", quelle)
-            Klicke(programm, Sub(f)
-                                 For Each schalter As CheckBox In {f.mssql_checkbox, f.mysql_checkbox, f.maxdb_checkbox, f._cloudmeCheckBox, f._tonlineCheckBox, f._stratoCheckBox, f.exchange_checkbox, f.outlook_checkbox, f._ownCheckBox}
-                                     schalter.Checked = False
-                                 Next
-                                 f._various2CheckBox.Checked = True
-                                 f.lvwJobs.Items.Add("Job")
-                                 f.Button15.PerformClick()
-                             End Sub)
+            StarteServerlauf(False)
             ' The window hides while the job runs (see Programm.Verborgen): the click has come first.
             Assert.True(programm.Verborgen(Function() Programm.Warte(Function() Programm.SchliesseDialoge() IsNot Nothing AndAlso programm.Auf(Function(f) f._mainStatusLabel.Text) = "Backup beendet. Bereit", 60)))
             Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, Path.Combine("WebDav_127.0.0.1_dav", "SYLERIX Backup"), "", quelle), "a.txt")))
@@ -393,19 +386,8 @@ Public Class CloudBackupTests
         Dim gezaehlt As System.ComponentModel.RunWorkerCompletedEventHandler = Sub(s, e) laeufe += 1
         Try
             WebDavEinstellungen("user", quelle)
-            programm.Auf(Sub(f)
-                             AddHandler f._worker10.RunWorkerCompleted, gezaehlt
-                             f._mainStatusLabel.Text = ""
-                         End Sub)
-            Klicke(programm, Sub(f)
-                                 For Each schalter As CheckBox In {f.mssql_checkbox, f.mysql_checkbox, f.maxdb_checkbox, f._cloudmeCheckBox, f._tonlineCheckBox, f._stratoCheckBox, f.exchange_checkbox, f.outlook_checkbox, f._ownCheckBox}
-                                     schalter.Checked = False
-                                 Next
-                                 f._various2CheckBox.Checked = True
-                                 f.lvwJobs.Items.Add("Job")
-                                 f._worker10.RunWorkerAsync()
-                                 f.Button15.PerformClick()
-                             End Sub)
+            programm.Auf(Sub(f) AddHandler f._worker10.RunWorkerCompleted, gezaehlt)
+            StarteServerlauf(True)
             Assert.True(programm.Verborgen(Function() Programm.Warte(Function() Programm.SchliesseDialoge() IsNot Nothing AndAlso laeufe = 2 AndAlso programm.Auf(Function(f) f._mainStatusLabel.Text) = "Backup beendet. Bereit", 60)))
         Finally
             programm.Auf(Sub(f)
@@ -441,6 +423,21 @@ Public Class CloudBackupTests
             programm.Auf(Sub(f) f._backup2EundeListBox.Items.Clear())
             OrdnerWeg(wolke, quelle)
         End Try
+    End Sub
+
+    ' Clicks the database-server run's start with only various2 ticked and a job listed; with
+    ' beschaeftigt, _worker10 is started just before, so it is still busy at the click.
+    Private Sub StarteServerlauf(beschaeftigt As Boolean)
+        programm.Auf(Sub(f) f._mainStatusLabel.Text = "")
+        Klicke(programm, Sub(f)
+                             For Each schalter As CheckBox In {f.mssql_checkbox, f.mysql_checkbox, f.maxdb_checkbox, f._cloudmeCheckBox, f._tonlineCheckBox, f._stratoCheckBox, f.exchange_checkbox, f.outlook_checkbox, f._ownCheckBox}
+                                 schalter.Checked = False
+                             Next
+                             f._various2CheckBox.Checked = True
+                             f.lvwJobs.Items.Add("Job")
+                             If beschaeftigt Then f._worker10.RunWorkerAsync()
+                             f.Button15.PerformClick()
+                         End Sub)
     End Sub
 
     Private Shared Sub WebDavEinstellungen(benutzer As String, quelle As String)
