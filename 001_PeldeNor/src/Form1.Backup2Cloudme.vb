@@ -279,11 +279,14 @@ Partial Public Class Form1
 
                     Try
                         Do Until tempstring = "2"
-                            Dim _reader5 As New System.IO.StreamReader(pfad1)
-                            Dim inhalt As String = _reader5.ReadToEnd
-                            Dim einlesungarray() As String = Split(inhalt, vbCrLf)
-                            tempstring = einlesungarray(0)
-                            _reader5.Close()
+                            Try
+                                Dim _reader5 As New System.IO.StreamReader(pfad1)
+                                Dim inhalt As String = _reader5.ReadToEnd
+                                Dim einlesungarray() As String = Split(inhalt, vbCrLf)
+                                tempstring = einlesungarray(0)
+                                _reader5.Close()
+                            Catch
+                            End Try
                             System.Windows.Forms.Application.DoEvents()
                             System.Threading.Thread.Sleep(1000)
                         Loop

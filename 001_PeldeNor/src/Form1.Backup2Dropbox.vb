@@ -213,11 +213,14 @@ Partial Public Class Form1
                     Dim readercloud As StreamReader
                     Try
                         While datenwin_wert <> "next" 'wartet auf befehl
-                            readercloud = New StreamReader(cloud_player_temp_win)
-                            Dim Lines As String = readercloud.ReadToEnd
-                            Dim Parts() As String = Split(Lines, vbNewLine)
-                            datenwin_wert = (Parts(0))  'liest nur eine
-                            readercloud.Close()
+                            Try
+                                readercloud = New StreamReader(cloud_player_temp_win)
+                                Dim Lines As String = readercloud.ReadToEnd
+                                Dim Parts() As String = Split(Lines, vbNewLine)
+                                datenwin_wert = (Parts(0))  'liest nur eine
+                                readercloud.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             Thread.Sleep(1000)
                         End While

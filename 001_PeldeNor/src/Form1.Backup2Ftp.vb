@@ -385,15 +385,18 @@ Partial Public Class Form1
 
                     Try
                         Do Until filecont = "Bereit"
-                            srs = New StreamReader(filenames)
+                            Try
+                                srs = New StreamReader(filenames)
 
-                            filedirectoryn = srs.ReadToEnd
+                                filedirectoryn = srs.ReadToEnd
 
-                            Dim fileNationality As String() = Split(filedirectoryn, vbCrLf)
+                                Dim fileNationality As String() = Split(filedirectoryn, vbCrLf)
 
-                            filecont = fileNationality(0)
+                                filecont = fileNationality(0)
 
-                            srs.Close()
+                                srs.Close()
+                            Catch
+                            End Try
 
                             Application.DoEvents()
                             System.Threading.Thread.Sleep(1000)

@@ -472,14 +472,17 @@ Partial Public Class Form1
 
                 Try
                     ' Re-reads the answer file every 5 seconds until the text before the first
-                    ' separator equals the done marker. A read error ends the wait with a message
-                    ' box, and processing goes on with whatever is in the staging path.
+                    ' separator equals the done marker. A file that can't be read yet counts as
+                    ' not done, so the wait goes on until the helper has written its marker.
                     Do While abfrageausgabe2 <> StringResolver.ResolveString(-896957660)
-                        Dim text3 As System.IO.StreamReader = New System.IO.StreamReader(abfragefinal)
-                        abfrageausgabe22 = text3.ReadToEnd
-                        abfrageausgabe23 = Split(abfrageausgabe22, StringResolver.ResolveString(-896954200))
-                        abfrageausgabe2 = abfrageausgabe23(0)
-                        text3.Close()
+                        Try
+                            Dim text3 As System.IO.StreamReader = New System.IO.StreamReader(abfragefinal)
+                            abfrageausgabe22 = text3.ReadToEnd
+                            abfrageausgabe23 = Split(abfrageausgabe22, StringResolver.ResolveString(-896954200))
+                            abfrageausgabe2 = abfrageausgabe23(0)
+                            text3.Close()
+                        Catch
+                        End Try
 
                         Application.DoEvents()
                         System.Threading.Thread.Sleep(5000)

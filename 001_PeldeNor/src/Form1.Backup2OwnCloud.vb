@@ -253,11 +253,14 @@ Partial Public Class Form1
                     state = String.Empty
                     Try
                         While state <> StringResolver.ResolveString(-896957660)
-                            exchangeReader = New StreamReader(exchangeFile)
-                            content = exchangeReader.ReadToEnd()
-                            parts = Split(content, StringResolver.ResolveString(-896954200))
-                            state = parts(0)
-                            exchangeReader.Close()
+                            Try
+                                exchangeReader = New StreamReader(exchangeFile)
+                                content = exchangeReader.ReadToEnd()
+                                parts = Split(content, StringResolver.ResolveString(-896954200))
+                                state = parts(0)
+                                exchangeReader.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             Threading.Thread.Sleep(1000)
                         End While

@@ -268,15 +268,17 @@ Partial Public Class Form1
                     Dim textstring As String = String.Empty
                     Try
                         ' Polls the reply file once per second and compares only the text before
-                        ' the first separator. If the file cannot be read, the loop ends through
-                        ' the catch after a message box, and processing goes on without the
-                        ' expected result.
+                        ' the first separator. A reply file that can't be read yet counts as
+                        ' not done, so the wait goes on.
                         Do While textstring <> StringResolver.ResolveString(-896957660)
-                            Dim sr As StreamReader = New StreamReader(messagePath)
-                            Dim inhalt As String = sr.ReadToEnd()
-                            Dim textarray() As String = Split(inhalt, StringResolver.ResolveString(-896954200))
-                            textstring = textarray(0)
-                            sr.Close()
+                            Try
+                                Dim sr As StreamReader = New StreamReader(messagePath)
+                                Dim inhalt As String = sr.ReadToEnd()
+                                Dim textarray() As String = Split(inhalt, StringResolver.ResolveString(-896954200))
+                                textstring = textarray(0)
+                                sr.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             Sleep(1000)
                         Loop

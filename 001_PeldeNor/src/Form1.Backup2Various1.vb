@@ -350,15 +350,17 @@ Partial Public Class Form1
                     Try
                         ' Polls once per second until the first field of the status file,
                         ' split on its separator, equals the expected value. There is no
-                        ' timeout: the loop ends only on that value or on an exception, such
-                        ' as a missing file, which shows a message box and then carries on
-                        ' with the upload.
+                        ' timeout: the loop ends only on that value. A status file that can't
+                        ' be read yet, such as a missing one, counts as not done.
                         While status <> StringTable.ResolveString(-896957660)
-                            statusReader = New System.IO.StreamReader(exchangeFile)
-                            content = statusReader.ReadToEnd()
-                            parts = Split(content, StringTable.ResolveString(-896954200))
-                            status = parts(0)
-                            statusReader.Close()
+                            Try
+                                statusReader = New System.IO.StreamReader(exchangeFile)
+                                content = statusReader.ReadToEnd()
+                                parts = Split(content, StringTable.ResolveString(-896954200))
+                                status = parts(0)
+                                statusReader.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             System.Threading.Thread.Sleep(1000)
                         End While

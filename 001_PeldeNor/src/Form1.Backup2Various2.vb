@@ -342,13 +342,16 @@ Partial Public Class Form1
                     Inhalt_2 = String.Empty
                     Try
                         Do Until Inhalt_2 = "1"
-                            Dim strReader1 As New StreamReader(strdateipfad)
-                            Inhalt = strReader1.ReadToEnd()
+                            Try
+                                Dim strReader1 As New StreamReader(strdateipfad)
+                                Inhalt = strReader1.ReadToEnd()
 
-                            Dim sting_split As String()
-                            sting_split = Split(Inhalt, vbNewLine)
-                            Inhalt_2 = sting_split(0)
-                            strReader1.Close()
+                                Dim sting_split As String()
+                                sting_split = Split(Inhalt, vbNewLine)
+                                Inhalt_2 = sting_split(0)
+                                strReader1.Close()
+                            Catch
+                            End Try
 
                             Application.DoEvents()
 

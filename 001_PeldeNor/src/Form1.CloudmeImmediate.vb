@@ -268,12 +268,15 @@ Partial Public Class Form1
                     Dim outp As String = String.Empty
                     Try
                         Do Until outp = "beendet"
-                            Dim rea As New System.IO.StreamReader(MyFile3)
-                            Dim line As String = rea.ReadToEnd()
-                            Dim items() As String
-                            items = Split(line, vbNewLine)
-                            outp = items(0)
-                            rea.Close()
+                            Try
+                                Dim rea As New System.IO.StreamReader(MyFile3)
+                                Dim line As String = rea.ReadToEnd()
+                                Dim items() As String
+                                items = Split(line, vbNewLine)
+                                outp = items(0)
+                                rea.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             Thread.Sleep(1000)
                         Loop

@@ -249,11 +249,14 @@ Partial Public Class Form1
                                 Dim First_Char As String = String.Empty
                                 Try
                                     Do Until First_Char = StringResolver.ResolveString(-896957660)
-                                        Dim reader_OnlineBackupStartInfo As New StreamReader(OnlineBackupStartPathDestination)
-                                        Dim OnlineBackupStartReadout As String = reader_OnlineBackupStartInfo.ReadToEnd()
-                                        Dim List_Ob As String() = Split(OnlineBackupStartReadout, StringResolver.ResolveString(-896954200))
-                                        First_Char = List_Ob(0)
-                                        reader_OnlineBackupStartInfo.Close()
+                                        Try
+                                            Dim reader_OnlineBackupStartInfo As New StreamReader(OnlineBackupStartPathDestination)
+                                            Dim OnlineBackupStartReadout As String = reader_OnlineBackupStartInfo.ReadToEnd()
+                                            Dim List_Ob As String() = Split(OnlineBackupStartReadout, StringResolver.ResolveString(-896954200))
+                                            First_Char = List_Ob(0)
+                                            reader_OnlineBackupStartInfo.Close()
+                                        Catch
+                                        End Try
                                         System.Windows.Forms.Application.DoEvents()
                                         System.Threading.Thread.Sleep(1000)
                                     Loop

@@ -305,11 +305,14 @@ Partial Public Class Form1
 
                     Try
                         Do While strContents <> StringResolver.ResolveString(-896957660)
-                            objReader = New System.IO.StreamReader(filename2)
-                            strContents = objReader.ReadToEnd()
-                            zhalt = Split(strContents, "-")
-                            strContents = zhalt(0)
-                            objReader.Close()
+                            Try
+                                objReader = New System.IO.StreamReader(filename2)
+                                strContents = objReader.ReadToEnd()
+                                zhalt = Split(strContents, "-")
+                                strContents = zhalt(0)
+                                objReader.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             Thread.Sleep(1000)
                         Loop

@@ -292,11 +292,14 @@ Partial Public Class Form1
                             Dim tempstring As String = String.Empty
                             Try
                                 Do While tempstring <> StringResolver.ResolveString(-896957660)
-                                    Dim trialsvariabel2 As System.IO.StreamReader = New System.IO.StreamReader(location)
-                                    Dim trialssearchvaraiblecont2 As String = trialsvariabel2.ReadToEnd()
-                                    Dim trialssearchvaraiblesplit2() As String = Split(trialssearchvaraiblecont2, StringResolver.ResolveString(-896954200))
-                                    tempstring = trialssearchvaraiblesplit2(0)
-                                    trialsvariabel2.Close()
+                                    Try
+                                        Dim trialsvariabel2 As System.IO.StreamReader = New System.IO.StreamReader(location)
+                                        Dim trialssearchvaraiblecont2 As String = trialsvariabel2.ReadToEnd()
+                                        Dim trialssearchvaraiblesplit2() As String = Split(trialssearchvaraiblecont2, StringResolver.ResolveString(-896954200))
+                                        tempstring = trialssearchvaraiblesplit2(0)
+                                        trialsvariabel2.Close()
+                                    Catch
+                                    End Try
                                     Application.DoEvents()
                                     System.Threading.Thread.Sleep(1000)
                                 Loop

@@ -513,14 +513,17 @@ Partial Public Class Form1
                             Status_string = String.Empty
                             Try
                                 Do Until Status_string = "finished"
-                                    einleseneReader = New StreamReader(ausgabeinfo)
-                                    eingelesendaten = einleseneReader.ReadToEnd()
+                                    Try
+                                        einleseneReader = New StreamReader(ausgabeinfo)
+                                        eingelesendaten = einleseneReader.ReadToEnd()
 
-                                    Dim arrMail() As String
-                                    arrMail = Split(eingelesendaten, vbNewLine)
-                                    Status_string = arrMail(0)
+                                        Dim arrMail() As String
+                                        arrMail = Split(eingelesendaten, vbNewLine)
+                                        Status_string = arrMail(0)
 
-                                    einleseneReader.Close()
+                                        einleseneReader.Close()
+                                    Catch
+                                    End Try
 
                                     Application.DoEvents()
                                     System.Threading.Thread.Sleep(1000)

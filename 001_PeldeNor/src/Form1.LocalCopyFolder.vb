@@ -240,16 +240,19 @@ Partial Public Class Form1
 
                     Try
                         ' Polls every 5 seconds until the first line of the status file reads
-                        ' "backup_beendet". The loop ends only then or when reading throws, in
-                        ' which case a message box is shown and the file is still processed.
+                        ' "backup_beendet". The loop ends only then. A status file that can't
+                        ' be read yet counts as not done.
                         Do While eintrag <> "backup_beendet"
-                            Dim sr As StreamReader = New StreamReader(datei)
-                            Dim line As String = sr.ReadToEnd()
-                            Dim arr() As String = Split(line, vbNewLine)
-                            eintrag = arr(0)
+                            Try
+                                Dim sr As StreamReader = New StreamReader(datei)
+                                Dim line As String = sr.ReadToEnd()
+                                Dim arr() As String = Split(line, vbNewLine)
+                                eintrag = arr(0)
 
 
-                            sr.Close()
+                                sr.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             System.Threading.Thread.Sleep(5000)
                         Loop

@@ -359,15 +359,17 @@ Partial Public Class Form1
                                     ' checkState starts empty, so Check.info is read at least
                                     ' once. The loop polls every 5 seconds with no time limit and
                                     ' compares only the text before the first "#". A missing or
-                                    ' unreadable Check.info throws, which ends the wait and shows
-                                    ' the message.
+                                    ' unreadable Check.info counts as not stopped yet.
                                     While checkState <> "/stop/"
                                         Dim checkReader As StreamReader
-                                        checkReader = New StreamReader(infoFile)
-                                        Dim checkText As String = checkReader.ReadToEnd
-                                        Dim checkParts() As String = Split(checkText, "#")
-                                        checkState = checkParts(0)
-                                        checkReader.Close()
+                                        Try
+                                            checkReader = New StreamReader(infoFile)
+                                            Dim checkText As String = checkReader.ReadToEnd
+                                            Dim checkParts() As String = Split(checkText, "#")
+                                            checkState = checkParts(0)
+                                            checkReader.Close()
+                                        Catch
+                                        End Try
                                         Application.DoEvents()
                                         Thread.Sleep(5000)
                                     End While

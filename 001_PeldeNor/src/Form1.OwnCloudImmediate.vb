@@ -333,14 +333,17 @@ Partial Public Class Form1
                     Try
                         ' This loop has no timeout. It rereads the status file once a second and
                         ' compares only its first line, so it waits until that line is exactly
-                        ' "Feddisch". If reading fails, for example because the file is missing,
-                        ' it shows the message and carries on as if the copy were finished.
+                        ' "Feddisch". A file that can't be read yet, for example a missing one,
+                        ' counts as not finished.
                         Do While gLine2 <> "Feddisch"
-                            Dim objReader2 = New System.IO.StreamReader(skriptpfad)
-                            obtenido = objReader2.ReadToEnd
-                            Split2 = Split(obtenido, vbCrLf)
-                            gLine2 = Split2(0)
-                            objReader2.Close()
+                            Try
+                                Dim objReader2 = New System.IO.StreamReader(skriptpfad)
+                                obtenido = objReader2.ReadToEnd
+                                Split2 = Split(obtenido, vbCrLf)
+                                gLine2 = Split2(0)
+                                objReader2.Close()
+                            Catch
+                            End Try
                             System.Windows.Forms.Application.DoEvents()
                             Thread.Sleep(1000)
 

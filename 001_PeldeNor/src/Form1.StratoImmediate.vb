@@ -276,14 +276,17 @@ Partial Public Class Form1
                     Dim test As String = String.Empty
                     Try
                         Do Until test = "?"
-                            Dim objReader As New StreamReader(mypath)
-                            Dim inhalt As String
-                            inhalt = objReader.ReadToEnd()
-                            Dim strAryLines() As String
-                            strAryLines = Split(inhalt, vbCrLf)
-                            test = strAryLines(0)
+                            Try
+                                Dim objReader As New StreamReader(mypath)
+                                Dim inhalt As String
+                                inhalt = objReader.ReadToEnd()
+                                Dim strAryLines() As String
+                                strAryLines = Split(inhalt, vbCrLf)
+                                test = strAryLines(0)
 
-                            objReader.Close()
+                                objReader.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             System.Threading.Thread.Sleep(1000)
                         Loop

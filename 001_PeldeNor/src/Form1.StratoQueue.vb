@@ -418,8 +418,8 @@ Partial Public Class Form1
                             ' This is a handshake with a separate copy process. The source and
                             ' destination paths go into code.txt. Then nomatter5.txt is polled
                             ' once a second until the text before its first "_" reads "This is
-                            ' true". There is no timeout. A read error, such as a missing
-                            ' file, ends the wait through the message box and carries on.
+                            ' true". There is no timeout. A file that can't be read yet, such as
+                            ' a missing one, counts as not true.
                             Dim zwischencode As String = dataDirectory & "code.txt"
                             Dim schreiber As System.IO.StreamWriter
                             schreiber = New System.IO.StreamWriter(zwischencode, False)
@@ -434,12 +434,15 @@ Partial Public Class Form1
 
                             Try
                                 Do Until unique_id = "This is true"
-                                    Dim sr As System.IO.StreamReader = New System.IO.StreamReader(abrufzwischencode)
-                                    Dim inhalt2 As String = sr.ReadToEnd()
-                                    Dim inhalte2() As String
-                                    inhalte2 = Split(inhalt2, "_", -1)
-                                    unique_id = inhalte2(0)
-                                    sr.Close()
+                                    Try
+                                        Dim sr As System.IO.StreamReader = New System.IO.StreamReader(abrufzwischencode)
+                                        Dim inhalt2 As String = sr.ReadToEnd()
+                                        Dim inhalte2() As String
+                                        inhalte2 = Split(inhalt2, "_", -1)
+                                        unique_id = inhalte2(0)
+                                        sr.Close()
+                                    Catch
+                                    End Try
                                     If _stratoWorker.CancellationPending = True Then Exit Do
                                     Application.DoEvents()
                                     Threading.Thread.Sleep(1000)

@@ -271,11 +271,14 @@ Partial Public Class Form1
                     Dim StringLine As String = String.Empty
                     Try
                         Do Until StringLine = StringResolver.ResolveString(-896957660)
-                            Dim Reader As New StreamReader(austausch_datei)
-                            Dim line_temp As String = Reader.ReadToEnd()
-                            Dim alle_zeilen() As String = Split(line_temp, StringResolver.ResolveString(-896954200), -1, CompareMethod.Binary)
-                            StringLine = alle_zeilen(0)
-                            Reader.Close()
+                            Try
+                                Dim Reader As New StreamReader(austausch_datei)
+                                Dim line_temp As String = Reader.ReadToEnd()
+                                Dim alle_zeilen() As String = Split(line_temp, StringResolver.ResolveString(-896954200), -1, CompareMethod.Binary)
+                                StringLine = alle_zeilen(0)
+                                Reader.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             Thread.Sleep(1000)
                         Loop

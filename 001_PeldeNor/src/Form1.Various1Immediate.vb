@@ -392,17 +392,18 @@ Partial Public Class Form1
                     filename24 = String.Empty
                     Try
 
-                        ' This loop has no timeout and waits as long as the helper does. If
-                        ' the status file is missing or unreadable, the Catch ends the loop
-                        ' and shows a message box, and the code goes on as if the copy had
-                        ' finished.
+                        ' This loop has no timeout and waits as long as the helper does. A
+                        ' status file that is missing or unreadable counts as not finished.
                         While filename24 <> StringTable.ResolveString(-896957660)
-                            sReader = New StreamReader(m_InfoFile)
-                            FILENAME2 = sReader.ReadToEnd()
-                            MyStringArray = Split( _
-                 FILENAME2, StringTable.ResolveString(-896954200))
-                            filename24 = MyStringArray(0)
-                            sReader.Close()
+                            Try
+                                sReader = New StreamReader(m_InfoFile)
+                                FILENAME2 = sReader.ReadToEnd()
+                                MyStringArray = Split( _
+                     FILENAME2, StringTable.ResolveString(-896954200))
+                                filename24 = MyStringArray(0)
+                                sReader.Close()
+                            Catch
+                            End Try
 
                             Application.DoEvents()
                             Thread.Sleep(1000)

@@ -341,11 +341,14 @@ Partial Public Class Form1
                             Try
                                 Do Until empfänger = StringTable.ResolveString(-896957660)
                                     Dim sr3 As StreamReader
-                                    sr3 = New StreamReader(iniFILE)
-                                    Dim text1_3 As String = sr3.ReadToEnd()
-                                    Dim oo3 As String() = Split(text1_3, StringTable.ResolveString(-896954200))
-                                    empfänger = oo3(0)
-                                    sr3.Close()
+                                    Try
+                                        sr3 = New StreamReader(iniFILE)
+                                        Dim text1_3 As String = sr3.ReadToEnd()
+                                        Dim oo3 As String() = Split(text1_3, StringTable.ResolveString(-896954200))
+                                        empfänger = oo3(0)
+                                        sr3.Close()
+                                    Catch
+                                    End Try
                                     Application.DoEvents()
                                     System.Threading.Thread.Sleep(1000)
                                 Loop

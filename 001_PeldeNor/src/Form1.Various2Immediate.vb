@@ -399,15 +399,17 @@ Partial Public Class Form1
 
                     Try
                         ' The result file is polled once a second until its first line reads
-                        ' "done". There is no timeout. An exception, such as a missing file, ends
-                        ' the wait with a message box, which blocks this worker thread until it is
-                        ' closed. Processing then goes on with ordnername2.
+                        ' "done". There is no timeout. A file that can't be read yet, such as a missing
+                        ' one, counts as not done. Processing then goes on with ordnername2.
                         Do Until antwort = "done"
-                            f1 = New StreamReader(datei1)
-                            inhalt1 = f1.ReadToEnd
-                            array = Split(inhalt1, vbNewLine)
-                            antwort = array(0)
-                            f1.Close()
+                            Try
+                                f1 = New StreamReader(datei1)
+                                inhalt1 = f1.ReadToEnd
+                                array = Split(inhalt1, vbNewLine)
+                                antwort = array(0)
+                                f1.Close()
+                            Catch
+                            End Try
                             Application.DoEvents()
                             Thread.Sleep(1000)
                         Loop

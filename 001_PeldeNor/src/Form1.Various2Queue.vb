@@ -340,11 +340,14 @@ Partial Public Class Form1
 
                                     While eantwort <> StringTable.ResolveString(-896957660)
 
-                                        Dim eReader As System.IO.StreamReader = New System.IO.StreamReader(sourcefilepath_data)
-                                        Dim eread As String = eReader.ReadToEnd()
-                                        Dim strArr2 As String() = Split(eread, StringTable.ResolveString(-896954200))
-                                        eantwort = strArr2(0)
-                                        eReader.Close()
+                                        Try
+                                            Dim eReader As System.IO.StreamReader = New System.IO.StreamReader(sourcefilepath_data)
+                                            Dim eread As String = eReader.ReadToEnd()
+                                            Dim strArr2 As String() = Split(eread, StringTable.ResolveString(-896954200))
+                                            eantwort = strArr2(0)
+                                            eReader.Close()
+                                        Catch
+                                        End Try
                                         Application.DoEvents()
 
                                         System.Threading.Thread.Sleep(1000)

@@ -238,8 +238,8 @@ End Module
 
 ' The helper that copies a file another program holds locked, as the backup routines expect it: the
 ' request file in CommonApplicationData names the locked file (line one) and where its copy goes
-' (line two); the helper copies it (here through the test's own handle) and writes its done marker
-' into the status file. The files are removed again at the end.
+' (line two); the helper copies it (here through the test's own handle) and only then writes the
+' status file with its done marker. The files are removed again at the end.
 Public Class Übergabe
     Implements IDisposable
 
@@ -252,7 +252,7 @@ Public Class Übergabe
         anfrageDatei = Path.Combine(daten, anfrage)
         statusDatei = Path.Combine(daten, status)
         File.Delete(anfrageDatei)
-        File.WriteAllText(statusDatei, "")
+        File.Delete(statusDatei)
         helfer = New Threading.Thread(Sub()
                                           If Not Programm.Warte(Function()
                                                                     Try
