@@ -4,7 +4,7 @@
 -- Main window: Load, closing, options, scheduler
 CREATE TABLE Konfig2 (Backup nvarchar(10), Comp nvarchar(10), Enc nvarchar(10), Transfer nvarchar(10), CloudT nvarchar(10));
 CREATE TABLE Log (Zeit datetime, Eintrag nvarchar(4000));
-CREATE TABLE SETTINGS (KEY_VAR nvarchar(4000), STRING_VAR nvarchar(4000), BOOL_VAR bit, LONG_VAR bigint, TEXT_VAR ntext, SECSTRING_VAR nvarchar(4000), encull7z bit, ftppw nvarchar(4000), provebackupmitOutlookSync bit);
+CREATE TABLE SETTINGS (KEY_VAR nvarchar(4000), STRING_VAR nvarchar(4000), BOOL_VAR bit, LONG_VAR bigint, TEXT_VAR ntext, SECSTRING_VAR nvarchar(4000), encull7z bit, ftppw nvarchar(4000), provebackupmitOutlookSync bit, ID int, sql_zeit bit, sql_nummerierung nvarchar(4000), sql_subverzeichnisse bit, sql_verschlüsseln bit, sql_ausschließen bit, sql_compression bit, sql_kompremieren bit);
 CREATE TABLE Pfade (aktivieren bit);
 CREATE TABLE Mssql (Host nvarchar(4000), Backupordner nvarchar(4000), Loginname nvarchar(4000));
 CREATE TABLE Mysql (Port nvarchar(4000));

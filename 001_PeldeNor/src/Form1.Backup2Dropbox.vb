@@ -70,7 +70,11 @@ Partial Public Class Form1
             reader.Close()
             conn.Close()
         Catch ex As Exception
-
+            ' Settings that can't be read stop the job, rather than uploading without the
+            ' encryption and compression they may ask for.
+            conn.Close()
+            Invoke(New UiCallback(AddressOf ShowStatus), ex.Message)
+            Exit Sub
         End Try
         zeit_datum = Now
         zeit_datum = zeit_datum.Replace(":"c, "."c)

@@ -111,6 +111,11 @@ Partial Public Class Form1
             reader.Close()
             settingsConnection.Close()
         Catch ex As Exception
+            ' Settings that can't be read stop the job before it uploads anything.
+            settingsConnection.Close()
+            Me.Invoke(New UiCallback(AddressOf AddLogEntry), ex.Message)
+            Me.Invoke(New UiCallback(AddressOf SetStatus), StringResolver.ResolveString(-896950122))
+            Exit Sub
         End Try
         serverAddress = String.Empty
         Try

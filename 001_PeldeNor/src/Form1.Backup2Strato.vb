@@ -63,9 +63,9 @@ Partial Public Class Form1
         Application.DoEvents()
         Dim TessFull As Boolean
         TessFull = False
-        ' If any settings read fails, the exception is swallowed and every flag stays False, so
-        ' files are uploaded without zipping or encryption. If several rows are read, the last
-        ' row's values win. A NULL column keeps the earlier value.
+        ' If the settings read fails, the job stops before it uploads anything, as at a failed
+        ' login. If several rows are read, the last row's values win. A NULL column keeps the
+        ' earlier value.
         Try
             sqlquery2 = StringResolver.ResolveString(-896957758)
             verbindung.Open()
@@ -98,6 +98,10 @@ Partial Public Class Form1
             reader2.Close()
             verbindung.Close()
         Catch ex As Exception
+            verbindung.Close()
+            Me.Invoke(New UiCallback(AddressOf AddLogLine), New Object() {ex.Message})
+            Me.Invoke(New UiCallback(AddressOf SetStatusText), New Object() {StringResolver.ResolveString(-896950122)})
+            Exit Sub
         End Try
 
         Try

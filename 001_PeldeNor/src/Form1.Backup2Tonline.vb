@@ -72,8 +72,8 @@ Partial Public Class Form1
         'lese allgemeine Einstellungen:
 
         Dim istzip As Boolean = False
-        ' If reading settings fails, the error is swallowed and the run continues without zip or
-        ' encryption.
+        ' If reading settings fails, the job stops before it uploads anything, rather than running
+        ' without zip or encryption.
         Try
             Befehl = StringTable.ResolveString(-896957758)
             c2.Open()
@@ -108,6 +108,11 @@ Partial Public Class Form1
             reader.Close()
             c2.Close()
         Catch ex As Exception
+            ' Settings that can't be read stop the job before it uploads anything.
+            c2.Close()
+            Me.Invoke(New UiCallback(AddressOf AppendLogLine), New Object() {ex.Message})
+            Me.Invoke(New UiCallback(AddressOf SetTonlineScheduleStatus), New Object() {StringTable.ResolveString(-896950122)})
+            Exit Sub
         End Try
 
         Try

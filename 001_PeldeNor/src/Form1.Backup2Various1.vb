@@ -77,8 +77,8 @@ Partial Public Class Form1
 
         zipFiles = False
 
-        ' Any failure here, such as a missing database, is swallowed and leaves the defaults:
-        ' no zip and no encryption.
+        ' Any failure here, such as a missing database, stops the job rather than leaving the
+        ' defaults: no zip and no encryption.
         Try
             'Globale Einstellungen
             query = StringTable.ResolveString(-896957758)
@@ -115,7 +115,11 @@ Partial Public Class Form1
             reader.Close()
             settingsConnection.Close()
         Catch ex As Exception
-
+            ' Settings that can't be read stop the job before it uploads anything.
+            settingsConnection.Close()
+            Invoke(New UiCallback(AddressOf AppendLogLine), ex.Message)
+            Invoke(New UiCallback(AddressOf SetScheduleStatus), "A20")
+            Exit Sub
         End Try
 
         jobName = String.Empty

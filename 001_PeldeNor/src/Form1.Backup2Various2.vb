@@ -90,7 +90,11 @@ Partial Public Class Form1
             verbindung.Close()
 
         Catch ex As Exception
-
+            ' Settings that can't be read stop the job before it uploads anything.
+            verbindung.Close()
+            Me.Invoke(New UiCallback(AddressOf file_anhaengen), ex.Message)
+            Me.Invoke(New UiCallback(AddressOf status_anzeigen), StringTable.ResolveString(-896950122))
+            Exit Sub
         End Try
 
         Dim aktives_profil_nummer As String = String.Empty

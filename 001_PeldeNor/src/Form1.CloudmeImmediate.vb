@@ -94,7 +94,15 @@ Partial Public Class Form1
             dr.Close()
             conn.Close()
         Catch ex As Exception
-
+            ' Without its plan the job can't tell whether to encrypt, so it stops as at a failed login.
+            conn.Close()
+            Me.Invoke(New UiCallback(AddressOf Me.AddLogMessage), New Object() {ex.Message})
+            Me.Invoke(New UiCallback(AddressOf Me.SetProgressValue), New Object() {"0"})
+            Me.Invoke(New UiCallback(AddressOf Me.SetCurrentItem), New Object() {"Kein Plan"})
+            Me.Invoke(New UiCallback(AddressOf Me.SetActiveUser), New Object() {"Kein"})
+            Me.Invoke(New UiCallback(AddressOf Me.SetBackupState), New Object() {"0"})
+            BackupCounter = BackupCounter + 1
+            Exit Sub
         End Try
 
         Try

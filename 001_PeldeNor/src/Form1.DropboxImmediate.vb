@@ -56,9 +56,9 @@ Partial Public Class Form1
         Application.DoEvents()
         Dim usezip As Boolean = False
         Dim sql As String
-        ' Errors here are swallowed. The flags then keep their False and empty defaults, so the
-        ' run uploads files without zipping or encryption. If several rows come back, the last
-        ' row's values win.
+        ' An error here stops the run as a cancel does, rather than uploading files without the
+        ' zipping or encryption that may be set. If several rows come back, the last row's values
+        ' win.
         Try
 
             sql = StringResolver.ResolveString(-896955460)
@@ -81,6 +81,17 @@ Partial Public Class Form1
             rd.Close()
             conn.Close()
         Catch ex As Exception
+            ' Without its settings the job can't tell whether to encrypt, so it stops as on cancel.
+            conn.Close()
+            MsgBox(ex.Message)
+            Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringResolver.ResolveString(-896950122))
+            Me.Invoke(New UiCallback(AddressOf SetCurrentFileText), StringResolver.ResolveString(-896949438))
+            Me.Invoke(New UiCallback(AddressOf ResetTotalProgress), StringResolver.ResolveString(-896950122))
+            Me.Invoke(New UiCallback(AddressOf SetStatusText), StringResolver.ResolveString(-896950122))
+            Me.Invoke(New UiCallback(AddressOf ResetFileProgress), StringResolver.ResolveString(-896950122))
+            Me.Invoke(New UiCallback(AddressOf SetStartButtonText), StringResolver.ResolveString(-896957505))
+            BackupCounter += 1
+            Exit Sub
         End Try
         ' Now is converted with the current culture's format. Colons and spaces are replaced so
         ' the text can serve as a folder name; a time part "12:30:05" becomes "12.30.05".

@@ -40,7 +40,7 @@ Partial Public Class Form1
         Try
 
             ' Every row is read and later rows overwrite earlier ones. A DBNull column keeps the
-            ' default, and any error leaves all defaults in place, so the backup then runs
+            ' default. Without the settings file all defaults stay, so the backup then runs
             ' unzipped and unencrypted.
             sql = "Select * from ALLEEINSTELLUNGEN"
 
@@ -86,7 +86,12 @@ Partial Public Class Form1
             verbindung.Close()
 
         Catch ex As Exception
-
+            ' A settings file that can't be read stops this folder, rather than copying it without
+            ' the zip and encryption that the file may ask for.
+            If File.Exists(addatabasepath) Then
+                Me.Invoke(New UiCallback(AddressOf backuplog), "Error reading settings: " + ex.Message)
+                Exit Sub
+            End If
         End Try
 
         If Not IO.Directory.Exists(appPath + "\Verschluesseltebackups\") Then
@@ -328,9 +333,9 @@ Partial Public Class Form1
 
                     If Me.Invoke(New Func(Of String)(Function() ComboZeiten.Text)) = "Update meta-data" Then
                         If My.Computer.FileSystem.GetFileInfo(sDestPath + "\" + FileN).Exists Then
-                            ' The file is copied only when both size and creation time differ from
-                            ' the existing copy. A match on either one skips it.
-                            If Not (My.Computer.FileSystem.GetFileInfo(FileList(i)).Length = My.Computer.FileSystem.GetFileInfo(sDestPath + "\" + FileN).Length) And Not (My.Computer.FileSystem.GetFileInfo(FileList(i)).CreationTimeUtc = My.Computer.FileSystem.GetFileInfo(sDestPath + "\" + FileN).CreationTimeUtc) Then
+                            ' The file is copied when its size or its creation time differs from
+                            ' the existing copy. A match on both skips it.
+                            If Not (My.Computer.FileSystem.GetFileInfo(FileList(i)).Length = My.Computer.FileSystem.GetFileInfo(sDestPath + "\" + FileN).Length) Or Not (My.Computer.FileSystem.GetFileInfo(FileList(i)).CreationTimeUtc = My.Computer.FileSystem.GetFileInfo(sDestPath + "\" + FileN).CreationTimeUtc) Then
                                 Try
 
                                     IO.File.Copy(neuverschluesseldatei, sDestPath + "\" + FileN + verschluesseltendung, True)

@@ -73,7 +73,7 @@ Partial Public Class Form1
 
         'Einstellungen lesen:
         Dim zip1 As Boolean = False
-        ' Any read error is swallowed, so the defaults stay in place: no zip and no encryption.
+        ' A read error stops the job, rather than running it without the zip and encryption that may be set.
         Try
             sql = "SELECT * FROM " & "einstellungen_backup"
             webconn.Open()
@@ -98,7 +98,15 @@ Partial Public Class Form1
             webconn.Close()
 
         Catch ex As Exception
-
+            ' Without its settings the job can't tell whether to encrypt, so it stops as at a failed connection.
+            webconn.Close()
+            Me.Invoke(New UiCallback(AddressOf AddLogEntry), ex.Message)
+            Me.Invoke(New UiCallback(AddressOf SetProgressValue), "")
+            Me.Invoke(New UiCallback(AddressOf ShowCurrentFile), "")
+            Me.Invoke(New UiCallback(AddressOf SetStatusText), "])/,P/aP[.aP,.aP;\8+P;\8-]9?M))&")
+            Me.Invoke(New UiCallback(AddressOf SetBackupRunning), "")
+            BackupCounter += 1
+            Exit Sub
         End Try
 
         '############

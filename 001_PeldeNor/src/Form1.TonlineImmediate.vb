@@ -92,6 +92,15 @@ Partial Public Class Form1
             datareader.Close()
             sqlconn.Close()
         Catch ex As Exception
+            ' Without its settings the job can't tell whether to encrypt, so it stops as at a failed login.
+            sqlconn.Close()
+            Invoke(New UiCallback(AddressOf ShowStatus), ex.Message)
+            Invoke(New UiCallback(AddressOf SelectListEntry), StringResolver.ResolveString(-896950122))
+            Invoke(New UiCallback(AddressOf ShowCurrentItem), StringResolver.ResolveString(-896949438))
+            Invoke(New UiCallback(AddressOf ShowProgressInfo), StringResolver.ResolveString(-896957505))
+            Invoke(New UiCallback(AddressOf SetRunningState), StringResolver.ResolveString(-896950122))
+            BackupCounter = BackupCounter + 1
+            Exit Sub
         End Try
 
         Try

@@ -129,8 +129,8 @@ Partial Public Class Form1
         Application.DoEvents()
 
         backupverschlüsszipped = False
-        ' Each settings query swallows its exceptions. A missing table or column leaves the
-        ' defaults above: no encryption, no zipping and all mode flags False.
+        ' An exception in this first settings query stops the job. The later queries swallow
+        ' theirs: a missing table or column there leaves the defaults above.
         Try
             SQL_anfrage = StringTable.ResolveString(-896955460)
             connection.Open()
@@ -165,6 +165,15 @@ Partial Public Class Form1
             dbreader.Close()
             connection.Close()
         Catch ex As Exception
+            ' Without its settings the job can't tell whether to encrypt, so it stops as at a failed login.
+            connection.Close()
+            Me.Invoke(New UiCallback(AddressOf AddLogEntry), ex.Message)
+            Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringTable.ResolveString(-896950122))
+            Me.Invoke(New UiCallback(AddressOf SetStatusText), StringTable.ResolveString(-896949438))
+            Me.Invoke(New UiCallback(AddressOf SetButtonState), StringTable.ResolveString(-896957505))
+            Me.Invoke(New UiCallback(AddressOf SetBackupRunning), StringTable.ResolveString(-896950122))
+            BackupCounter += 1
+            Exit Sub
         End Try
 
         'Kundennamen herauslesen

@@ -140,6 +140,16 @@ Partial Public Class Form1
             leser.Close()
             datenbank.Close()
         Catch ex As Exception
+            ' Without its options the job can't tell whether to encrypt, so it stops as at an
+            ' unreachable store.
+            datenbank.Close()
+            Me.Invoke(New UiCallback(AddressOf aktuelleszielschreiben2), ex.Message)
+            Me.Invoke(New UiCallback(AddressOf uebertragungabbrechen2), "beendet")
+            Me.Invoke(New UiCallback(AddressOf aktuelledateiausliste2), "")
+            Me.Invoke(New UiCallback(AddressOf color2), "schwarz")
+            Me.Invoke(New UiCallback(AddressOf uebertragungabbrechenvisible2), "beendet")
+            BackupCounter = BackupCounter + 1
+            Exit Sub
         End Try
 
 

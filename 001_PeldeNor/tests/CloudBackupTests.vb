@@ -78,6 +78,16 @@ Public Class CloudBackupTests
             Sql(Datenbank.Datei, "DELETE FROM einstell_login")
             Sql(Datenbank.Datei, "INSERT INTO list_dirz (pfade) VALUES (@p0)", quelle)
             Sql(Datenbank.Datei, "INSERT INTO einstell_login (ID, login_show) VALUES (1, 0)")
+            ' Settings that can't be read (a column is missing) stop the job before it uploads.
+            Sql(Datenbank.Datei, "ALTER TABLE SETTINGS DROP COLUMN ID")
+            Try
+                programm.Auf(Sub(f) f._backup2DropboxWorker.RunWorkerAsync())
+                Assert.True(Programm.Warte(Function() Not programm.Auf(Function(f) f._backup2DropboxWorker.IsBusy), 30))
+            Finally
+                Sql(Datenbank.Datei, "ALTER TABLE SETTINGS ADD COLUMN ID int")
+            End Try
+            Assert.NotEqual("fertig", programm.Auf(Function(f) f._mainStatusLabel.Text))
+            Assert.False(File.Exists(Path.Combine(Ordner(wolke, "DropBox", "", quelle), "a.txt")))
             Dim fehler As Exception = Nothing
             programm.Auf(Sub(f)
                              f._mainStatusLabel.Text = String.Empty
@@ -109,6 +119,16 @@ Public Class CloudBackupTests
             Sql(Datenbank.Datei, "INSERT INTO account (Boxmail, Eunderpwd) VALUES ('user', 'secret')")
             Sql(Datenbank.Datei, "INSERT INTO Letzterziel (Pfad, Verbindung) VALUES (@p0, 0)", quelle)
             programm.Auf(Sub(f) f._cloudmeCheckBox.Checked = True)
+
+            ' A plan that can't be read stops the job before it uploads anything.
+            Sql(Datenbank.Datei, "ALTER TABLE Backupplan RENAME TO Backupplan_weg")
+            Try
+                Assert.Null(programm.Lauf(Function(f) f._worker4).Fehler)
+            Finally
+                Sql(Datenbank.Datei, "ALTER TABLE Backupplan_weg RENAME TO Backupplan")
+            End Try
+            Assert.Contains("Backupplan", Protokoll(programm))
+            Assert.Empty(Directory.GetFileSystemEntries(wolke))
 
             Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker4)
 
@@ -450,7 +470,8 @@ Public Class CloudBackupTests
     End Sub
 
     ' The routines whose database connection string is a hidden text or whose first statement is
-    ' one: each is joined to its worker and stops there, before any cloud access.
+    ' one: each is joined to its worker and stops there, before any cloud access. The two scheduled
+    ' WebDAV backups stop at their hidden settings query, which they report, without an error.
     <Theory>
     <InlineData("_worker3")>
     <InlineData("_cloudmeWorker")>
@@ -463,10 +484,10 @@ Public Class CloudBackupTests
     <InlineData("_various1Worker")>
     <InlineData("_various2Worker")>
     <InlineData("_ownWorker")>
-    <InlineData("_backup2Various1Worker")>
-    <InlineData("_backup2Various2Worker")>
+    <InlineData("_backup2Various1Worker", False)>
+    <InlineData("_backup2Various2Worker", False)>
     <InlineData("_backup2OwnWorker")>
-    Public Sub JobStopsAtItsHiddenDatabaseText(worker As String)
+    Public Sub JobStopsAtItsHiddenDatabaseText(worker As String, Optional mitFehler As Boolean = True)
         Dim wolke As String = NeueWolke()
         Try
             programm.Auf(Sub(f)
@@ -480,7 +501,7 @@ Public Class CloudBackupTests
 
             Dim ende As Programm.Ende = programm.Lauf(Function(f) CType(GetType(Form1).GetProperty(worker, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), BackgroundWorker))
 
-            Assert.IsType(Of ArgumentException)(ende.Fehler)
+            If mitFehler Then Assert.IsType(Of ArgumentException)(ende.Fehler) Else Assert.Null(ende.Fehler)
             Assert.Empty(Directory.GetFileSystemEntries(wolke))
         Finally
             OrdnerWeg(wolke)

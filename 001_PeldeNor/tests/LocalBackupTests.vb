@@ -87,8 +87,31 @@ Public Class LocalBackupTests
                 archiv.Entries.Single().Extract(inhalt)
                 Assert.Equal("Inhalt von a.txt", Text.Encoding.UTF8.GetString(inhalt.ToArray()))
             End Using
+
+            ' A settings file that can't be read saves nothing, rather than the file in the clear.
+            Sql(optionen, "ALTER TABLE ALLEEINSTELLUNGEN RENAME TO ALTE")
+            Directory.Delete(ziel, True)
+            Sichere(ziel, False, eins)
+            Assert.False(File.Exists(Gesichert(eins, "a.txt")))
+            Assert.True(programm.Auf(Function(f) f._localListBox.Items.Cast(Of String)().Any(Function(z) z.StartsWith("Error reading settings: "))))
         Finally
             DateiWeg(optionen)
+        End Try
+    End Sub
+
+    ' With "Update meta-data" a saved file that has changed is saved again, also at the same size.
+    <Fact>
+    Public Sub UpdateRunSavesAChangedFileOfTheSameSize()
+        Dim eins As String = Quelle("eins", "a.txt")
+        programm.Auf(Sub(f) f.ComboZeiten.Text = "Update meta-data")
+        Try
+            Sichere(ziel, False, eins)
+            Threading.Thread.Sleep(1100)
+            File.WriteAllText(Path.Combine(eins, "a.txt"), "Inhalt von A.txt")
+            Sichere(ziel, False, eins)
+            Assert.Equal("Inhalt von A.txt", File.ReadAllText(Gesichert(eins, "a.txt")))
+        Finally
+            programm.Auf(Sub(f) f.ComboZeiten.Text = String.Empty)
         End Try
     End Sub
 
