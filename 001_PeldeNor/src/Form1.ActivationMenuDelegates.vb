@@ -31,7 +31,7 @@ Partial Public Class Form1
             verbindung = New SqlCeConnection("Data Source=" & datenbankpfad & ";")
             Try
                 verbindung.Open()
-                Dim befehl As String = "UPDATE Pfade SET aktivieren=0"
+                Dim befehl As String = "UPDATE Pfade SET aktivieren=1"
                 filten = New SqlCeCommand(befehl, verbindung)
                 filten.ExecuteNonQuery()
                 verbindung.Close()
@@ -54,7 +54,7 @@ Partial Public Class Form1
             verbindung = New SqlCeConnection("Data Source=" & datenbankpfad & ";")
             Try
                 verbindung.Open()
-                Dim befehl As String = "UPDATE Pfade SET aktivieren=1"
+                Dim befehl As String = "UPDATE Pfade SET aktivieren=0"
                 filten = New SqlCeCommand(befehl, verbindung)
                 filten.ExecuteNonQuery()
                 verbindung.Close()

@@ -112,7 +112,7 @@ Public Class MenueTests
                                  End Function))
     End Sub
 
-    ' Activate writes 0, deactivate (activate unchecked) writes 1 into every row of Pfade.
+    ' Activate writes 1, deactivate (activate unchecked) writes 0 into every row of Pfade.
     <Fact>
     Public Sub ActivateItemWritesItsStateIntoPfade()
         Dim stand As Func(Of Long) =
@@ -131,12 +131,12 @@ Public Class MenueTests
                                           f.tsmi_dateien_aktivieren.PerformClick()
                                           Return f.tsmi_dateien_deaktivieren.Checked
                                       End Function))
-            Assert.Equal(0L, stand())
+            Assert.Equal(2L, stand())
             Assert.True(programm.Auf(Function(f)
                                          f.tsmi_dateien_aktivieren.PerformClick()
                                          Return f.tsmi_dateien_deaktivieren.Checked
                                      End Function))
-            Assert.Equal(2L, stand())
+            Assert.Equal(0L, stand())
         Finally
             Using verbindung As New SqlCeConnection("Data Source=" & Datenbank.Datei)
                 verbindung.Open()
