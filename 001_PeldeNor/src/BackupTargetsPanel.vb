@@ -68,15 +68,15 @@ Public Class BackupTargetsPanel
         Dim Host As String = HostTextBox.Text
         Dim User As String = UserNameTextBox.Text
         Dim Pass As String = FtpPasswordTextBox.Text
-        ' CInt throws on empty or non-numeric text and rounds a fractional value. Only the Open
-        ' call below sits inside the Try.
-        Dim Port As Integer = CInt(PortTextBox.Text)
-        Dim ftp As New FtpClient(Host.ToString, Port)
-        ftp.FileTransferType = TransferType.Binary
-        ' Open only connects and logs in and opens no data channel, so the binary type and active
-        ' mode set here are not exercised by this test.
-        ftp.DataTransferMode = TransferMode.Active
         Try
+            ' CInt throws on empty or non-numeric text and rounds a fractional value. Like a
+            ' failed Open, that shows the failure message.
+            Dim Port As Integer = CInt(PortTextBox.Text)
+            Dim ftp As New FtpClient(Host.ToString, Port)
+            ftp.FileTransferType = TransferType.Binary
+            ' Open only connects and logs in and opens no data channel, so the binary type and active
+            ' mode set here are not exercised by this test.
+            ftp.DataTransferMode = TransferMode.Active
             ' A successful login is the only success criterion. Any exception here shows the
             ' failure message and ends the handler.
             ftp.Open(User, Pass)

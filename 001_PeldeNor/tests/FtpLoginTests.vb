@@ -29,6 +29,13 @@ Public Class FtpLoginTests
         Assert.DoesNotContain("failed login", server.Protokoll)
         Klick(Function(f) Login(New Form7().SettingsPanel, "falsch"))
         Assert.Contains("USER 'backup' failed login.", server.Protokoll)
+        ' An empty port is answered by the failure message too, not by an exception.
+        Assert.Equal("", Klick(Function(f)
+                                   Dim panel As BackupTargetsPanel = New Form7().SettingsPanel
+                                   Login(panel, FtpServer.Kennwort)
+                                   panel.PortTextBox.Text = ""
+                                   Return panel.TestFtpButton
+                               End Function))
     End Sub
 
     Private Function Login(panel As SettingsPanel, kennwort As String) As Button
