@@ -17,7 +17,7 @@ Partial Public Class Form1
     Private Sub RunBackup7(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _backup2FtpWorker.DoWork
         Application.DoEvents()
         Me.Invoke(New UiCallback(AddressOf SetWorkerState), New Object() {"BackupBGWorkerBusy"})
-        Me.backupAbbrechBtn.Enabled = True
+        Invoke(New MethodInvoker(Sub() Me.backupAbbrechBtn.Enabled = True))
         Application.DoEvents()
 
 
@@ -267,7 +267,7 @@ Partial Public Class Form1
                     BackupCounter += 1
                     FTPAccess.Close()
                     Me.Invoke(New UiCallback(AddressOf SetWorkerState), "BackupBGWorkerAvailable")
-                    Me.backupAbbrechBtn.Enabled = False
+                    Invoke(New MethodInvoker(Sub() Me.backupAbbrechBtn.Enabled = False))
                     Me.Invoke(New UiCallback(AddressOf UpdateBackupStatus), "backupAvailable")
                     Me.Invoke(New UiCallback(AddressOf SetListState), "checkdBackupsAvailable")
                     If verschluss Then
@@ -446,7 +446,7 @@ Partial Public Class Form1
                         Dim passcl As New FileEncryptor
 
                         If encryptStandard Then
-                            MsgBox("Backupdatei:" & " " & zpaadir & backuparchivfile)
+                            Me.Invoke(New UiCallback(AddressOf AddLogMessage), "Backupdatei:" & " " & zpaadir & backuparchivfile)
 
 
                             passcl.passworderschluesseln(zpaadir, backuparchivfile, FTPpw, FileEncryptor.EncryptionMode.Standard, 4096)
@@ -532,7 +532,9 @@ Partial Public Class Form1
                 Application.DoEvents()
                 If backup2inkrementell Then
                     Try
-                        Res = FTPAccess.GetFileSize(ftpTargetFile)
+                        ' The remote copy has the name and size of what is uploaded: the archive
+                        ' when the file is zipped or encrypted.
+                        Res = FTPAccess.GetFileSize(ftpdir2 & "/" & Path.GetFileName(backuparchivfile))
 
 
                     Catch myerror As Exception
@@ -545,7 +547,7 @@ Partial Public Class Form1
                     End Try
 
                     Application.DoEvents()
-                    fwerte = My.Computer.FileSystem.GetFileInfo(_backup2FtpListBox.Items.Item(t).ToString).Length
+                    fwerte = My.Computer.FileSystem.GetFileInfo(backuparchivfile).Length
                     If fwerte <> Res Then
                         Try
                             FTPAccess.ChangeDirectory("/")
@@ -589,7 +591,7 @@ Partial Public Class Form1
                     If Me._backup2FtpWorker.CancellationPending = True Then
 
                         FTPAccess.Close()
-                        Me.backupAbbrechBtn.Enabled = False
+                        Invoke(New MethodInvoker(Sub() Me.backupAbbrechBtn.Enabled = False))
                         Me.Invoke(New UiCallback(AddressOf UpdateBackupStatus), "backupAvailable")
                         Me.Invoke(New UiCallback(AddressOf SetListState), "checkdBackupsAvailable")
 
@@ -667,7 +669,7 @@ Partial Public Class Form1
 
 
         FTPAccess.Close()
-        Me.backupAbbrechBtn.Enabled = False
+        Invoke(New MethodInvoker(Sub() Me.backupAbbrechBtn.Enabled = False))
         Me.Invoke(New UiCallback(AddressOf UpdateBackupStatus), "backupAvailable")
         Me.Invoke(New UiCallback(AddressOf SetListState), "checkdBackupsAvailable")
         Me.Invoke(New UiCallback(AddressOf SetWorkerState), "BackupBGWorkerAvailable")

@@ -255,6 +255,8 @@ Partial Public Class Form1
                 If Not ziel.EndsWith("/") Then ziel = ziel & "/"
 
             End If
+            ' The uploads' folders below, with or without the timestamp folder, lie in the target path.
+            Jetzt2 = ziel.TrimEnd("/"c) & Jetzt2
 
             Dim ftpClient As New FtpClient(server.ToString(), port)
             ftpClient.FileTransferType = TransferType.Binary
@@ -569,7 +571,7 @@ Partial Public Class Form1
                                 Dim MyCopy As New FileEncryptor
 
                                 If b1 = True Then
-                                    MsgBox("Verschlüsselung: " & pfadzip & zielstr)
+                                    Me.Invoke(New UiCallback(AddressOf AddLogEntry), New Object() {"Verschlüsselung: " & pfadzip & zielstr})
                                     MyCopy.EncryptFile(pfadzip, zielstr, kdatei, FileEncryptor.EncryptionMode.Rijndael, 4096)
                                 End If
                                 If b2 = True Then

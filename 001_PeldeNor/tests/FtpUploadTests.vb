@@ -1,7 +1,7 @@
 ' The FTP upload (Form1.FtpImmediate RunBackup2) on its worker bwFTPBackup, which StartBackup2 starts when the FTP
 ' backup is chosen: the source folders and the server come from Einstellungen_db.sdf, every file goes
-' into the remote folder named after its local folder (without the drive, the first three characters),
-' as it is, zipped or encrypted.
+' into the remote folder named after its local folder (without the drive, the first three characters)
+' in the target path, as it is, zipped or encrypted.
 <Collection("Programm")>
 Public Class FtpUploadTests
     Implements IDisposable
@@ -131,9 +131,10 @@ Public Class FtpUploadTests
         Next
     End Sub
 
-    ' The server's copy of a source file: its local path without the first three characters.
+    ' The server's copy of a source file: its local path without the first three characters, in the
+    ' target path "/backup".
     Private Function Entfernt(name As String) As String
-        Return server.Datei(Path.Combine(quelle, name).Substring(3))
+        Return server.Datei("backup/" & Path.Combine(quelle, name).Substring(3))
     End Function
 
     Private Function Log() As String
