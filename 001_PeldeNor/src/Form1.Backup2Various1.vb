@@ -245,8 +245,8 @@ Partial Public Class Form1
             fileCount = 0
 
             Try
-                ' A failure here only leaves fileCount at 0. The GetFiles call below has no
-                ' handler of its own.
+                ' A failure here only leaves fileCount at 0. The GetFiles call below has a
+                ' handler of its own, so the folder then lists no file.
                 fileCount = fileCount + My.Computer.FileSystem.GetFiles(sourcePath, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*.*").Count
             Catch ex As Exception
 

@@ -424,9 +424,10 @@ Partial Public Class Form1
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-        ' Each block below opens db itself and closes it at its end, so each one relies on the
-        ' block before it having reached its Close.
+        ' Each block below opens db itself and closes it at its end. Each one first closes it in
+        ' case the block before it failed before its Close.
         Try
+            db.Close()
             db.Open()
             Dim dblistdbsql As String = StringTable.ResolveString(-896955882)
             Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -447,6 +448,7 @@ Partial Public Class Form1
             MsgBox(ex.Message)
         End Try
         Try
+            db.Close()
             db.Open()
             Dim dblistdbsql As String = StringTable.ResolveString(-896955864)
             Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -466,6 +468,7 @@ Partial Public Class Form1
             MsgBox(ex.Message)
         End Try
         Try
+            db.Close()
             db.Open()
             Dim dblistdbsql As String = StringTable.ResolveString(-896955802)
             Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -483,6 +486,7 @@ Partial Public Class Form1
             MsgBox(ex.Message)
         End Try
         Try
+            db.Close()
             db.Open()
             Dim dblistdbsql As String = StringTable.ResolveString(-896955460)
             Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
@@ -550,6 +554,7 @@ Partial Public Class Form1
         ' These statements run in order on one connection. Because the catch is empty, the first
         ' failing statement skips all later ones without a message, and the method goes on.
         Try
+            db.Close()
             db.Open()
             Dim dblistdbsql As String = StringTable.ResolveString(-896955449)
             Dim dblistdbcommand As New SqlCeCommand(dblistdbsql, db)
