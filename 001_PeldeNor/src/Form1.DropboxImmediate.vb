@@ -83,11 +83,10 @@ Partial Public Class Form1
         Catch ex As Exception
             ' Without its settings the job can't tell whether to encrypt, so it stops as on cancel.
             conn.Close()
-            MsgBox(ex.Message)
             Me.Invoke(New UiCallback(AddressOf SetProgressValue), StringResolver.ResolveString(-896950122))
             Me.Invoke(New UiCallback(AddressOf SetCurrentFileText), StringResolver.ResolveString(-896949438))
             Me.Invoke(New UiCallback(AddressOf ResetTotalProgress), StringResolver.ResolveString(-896950122))
-            Me.Invoke(New UiCallback(AddressOf SetStatusText), StringResolver.ResolveString(-896950122))
+            Me.Invoke(New UiCallback(AddressOf SetStatusText), ex.Message)
             Me.Invoke(New UiCallback(AddressOf ResetFileProgress), StringResolver.ResolveString(-896950122))
             Me.Invoke(New UiCallback(AddressOf SetStartButtonText), StringResolver.ResolveString(-896957505))
             BackupCounter += 1
