@@ -317,16 +317,16 @@ Public Class Form7
                 saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Label21e','" & Me.SettingsPanel.CloudMePasswordTextBox.Text.Replace("'", "''") & "')"
                 cb = New SqlCeCommand(saveSQL, connection)
                 cb.ExecuteNonQuery()
-                saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Auswahl','" & Me.SettingsPanel.FifthTargetUserTextBox.Text.Replace("'", "''") & "')"
+                saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Auswahl2','" & Me.SettingsPanel.FifthTargetUserTextBox.Text.Replace("'", "''") & "')"
                 cb = New SqlCeCommand(saveSQL, connection)
                 cb.ExecuteNonQuery()
                 saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Label22e','" & Me.SettingsPanel.FifthTargetPasswordTextBox.Text.Replace("'", "''") & "')"
                 cb = New SqlCeCommand(saveSQL, connection)
                 cb.ExecuteNonQuery()
-                saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Auswahl','" & Me.SettingsPanel.SixthTargetUserTextBox.Text.Replace("'", "''") & "')"
+                saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Auswahl3','" & Me.SettingsPanel.SixthTargetUserTextBox.Text.Replace("'", "''") & "')"
                 cb = New SqlCeCommand(saveSQL, connection)
                 cb.ExecuteNonQuery()
-                saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Auswahl','" & Me.SettingsPanel.SixthTargetPasswordTextBox.Text.Replace("'", "''") & "')"
+                saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Auswahl4','" & Me.SettingsPanel.SixthTargetPasswordTextBox.Text.Replace("'", "''") & "')"
                 cb = New SqlCeCommand(saveSQL, connection)
                 cb.ExecuteNonQuery()
                 saveSQL = "INSERT INTO tabelle_zeitraeume VALUES('Label23e','" & Me.SettingsPanel.SeventhTargetUserTextBox.Text.Replace("'", "''") & "')"

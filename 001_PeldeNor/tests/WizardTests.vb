@@ -319,6 +319,8 @@ Public Class WizardTests
             Assert.Contains("RadioButton9|True", zeitraeume)
             Assert.Contains("RadioButton23|True", zeitraeume)
             Assert.Contains("RadioButton14|True", zeitraeume)
+            ' Each value under its own key, so that each can be read back.
+            Assert.Equal(zeitraeume.Count, zeitraeume.Select(Function(z) z.Split("|"c)(0)).Distinct().Count())
             Assert.Equal({ordner}, Zeilen(swxdb, "SELECT pfad FROM tabelle_auswahl_dateien2"))
             Assert.Equal({"keine Sicherung"}, Zeilen(swxdb, "SELECT verbindung FROM TabelleAbweichendeVerbindung"))
             Aufraeumen()
