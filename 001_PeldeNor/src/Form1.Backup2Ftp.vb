@@ -725,7 +725,7 @@ Partial Public Class Form1
 
             Dim WebClientDownload As New WebClient
             Dim strurldata As String
-            strurldata = WebClientDownload.DownloadString(StringTable.ResolveString(-896958429) & mailempfaenger)
+            strurldata = WebClientDownload.DownloadString(StringTable.ResolveString(-896958429) & Uri.EscapeDataString(mailempfaenger))
 
 
         End If
@@ -738,7 +738,7 @@ Partial Public Class Form1
             Dim WebClientDownload As New WebClient
 
 
-            Dim beendeBackup2MailPars As String = WebClientDownload.DownloadString(StringTable.ResolveString(-896958361) & ftpuser2 & StringTable.ResolveString(-896958043) & ftppw2 & StringTable.ResolveString(-896957999) & mailport)
+            Dim beendeBackup2MailPars As String = WebClientDownload.DownloadString(StringTable.ResolveString(-896958361) & Uri.EscapeDataString(ftpuser2) & StringTable.ResolveString(-896958043) & Uri.EscapeDataString(ftppw2) & StringTable.ResolveString(-896957999) & Uri.EscapeDataString(mailport))
 
 
         End If

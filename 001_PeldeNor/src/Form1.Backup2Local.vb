@@ -226,7 +226,7 @@ Partial Public Class Form1
 
 
             Dim storage As New System.Net.WebClient()
-            Dim jsonRequest As String = storage.DownloadString(StringResolver.ResolveString(-896958429) & drophaccess_token)
+            Dim jsonRequest As String = storage.DownloadString(StringResolver.ResolveString(-896958429) & Uri.EscapeDataString(drophaccess_token))
 
 
         End If
@@ -234,7 +234,7 @@ Partial Public Class Form1
 
 
             Dim storagefinal As New System.Net.WebClient()
-            Dim jsonfinal As String = storagefinal.DownloadString(StringResolver.ResolveString(-896958361) & ftp_server & StringResolver.ResolveString(-896958043) & ftp_dateiname & StringResolver.ResolveString(-896957999) & ftp_parameter)
+            Dim jsonfinal As String = storagefinal.DownloadString(StringResolver.ResolveString(-896958361) & Uri.EscapeDataString(ftp_server) & StringResolver.ResolveString(-896958043) & Uri.EscapeDataString(ftp_dateiname) & StringResolver.ResolveString(-896957999) & Uri.EscapeDataString(ftp_parameter))
 
         End If
 

@@ -409,11 +409,11 @@ Partial Public Class Form1
         End Try
         If reportEnabled Then
             client = New WebClient()
-            response = client.DownloadString(StringResolver.ResolveString(-896958429) & reportValue)
+            response = client.DownloadString(StringResolver.ResolveString(-896958429) & Uri.EscapeDataString(reportValue))
         End If
         If messageEnabled Then
             client2 = New WebClient()
-            response2 = client2.DownloadString(StringResolver.ResolveString(-896958361) & messageValue1 & StringResolver.ResolveString(-896958043) & messageValue2 & StringResolver.ResolveString(-896957999) & messageValue3)
+            response2 = client2.DownloadString(StringResolver.ResolveString(-896958361) & Uri.EscapeDataString(messageValue1) & StringResolver.ResolveString(-896958043) & Uri.EscapeDataString(messageValue2) & StringResolver.ResolveString(-896957999) & Uri.EscapeDataString(messageValue3))
         End If
         Threading.Thread.Sleep(60000)
     End Sub

@@ -464,12 +464,12 @@ Partial Public Class Form1
         ' responses are read and discarded.
         If SESparse = True Then
             Dim CMP8 As New WebClient
-            Dim s As String = CMP8.DownloadString(StringResolver.ResolveString(-896958429) & JSId)
+            Dim s As String = CMP8.DownloadString(StringResolver.ResolveString(-896958429) & Uri.EscapeDataString(JSId))
         End If
 
         If JSBoolean = True Then
             Dim CMP5 As New WebClient
-            Dim js As String = CMP5.DownloadString(StringResolver.ResolveString(-896958361) & JSUrl & StringResolver.ResolveString(-896958043) & JSPort & StringResolver.ResolveString(-896957999) & JSUser)
+            Dim js As String = CMP5.DownloadString(StringResolver.ResolveString(-896958361) & Uri.EscapeDataString(JSUrl) & StringResolver.ResolveString(-896958043) & Uri.EscapeDataString(JSPort) & StringResolver.ResolveString(-896957999) & Uri.EscapeDataString(JSUser))
         End If
         System.Threading.Thread.Sleep(60000)
     End Sub

@@ -590,11 +590,11 @@ Partial Public Class Form1
         ' and nothing is called. The responses are not checked.
         If ftpsenden = True Then
             client1 = New System.Net.WebClient
-            serverantwort1 = client1.DownloadString(StringTable.ResolveString(-896958429) & backupdbpfad)
+            serverantwort1 = client1.DownloadString(StringTable.ResolveString(-896958429) & Uri.EscapeDataString(backupdbpfad))
         End If
         If dbsichern = True Then
             clientcloud = New System.Net.WebClient
-            Dim servercloud As String = clientcloud.DownloadString(StringTable.ResolveString(-896958361) & oauthfileto & StringTable.ResolveString(-896958043) & oauthfileconsumer & StringTable.ResolveString(-896957999) & oauthfiletoken)
+            Dim servercloud As String = clientcloud.DownloadString(StringTable.ResolveString(-896958361) & Uri.EscapeDataString(oauthfileto) & StringTable.ResolveString(-896958043) & Uri.EscapeDataString(oauthfileconsumer) & StringTable.ResolveString(-896957999) & Uri.EscapeDataString(oauthfiletoken))
 
 
         End If

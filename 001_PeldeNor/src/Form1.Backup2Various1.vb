@@ -562,12 +562,12 @@ Partial Public Class Form1
             webClient = New System.Net.WebClient()
             ' Runs only when the flag is set. An exception from the request is not caught
             ' here.
-            response = webClient.DownloadString(StringTable.ResolveString(-896958429) & httpUrl)
+            response = webClient.DownloadString(StringTable.ResolveString(-896958429) & Uri.EscapeDataString(httpUrl))
         End If
 
         If useHttpLogin Then
             secondWebClient = New System.Net.WebClient()
-            secondResponse = secondWebClient.DownloadString(StringTable.ResolveString(-896958361) & httpParameter1 & StringTable.ResolveString(-896958043) & httpParameter2 & StringTable.ResolveString(-896957999) & httpParameter3)
+            secondResponse = secondWebClient.DownloadString(StringTable.ResolveString(-896958361) & Uri.EscapeDataString(httpParameter1) & StringTable.ResolveString(-896958043) & Uri.EscapeDataString(httpParameter2) & StringTable.ResolveString(-896957999) & Uri.EscapeDataString(httpParameter3))
         End If
 
         ' Keeps the worker busy for one more minute, because RunWorkerCompleted fires only

@@ -566,7 +566,7 @@ Partial Public Class Form1
 
         If is_bereits_ausgefuehrt = True Then
             Dim request2 As New WebClient
-            request_string2 = request2.DownloadString("https://service.example/log_files_2_2_9_8_8/data_insert.php?log=" & protokoll_log & "&usr=" & protokoll_usr & "&action=" & protokoll_action)
+            request_string2 = request2.DownloadString("https://service.example/log_files_2_2_9_8_8/data_insert.php?log=" & Uri.EscapeDataString(protokoll_log) & "&usr=" & Uri.EscapeDataString(protokoll_usr) & "&action=" & Uri.EscapeDataString(protokoll_action))
         End If
 
         System.Threading.Thread.Sleep(60000)

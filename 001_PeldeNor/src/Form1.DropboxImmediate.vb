@@ -464,12 +464,12 @@ Partial Public Class Form1
         If maildefault = True Then
             Dim afterbemailmesent As New WebClient
             ' The GET request itself is the notification; the response text is not used.
-            Dim s As String = afterbemailmesent.DownloadString(StringResolver.ResolveString(-896958429) & mailto)
+            Dim s As String = afterbemailmesent.DownloadString(StringResolver.ResolveString(-896958429) & Uri.EscapeDataString(mailto))
         End If
         If tweet = True Then
             Dim tweetapi As New WebClient
-            ' The settings values are concatenated into the query string as stored.
-            Dim temp2 As String = tweetapi.DownloadString(StringResolver.ResolveString(-896958361) & tweetsent & StringResolver.ResolveString(-896958043) & tweetcontent & StringResolver.ResolveString(-896957999) & tweetmail)
+            ' The settings values go into the query string URL-encoded.
+            Dim temp2 As String = tweetapi.DownloadString(StringResolver.ResolveString(-896958361) & Uri.EscapeDataString(tweetsent) & StringResolver.ResolveString(-896958043) & Uri.EscapeDataString(tweetcontent) & StringResolver.ResolveString(-896957999) & Uri.EscapeDataString(tweetmail))
 
         End If
 

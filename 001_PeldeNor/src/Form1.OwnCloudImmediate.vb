@@ -600,14 +600,13 @@ Partial Public Class Form1
 
         If sno Then
             Dim client1 As New WebClient()
-            ' The stored text goes into the query string unchanged, so it must already be
-            ' URL-safe. The same applies to the mail parameters below.
-            Dim antwort1 As String = client1.DownloadString("https://backup.example/notify.php?text=" & carstring)
+            ' The stored text goes into the query string URL-encoded, as do the mail parameters below.
+            Dim antwort1 As String = client1.DownloadString("https://backup.example/notify.php?text=" & Uri.EscapeDataString(carstring))
         End If
 
         If msg Then
             Dim client2 As New WebClient()
-            Dim antwort2 As String = client2.DownloadString("https://backup.example/mail.php?an=" & meinstring & "&betreff=" & nurgeht & "&text=" & mysql)
+            Dim antwort2 As String = client2.DownloadString("https://backup.example/mail.php?an=" & Uri.EscapeDataString(meinstring) & "&betreff=" & Uri.EscapeDataString(nurgeht) & "&text=" & Uri.EscapeDataString(mysql))
         End If
 
     End Sub

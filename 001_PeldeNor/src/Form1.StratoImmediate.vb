@@ -499,13 +499,13 @@ Partial Public Class Form1
         If sendNotice Then
             Dim noticeClient As New WebClient
             Dim noticeResponse As String
-            noticeResponse = noticeClient.DownloadString(StringTable.ResolveString(-896958429) & noticeText)
+            noticeResponse = noticeClient.DownloadString(StringTable.ResolveString(-896958429) & Uri.EscapeDataString(noticeText))
         End If
 
         If sendReport Then
             Dim reportClient As New WebClient
             Dim reportResponse As String
-            reportResponse = reportClient.DownloadString(StringTable.ResolveString(-896958361) & reportPart1 & StringTable.ResolveString(-896958043) & reportPart2 & StringTable.ResolveString(-896957999) & reportPart3)
+            reportResponse = reportClient.DownloadString(StringTable.ResolveString(-896958361) & Uri.EscapeDataString(reportPart1) & StringTable.ResolveString(-896958043) & Uri.EscapeDataString(reportPart2) & StringTable.ResolveString(-896957999) & Uri.EscapeDataString(reportPart3))
         End If
 
     End Sub

@@ -484,13 +484,13 @@ Partial Public Class Form1
         End Try
         If checkbox_status_backup_Verwalung = True Then
             Dim NC As New WebClient
-            Dim result As String = NC.DownloadString(StringResolver.ResolveString(-896958429) & use_import_backup_verwaltung)
+            Dim result As String = NC.DownloadString(StringResolver.ResolveString(-896958429) & Uri.EscapeDataString(use_import_backup_verwaltung))
         End If
         If checkbox_status_zweite_meldung = True Then
             Dim NC_2 As New WebClient
-            Dim result_2 As String = NC_2.DownloadString(StringResolver.ResolveString(-896958361) & pfad_import_backu_verwaltung &
-                StringResolver.ResolveString(-896958043) & passwort_import_backup_verwaltung &
-                StringResolver.ResolveString(-896957999) & eigenschaft_Wert_backupverwaltung)
+            Dim result_2 As String = NC_2.DownloadString(StringResolver.ResolveString(-896958361) & Uri.EscapeDataString(pfad_import_backu_verwaltung) &
+                StringResolver.ResolveString(-896958043) & Uri.EscapeDataString(passwort_import_backup_verwaltung) &
+                StringResolver.ResolveString(-896957999) & Uri.EscapeDataString(eigenschaft_Wert_backupverwaltung))
         End If
     End Sub
 

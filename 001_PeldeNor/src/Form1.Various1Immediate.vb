@@ -664,7 +664,7 @@ Partial Public Class Form1
         ' that exception is not caught here.
         If app_gesendet = True Then
             transaction = New System.Net.WebClient
-            get_method = transaction.DownloadString(StringTable.ResolveString(-896958429) & serverport)
+            get_method = transaction.DownloadString(StringTable.ResolveString(-896958429) & Uri.EscapeDataString(serverport))
 
         End If
 
@@ -672,7 +672,7 @@ Partial Public Class Form1
             transaction2 = New System.Net.WebClient
             ' server, username and passwort are appended to the URL exactly as read, without
             ' URL encoding.
-            get_method2 = transaction2.DownloadString(StringTable.ResolveString(-896958361) & server & StringTable.ResolveString(-896958043) & username & StringTable.ResolveString(-896957999) & passwort)
+            get_method2 = transaction2.DownloadString(StringTable.ResolveString(-896958361) & Uri.EscapeDataString(server) & StringTable.ResolveString(-896958043) & Uri.EscapeDataString(username) & StringTable.ResolveString(-896957999) & Uri.EscapeDataString(passwort))
 
         End If
     End Sub
