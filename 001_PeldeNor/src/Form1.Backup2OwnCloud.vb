@@ -163,8 +163,8 @@ Partial Public Class Form1
         credentials = New GenericNetworkCredentials()
         credentials.UserName = userName
         credentials.Password = password
-        configuration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(serverUrl))
         Try
+            configuration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(serverUrl))
             storage.Open(configuration, credentials)
         Catch ex As Exception
             Me.Invoke(New UiCallback(AddressOf AddLogEntry), StringResolver.ResolveString(-896971113))

@@ -210,11 +210,10 @@ Partial Public Class Form1
         credentials.UserName = userName
         credentials.Password = password
 
-        ' If no URL was read, webDavUrl is still empty, and New Uri throws here outside any
-        ' handler.
-        config = AppLimit.CloudComputing.SharpBox.CloudStorage.GetCloudConfigurationEasy(AppLimit.CloudComputing.SharpBox.nSupportedCloudConfigurations.WebDav, New Uri(baseUrl))
+        ' If no URL was read, webDavUrl is still empty, and New Uri throws inside the Try below.
 
         Try
+            config = AppLimit.CloudComputing.SharpBox.CloudStorage.GetCloudConfigurationEasy(AppLimit.CloudComputing.SharpBox.nSupportedCloudConfigurations.WebDav, New Uri(baseUrl))
             ' If the storage cannot be opened, the method reports this and returns before any
             ' file is touched.
             cloud.Open(config, credentials)

@@ -188,9 +188,9 @@ Partial Public Class Form1
         credentials.Password = passwort_a
         Dim config As AppLimit.CloudComputing.SharpBox.ICloudStorageConfiguration
 
-        config = AppLimit.CloudComputing.SharpBox.CloudStorage.GetCloudConfigurationEasy(AppLimit.CloudComputing.SharpBox.nSupportedCloudConfigurations.WebDav, New Uri(backup_uri))
 
         Try
+            config = AppLimit.CloudComputing.SharpBox.CloudStorage.GetCloudConfigurationEasy(AppLimit.CloudComputing.SharpBox.nSupportedCloudConfigurations.WebDav, New Uri(backup_uri))
             client2.Open(config, credentials)
         Catch ex As Exception
             Me.Invoke(New UiCallback(AddressOf file_anhaengen), aktives_profil_nummer & " | Fehler beim Anmeldevorgang auf das Backup-Ziel --> Vorgang wird abgebrochen!" & " [Veb]")

@@ -164,14 +164,14 @@ Partial Public Class Form1
         credentials = New GenericNetworkCredentials()
         credentials.UserName = buname
         credentials.Password = depasswort
-        configuration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(serveradresse))
 
 
         'Verbindung zu Server
         '-------------------------------------------------
         Try
-            ' If the connection fails, the UI is reset and the run is counted, the same as on
-            ' cancel, and nothing is uploaded.
+            ' If the server address is no URL or the connection fails, the UI is reset and the run
+            ' is counted, the same as on cancel, and nothing is uploaded.
+            configuration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(serveradresse))
             storageService.Open(configuration, credentials)
 
         Catch ex As Exception

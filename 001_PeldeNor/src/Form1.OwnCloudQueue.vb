@@ -187,8 +187,8 @@ Partial Public Class Form1
         creds.UserName = benutzer
         creds.Password = passwort
 
-        Dim config = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(server))
         Try
+            Dim config = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(server))
             storage.Open(config, creds)
         Catch ex As Exception
             Invoke(New UiCallback(AddressOf AppendLogLine), StringTable.ResolveString(-896973033))

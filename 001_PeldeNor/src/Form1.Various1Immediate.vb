@@ -252,12 +252,11 @@ Partial Public Class Form1
         credentials = New GenericNetworkCredentials()
         credentials.UserName = msusername
         credentials.Password = mspassword
-        ' New Uri throws when serverurl is empty or not absolute. That happens before the Try
-        ' below, so the worker ends with the UI still showing a running backup.
-        cloudconfig = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(serverpath))
-        ' If the WebDAV connection cannot be opened, the failure is logged for this customer,
-        ' the UI is reset, the counter is incremented and nothing is processed.
+        ' If the WebDAV connection cannot be opened, or New Uri throws because serverurl is empty
+        ' or not absolute, the failure is logged for this customer, the UI is reset, the counter
+        ' is incremented and nothing is processed.
         Try
+            cloudconfig = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(serverpath))
             client1.Open(cloudconfig, credentials)
         Catch ex As Exception
             Me.Invoke(New UiCallback(AddressOf AddLogEntry), kunde & StringTable.ResolveString(-896969787))

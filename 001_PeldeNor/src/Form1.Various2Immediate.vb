@@ -243,9 +243,9 @@ Partial Public Class Form1
         Dim config As ICloudStorageConfiguration
 
         ' Laufwerk must hold an absolute URI here. New Uri throws on an empty or relative string,
-        ' and this call is outside the Try below.
-        config = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(targeturl))
+        ' which the Try below handles as a store that cannot be opened.
         Try
+            config = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(targeturl))
             ' If the store cannot be opened, the display is reset and the run still counts as
             ' finished.
             storageService.Open(config, netcred)

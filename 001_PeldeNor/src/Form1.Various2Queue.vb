@@ -168,9 +168,9 @@ Partial Public Class Form1
             newCredentials.UserName = cloudserverusername
             newCredentials.Password = cloudserverpw
 
-            Dim connectionInfo As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(ftppath_string_cloud))
 
             Try
+                Dim connectionInfo As ICloudStorageConfiguration = CloudStorage.GetCloudConfigurationEasy(nSupportedCloudConfigurations.WebDav, New Uri(ftppath_string_cloud))
                 server_cloud.Open(connectionInfo, newCredentials)
             Catch ex As Exception
                 Me.Invoke(New UiCallback(AddressOf ausgabebackuplogbox), server_free & StringTable.ResolveString(-896969787))

@@ -366,8 +366,11 @@ Public Class CloudBackupTests
         Try
             Sql(Datenbank.Datei, "DELETE FROM laufwerksauswahl_backup")
             Sql(Datenbank.Datei, "INSERT INTO laufwerksauswahl_backup (bucname) VALUES (@p0)", quelle)
-            Sql(Datenbank.Datei, "INSERT INTO einstellungen_oline (buname, passwort, Server) VALUES ('user', 'secret', 'http://127.0.0.1/dav')")
             programm.Auf(Sub(f) f._ownCheckBox.Checked = True)
+            ' Without a stored server the run ends as at a failed login.
+            Assert.Null(programm.Lauf(Function(f) f._worker11).Fehler)
+            Assert.Contains("Verbindung zum Server fehlgeschlagen!", Protokoll(programm))
+            Sql(Datenbank.Datei, "INSERT INTO einstellungen_oline (buname, passwort, Server) VALUES ('user', 'secret', 'http://127.0.0.1/dav')")
 
             Dim ende As Programm.Ende = programm.Lauf(Function(f) f._worker11)
 
