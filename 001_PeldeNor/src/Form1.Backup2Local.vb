@@ -285,8 +285,8 @@ Partial Public Class Form1
             cmd.ExecuteNonQuery()
             dr = cmd.ExecuteReader()
 
-            ' The last row wins. If reading fails, the error is swallowed and every option stays
-            ' False: no compression and no encryption.
+            ' The last row wins. If reading fails, the error is logged and this folder is not
+            ' copied, rather than copied without its compression and encryption.
             While dr.Read()
                 If Not IsDBNull(dr(StringResolver.ResolveString(-896928638))) Then
                     gpgVerschluesseln = CBool(dr(StringResolver.ResolveString(-896928638)))
@@ -317,7 +317,9 @@ Partial Public Class Form1
             dr.Close()
             conn.Close()
         Catch ex As Exception
-
+            conn.Close()
+            Invoke(New UiCallback(AddressOf AppendLog), New Object() {StringResolver.ResolveString(-896936310) & ex.Message})
+            Exit Sub
         End Try
 
         If Not System.IO.Directory.Exists(anwendungspfad & StringResolver.ResolveString(-896957553)) Then
