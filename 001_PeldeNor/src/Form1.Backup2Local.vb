@@ -387,8 +387,10 @@ Partial Public Class Form1
                             zippe.AddFile(Datei_src)
                             zippe.Save(Datei_ziel & StringResolver.ResolveString(-896957476))
                         End Using
-                        ' From here on the zip stands in for the source file.
+                        ' From here on the zip stands in for the source file. The cleanup below
+                        ' deletes it through Datei_ziel2 once it is copied.
                         Datei_src = Datei_ziel & StringResolver.ResolveString(-896957476)
+                        Datei_ziel2 = Datei_src
 
 
                     End If
@@ -660,8 +662,8 @@ Partial Public Class Form1
             End If
 
             Try
-                ' The helper's staging copy, or its zip when compressing. Errors are ignored
-                ' because this file may not exist.
+                ' The helper's staging copy, or its zip (or the zip of a file read directly)
+                ' when compressing. Errors are ignored because this file may not exist.
                 System.IO.File.Delete(Datei_ziel2)
 
             Catch ex As Exception

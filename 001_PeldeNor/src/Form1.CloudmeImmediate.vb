@@ -236,6 +236,8 @@ Partial Public Class Form1
                         If compr = True Then
                             bl.EncryptFile(dateiname, zwischen, eupw, FileEncryptor.EncryptionMode.RC2, 4096)
                         End If
+                        ' The encrypted copy stands in for the zip, which the cleanup below doesn't reach.
+                        If zipfiles = True Then System.IO.File.Delete(dateiname)
                         Application.DoEvents()
                     Else
                         If zipfiles = True Then

@@ -167,6 +167,8 @@ Partial Public Class Form1
                                 zip2.Save(neuverschluesseldatei + ".7z")
                             End Using
                             dateiinsb = neuverschluesseldatei + ".7z"
+                            ' The cleanup below deletes the zip once it is copied.
+                            dateiprüfung = dateiinsb
 
                         End If
                     Catch ex As Exception
@@ -392,9 +394,9 @@ Partial Public Class Form1
                     End Try
                 End If
                 Try
-                    ' Removes the helper's copy, or the zip that replaced it. File.Delete does
-                    ' nothing for a path that does not exist, as with files that were read
-                    ' directly.
+                    ' Removes the helper's copy, or the zip that replaced it or the file that was
+                    ' read directly. File.Delete does nothing for a path that does not exist, as
+                    ' with files that were read directly and not zipped.
                     System.IO.File.Delete(dateiprüfung)
 
                 Catch ex As Exception

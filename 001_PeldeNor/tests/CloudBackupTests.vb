@@ -136,6 +136,15 @@ Public Class CloudBackupTests
             Assert.Equal("alpha", File.ReadAllText(Path.Combine(Ordner(wolke, "CloudMe", "", quelle), "a.txt")))
             Assert.Equal("beta", File.ReadAllText(Path.Combine(Ordner(wolke, "CloudMe", "", Path.Combine(quelle, "sub")), "b.txt")))
             Assert.Contains("Backup Dateipfad angelegt " & Path.Combine(quelle, "a.txt"), Protokoll(programm))
+
+            ' Zipped and then encrypted, the zip made on the way is deleted too.
+            Sql(Datenbank.Datei, "INSERT INTO Backupplan (Verschluesseln, Eunderpwd, Komprimation, UP) VALUES (1, 'geheim', 1, 1)")
+            Try
+                Assert.Null(programm.Lauf(Function(f) f._worker4).Fehler)
+            Finally
+                Sql(Datenbank.Datei, "DELETE FROM Backupplan")
+            End Try
+            Assert.Empty(Directory.GetFiles(BeimProgramm("seperate"), "a.txt.zip"))
         Finally
             OrdnerWeg(wolke, quelle)
         End Try

@@ -79,8 +79,11 @@ Public Class LocalBackupTests
         Try
             Sql(optionen, "INSERT INTO ALLEEINSTELLUNGEN (mitpasswort, passwort, verschluesseln, bitverschluesselung, odsverzeichnis, odsold, disableDAT) VALUES (1, 'geheim', 1, 0, 0, 0, 1)")
             Dim eins As String = Quelle("eins", "a.txt")
+            Dim zwischenzip As String = Path.Combine(Path.GetDirectoryName(optionen), "Verschluesseltebackups", "a.txt.7z")
+            File.Delete(zwischenzip)
             Sichere(ziel, False, eins)
             Assert.False(File.Exists(Gesichert(eins, "a.txt")))
+            Assert.False(File.Exists(zwischenzip))
             Dim zip As String = Path.Combine(ordner, "a.zip")
             GetType(FileEncryptor).GetMethod("Transform", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, New Object() {Gesichert(eins, "a.txt.7z"), zip, "geheim", FileEncryptor.EncryptionMode.starkverschluesseln, 4096, False})
             Using archiv As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zip), inhalt As New MemoryStream()
