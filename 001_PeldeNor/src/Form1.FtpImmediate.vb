@@ -342,13 +342,18 @@ Partial Public Class Form1
                             Me.Invoke(New UiCallback(AddressOf AddLogEntry), New Object() {path_web_backupstaken & " erstellt"})
 
                         End If
+
+                        ' A folder that can't be listed is logged, and the rows after it are still read.
+                        Try
+                            For Each foundfile As String In My.Computer.FileSystem.GetFiles(quelle, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
+
+                                Me.Invoke(New UiCallback(AddressOf AddFtpFile), New Object() {foundfile})
+
+                            Next
+                        Catch ex As Exception
+                            Me.Invoke(New UiCallback(AddressOf AddLogEntry), New Object() {ex.Message & " "})
+                        End Try
                     End If
-
-                    For Each foundfile As String In My.Computer.FileSystem.GetFiles(quelle, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-
-                        Me.Invoke(New UiCallback(AddressOf AddFtpFile), New Object() {foundfile})
-
-                    Next
 
 
                 End While

@@ -96,17 +96,19 @@ Public Class FtpUploadTests
         End Using
     End Sub
 
-    ' A missing source folder ends the reading of the source list: the error is logged, the folders
-    ' after it are not read, nothing is sent (and the connection that read is left open, which the
-    ' last read of the job reports).
+    ' A missing source folder is logged and a row without a folder is skipped; the folders after
+    ' them are read and sent, each file once.
     <Fact>
-    Public Sub MissingSourceFolderIsLoggedAndNothingIsSent()
+    Public Sub MissingSourceFolderIsLoggedAndTheOthersAreSent()
         Quellen("fehlt", "eins")
+        Sql(einstellungen, "INSERT INTO quellpfad_zippfad (quellpfad) VALUES (NULL)")
+        Quellen("zwei")
         Dim ende As Programm.Ende = programm.Lauf(Function(f) f.bwFTPBackup)
-        Assert.Single(ende.Meldungen)
+        Assert.Empty(ende.Meldungen)
         Assert.Null(ende.Fehler)
         Assert.Contains(Path.Combine(quelle, "fehlt"), Log())
-        Assert.False(File.Exists(Entfernt("eins/a.txt")))
+        Assert.Equal(3, programm.Auf(Function(f) f.ListView1.Items.Count))
+        Assert.Equal("dritte Datei", File.ReadAllText(Entfernt("zwei/c.txt")))
     End Sub
 
     ' The login sits outside every Try: a wrong password ends the job with the server's refusal.
