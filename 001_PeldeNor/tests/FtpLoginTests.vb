@@ -25,10 +25,10 @@ Public Class FtpLoginTests
     <Fact>
     Public Sub BackupTargetsPanelLogsInWithItsFieldsAndReportsAWrongPassword()
         Klick(Function(f) Login(New Form7().SettingsPanel, FtpServer.Kennwort))
-        Assert.Contains("USER 'backup' logged in.", server.Protokoll)
+        Assert.True(Programm.Warte(Function() server.Protokoll.Contains("USER 'backup' logged in."), 10))
         Assert.DoesNotContain("failed login", server.Protokoll)
         Klick(Function(f) Login(New Form7().SettingsPanel, "falsch"))
-        Assert.Contains("USER 'backup' failed login.", server.Protokoll)
+        Assert.True(Programm.Warte(Function() server.Protokoll.Contains("USER 'backup' failed login."), 10))
         ' An empty port is answered by the failure message too, not by an exception.
         Assert.Equal("", Klick(Function(f)
                                    Dim panel As BackupTargetsPanel = New Form7().SettingsPanel

@@ -77,7 +77,7 @@ Public Class FtpQueueTests
         Login("falsch")
         Assert.IsType(Of Net.WebException)(Loesche("/alt"))
         Assert.True(File.Exists(server.Datei("alt/a.txt")))
-        Assert.Contains("USER 'backup' failed login.", server.Protokoll)
+        Assert.True(Programm.Warte(Function() server.Protokoll.Contains("USER 'backup' failed login."), 10))
     End Sub
 
     ' Its first read (settings) stops at a column named by a hidden text and

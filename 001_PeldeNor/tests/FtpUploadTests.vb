@@ -119,7 +119,7 @@ Public Class FtpUploadTests
         Ziel("falsch")
         Dim fehler As Exception = programm.Lauf(Function(f) f.bwFTPBackup).Fehler
         Assert.IsType(Of Net.WebException)(fehler)
-        Assert.Contains("USER 'backup' failed login.", server.Protokoll)
+        Assert.True(Programm.Warte(Function() server.Protokoll.Contains("USER 'backup' failed login."), 10))
         Assert.Empty(Directory.GetFileSystemEntries(server.Wurzel))
     End Sub
 

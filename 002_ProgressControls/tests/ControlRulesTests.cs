@@ -59,8 +59,8 @@ namespace ProgressControls.Tests
 		public void PieSpinStartedTwiceStepsOncePerTick()
 		{
 			var spin = new PieSpin { Value = 0 };
-			spin.StartAuto(1, 5);
-			spin.StartAuto(1, 5);
+			spin.StartAuto(50, 5);
+			spin.StartAuto(50, 5);
 			var clock = Stopwatch.StartNew();
 			while (spin.Value == 0 && clock.ElapsedMilliseconds < 5000)
 				Application.DoEvents();
@@ -73,7 +73,7 @@ namespace ProgressControls.Tests
 		{
 			var spin = new PieSpin { Maximum = 100, Value = 100 };
 			int highest = 0;
-			spin.StartAuto(1, 5);
+			spin.StartAuto(50, 5);
 			var clock = Stopwatch.StartNew();
 			while (spin.Value != 0 && clock.ElapsedMilliseconds < 5000)
 			{
