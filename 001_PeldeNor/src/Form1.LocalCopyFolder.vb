@@ -394,9 +394,9 @@ Partial Public Class Form1
                     End Try
                 End If
                 Try
-                    ' Removes the helper's copy, or the zip that replaced it or the file that was
-                    ' read directly. File.Delete does nothing for a path that does not exist, as
-                    ' with files that were read directly and not zipped.
+                    ' Removes the helper's copy or the zip that replaced it, or the zip of a file
+                    ' that was read directly. File.Delete does nothing for a path that does not
+                    ' exist, as with files that were read directly and not zipped.
                     System.IO.File.Delete(dateiprüfung)
 
                 Catch ex As Exception
